@@ -1,0 +1,52 @@
+Partial Class ForQcmd
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents AWMP As AxWMPLib.AxWindowsMediaPlayer
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents 查询方式Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 音码Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 词目Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 词义Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 字数Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 句子Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 叠字Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 词性Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 分类Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 近义Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 反义Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 文件Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 退出ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 帮助Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 帮助ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 注册ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripProgressBar1 As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents 提示Status As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Timer状态栏 As System.Windows.Forms.Timer
+    Friend WithEvents 复制词目Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 复制例句Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents 汉语词句Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 英语词句Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents 导出图片Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BackgroundWorkerShow As System.ComponentModel.BackgroundWorker
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents labelOk As System.Windows.Forms.Label
+    Friend WithEvents labelCancel As System.Windows.Forms.Label
+    Friend WithEvents labelAddLayer As System.Windows.Forms.Label
+    Friend WithEvents labelShowZj As System.Windows.Forms.Label
+    Friend WithEvents labelDelLayer As System.Windows.Forms.Label
+    Friend WithEvents labelShowCc As System.Windows.Forms.Label
+    Friend WithEvents labelShowPx As System.Windows.Forms.Label
+    Friend WithEvents labelSave As System.Windows.Forms.Label
+    Friend WithEvents labelBack As System.Windows.Forms.Label
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents 工具Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 音乐播放Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 家庭影集Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+End Class
