@@ -23,7 +23,7 @@ Partial Public Class ForQcmd
         Else
             Dim strGGL As String
                 ' The last character "景" matches both the 前景 and 背景 edit types.
-                strGGL = Right(strDoType, 1)
+                strGGL = Strings.Right(strDoType, 1)
                 If strGGL = "景" Then 'strGGL是Right(strDoType, 1)的结果
                     subThreCancel() ' subThreCancel()线程无效化
                 End If
@@ -74,7 +74,7 @@ subHlZt: '回落状态停止
         objButIg = myQcmd.labelSave
         ' Every toolbar handler passes its own label to subAnDtxg before doing its work.
         Call subAnDtxg(objButIg)
-        Call subSaveData()
+        Call subSaveEdit()
     End Sub
 
     '单击返回标签
@@ -141,7 +141,7 @@ subHlZt: '回落状态停止
                 subShowButton(",返回,播放,") ' subShowButton(",返回,播放,")是显示按钮子
                 ' The last two characters pick the layer kind. Only background and foreground
                 ' edits reload the music tree.
-                Select Case Right(strDoType, 2) 'strDoType是操作类型，比如 编辑-歌词-声音
+                Select Case Strings.Right(strDoType, 2) 'strDoType是操作类型，比如 编辑-歌词-声音
                     Case Is = "背景", "前景"  'strDoType是操作类型，比如 编辑-歌词-声音
                         Call subShowTreeview(arrMusicTree)  '子显示TreeView
                 End Select
@@ -212,7 +212,7 @@ subHlZt: '回落状态停止
         ' so the hint stays up.
         If labelAddLayer.Cursor = Cursors.Arrow Then
             提示Status.Text = "提示：若是要追加图层，请先选择任意一行。"
-            intLormetoTime = 0 '控制时长
+            intCdlTime = 0 '控制时长
         End If
     End Sub
  

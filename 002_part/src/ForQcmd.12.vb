@@ -137,11 +137,11 @@ Partial Public Class ForQcmd
 					intGclong=2
 					' imgColorMusic holds the whole line drawn in cyan. Later ticks copy ever
 					' wider strips of it onto layer 0.
-					my_Bitmap.myBitmap = New Bitmap(arrWordPz(0).size.Width, arrWordPz(0).size.Height)
+					my_Bitmap.myBitmap = New Bitmap(CInt(arrWordPz(0).size.Width), CInt(arrWordPz(0).size.Height))
 					my_Bitmap.bitmapGraphics = Graphics.FromImage(my_Bitmap.myBitmap )
 					my_Bitmap.bitmapGraphics.DrawString(arrSoundPz(i).name, fontGdi, myBrush,0,0)
 					imgColorMusic =my_Bitmap.myBitmap .Clone
-					my_Bitmap.myBitmap  = New Bitmap(arrWordPz(1).size.Width  , arrWordPz(1).size.Height )
+					my_Bitmap.myBitmap  = New Bitmap(CInt(arrWordPz(1).size.Width), CInt(arrWordPz(1).size.Height))
 					my_Bitmap.bitmapGraphics = Graphics.FromImage(my_Bitmap.myBitmap )
 					strPz=arrSoundPz(i).name & Chr(13) & Chr(10) & arrSoundPz(i+1).name
 					'设置文本的水平对齐方式 
@@ -273,7 +273,7 @@ Partial Public Class ForQcmd
 					Dim rect_m As New Rectangle(0,0,intGclong,fontGdi.Height + 2)
 					rtStr = rect_m  
 
-					my_Bitmap.myBitmap = New Bitmap(arrWordPz(0).size.Width, arrWordPz(0).size.Height)
+					my_Bitmap.myBitmap = New Bitmap(CInt(arrWordPz(0).size.Width), CInt(arrWordPz(0).size.Height))
 					my_Bitmap.bitmapGraphics = Graphics.FromImage(my_Bitmap.myBitmap)
 
 					' Copying the same rectangle from source to target shows only the left

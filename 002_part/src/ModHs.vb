@@ -204,14 +204,14 @@ Module ModHs
         End Try
     End Function
     Function funStringJm(ByVal n1 As Integer, ByVal cString As String) As String
-        Dim iMyString As New [myclass].Class1
+        Dim iMyString As New [myclass].TextShifter
         iMyString.inString = cString
         iMyString.nNum = n1
         Return iMyString.GetStringJm
     End Function
 
     Function funFileJm(ByVal cFileName As String, ByVal cDirectory As String) As Boolean
-        Dim iMyString As New [myclass].Class2
+        Dim iMyString As New [myclass].FileDecoder
         iMyString.inString = cFileName
         iMyString.cFileMbwz = cDirectory
         Try
@@ -978,6 +978,35 @@ Module ModHs
         End Try
     End Function
 #Region "图片旋转+翻转+压缩"
+    '###   按角度文字旋转或翻转图片：左右翻转、右倾45度、左倾45度或顺时针的度数
+    Friend Function funRotateImage(ByVal bmp As Bitmap, ByVal strRot As String) As Bitmap
+        Dim degree As Integer
+        Select Case strRot
+            Case "左右翻转"
+                Dim bmpFlip As Bitmap = bmp.Clone
+                bmpFlip.RotateFlip(RotateFlipType.RotateNoneFlipX)
+                Return bmpFlip
+            Case "右倾45度"
+                degree = 45
+            Case "左倾45度"
+                degree = 315
+            Case Else
+                degree = Val(strRot) Mod 360
+                If degree < 0 Then degree += 360
+        End Select
+        If degree = 0 Then
+            Return bmp
+        ElseIf degree <= 90 Then
+            Return funRotate0_90(bmp, degree)
+        ElseIf degree <= 180 Then
+            Return funRotate90_180(bmp, degree)
+        ElseIf degree <= 270 Then
+            Return funRotate180_270(bmp, degree)
+        Else
+            Return funRotate270_360(bmp, degree)
+        End If
+    End Function
+
     Private Function funRotate0_90(ByVal img As Image, ByVal degree As Integer) As Image
         Dim angle As Double = degree / 180.0 * 3.14159265
         Dim width1, height1 As Integer

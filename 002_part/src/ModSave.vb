@@ -7,7 +7,7 @@ Module ModSave
     ''' lyric file after a bak_ copy. Anything else is a display setting written to hybj0 or yybj0.
     ''' An unmatched strDoType in the database branch saves nothing.
     ''' </summary>
-    Friend Sub subSaveData()
+    Friend Sub subSaveEdit()
         Dim i As Short
         Dim intID, sum As Short
         Dim j, k, z, zh, m As Short
