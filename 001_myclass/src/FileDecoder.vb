@@ -63,7 +63,7 @@ Public Class FileDecoder
 
         Select Case [cstr]  '加密解密文件
             Case "1"
-                For j = 0 To myfile.Length
+                For j = 0 To myfile.Length - 1
                     I = cSource(j)
                     If I - nNum < 0 Then
                         cSource(j) = 256 - nNum + cSource(j)
@@ -73,7 +73,7 @@ Public Class FileDecoder
                     myWriter.Write(cSource(j))
                 Next
             Case "2"
-                For j = 0 To myfile.Length
+                For j = 0 To myfile.Length - 1
                     I = cSource(j)
                     If I + nNum > 255 Then
                         cSource(j) = nNum - 256 + cSource(j)
