@@ -119,7 +119,7 @@ Partial Public Class ForBc
         recWorkArea = Screen.PrimaryScreen.WorkingArea()
         ' Lets the form's KeyDown see the arrow keys even when another control has focus.
         Me.KeyPreview = True
-        Label1.BackgroundImage = Image.FromFile(strDicAppl & "\image\Icon\菜单背景倒.jpg")
+        Label1.BackgroundImage = Image.FromFile(strDicAppl & "/image/Icon/菜单背景倒.jpg")
         界面背景MenuItem.Enabled = True
         Select Case strDoType
             Case "学习-词句联播"
@@ -296,6 +296,64 @@ Partial Public Class ForBc
             界面背景MenuItem.Enabled = True
         End If
     End Sub
+
+    ''' <summary>
+    ''' The slideshow loop. Like threPlayWordPoint it runs on the UI thread with DoEvents and ends
+    ''' on booThreadStop. Each entry of arrListSave is drawn in myBrush into text layer 0, which
+    ''' thrShowPicture draws, brought in the intOutWay style by intWordSpeed percent a 50 ms frame,
+    ''' then held for 4000/intCmSpeed frames (快 2 s, 中 2.5 s, 慢 4 s). The list wraps round.
+    ''' </summary>
+    Private Sub subPlayCm()
+        Dim intI, intP, intW, intH As Integer
+        Dim strWord As String
+        Dim bmpFull As Bitmap
+        Dim myFont As New Font("宋体", 72, FontStyle.Bold, GraphicsUnit.Pixel)
+        Dim myGraphics As Graphics = Me.CreateGraphics
+        Do
+            strWord = arrListSave(intI)
+            ' 与打字识记相同：在"，"后换行，逗号留在首行
+            intP = InStr(strWord, "，")
+            If intP > 0 Then strWord = Mid(strWord, 1, intP) & vbCrLf & Trim(Mid(strWord, intP + 1))
+            Dim sizeWord As SizeF = myGraphics.MeasureString(strWord, myFont)
+            bmpFull = New Bitmap(CInt(sizeWord.Width), CInt(sizeWord.Height))
+            Dim g As Graphics = Graphics.FromImage(bmpFull)
+            g.DrawString(strWord, myFont, myBrush, 0, 0)
+            g.Dispose()
+            ' 比屏幕宽的词句按屏宽缩小
+            If bmpFull.Width > recWorkArea.Width Then bmpFull = New Bitmap(bmpFull, _
+                recWorkArea.Width, bmpFull.Height * recWorkArea.Width \ bmpFull.Width)
+            intP = 0
+            Do   '出现过程，intP为完成的百分数
+                Application.DoEvents()
+                If booThreadStop Then Exit Sub
+                intP = Math.Min(intP + intWordSpeed, 100)
+                intW = Math.Max(1, bmpFull.Width * intP \ 100)
+                intH = Math.Max(1, bmpFull.Height * intP \ 100)
+                Select Case intOutWay
+                    Case "左右扩展"   '居中的一段逐步加宽
+                        arrWordPz(0).image = bmpFull.Clone(New Rectangle((bmpFull.Width - intW) \ 2, _
+                            0, intW, bmpFull.Height), bmpFull.PixelFormat)
+                        arrWordPz(0).location = New Point((recWorkArea.Width - intW) \ 2, _
+                            (recWorkArea.Height - bmpFull.Height) \ 2)
+                    Case "自右向左"   '从右边缘移到居中
+                        arrWordPz(0).image = bmpFull
+                        arrWordPz(0).location = New Point(recWorkArea.Width - (recWorkArea.Width _
+                            + bmpFull.Width) * intP \ 200, (recWorkArea.Height - bmpFull.Height) \ 2)
+                    Case Else   '由小到大
+                        arrWordPz(0).image = New Bitmap(bmpFull, intW, intH)
+                        arrWordPz(0).location = New Point((recWorkArea.Width - intW) \ 2, _
+                            (recWorkArea.Height - intH) \ 2)
+                End Select
+                Threading.Thread.Sleep(50)
+            Loop While intP < 100
+            For intH = 1 To 4000 \ intCmSpeed   '停留，切换越快停得越短
+                Application.DoEvents()
+                If booThreadStop Then Exit Sub
+                Threading.Thread.Sleep(50)
+            Next
+            intI = (intI + 1) Mod (UBound(arrListSave) + 1)
+        Loop
+    End Sub
     Private Sub 成语接龙开始MenuItem_Click(ByVal sender As Object, _
              ByVal e As System.EventArgs) _
              Handles 成语接龙开始MenuItem.Click
@@ -341,7 +399,7 @@ Partial Public Class ForBc
         arrSnake(0).word = "snak.gif"
         arrSnake(0).arrow = strKey
         arrSnake(0).image = Image.FromFile _
-            (strDicAppl & "\image\Icon\" & arrSnake(0).word)
+            (strDicAppl & "/image/Icon/" & arrSnake(0).word)
         If Not bolShowPic Then
             bolShowPic = True
             Dim thrShow As New Threading.Thread _
@@ -1212,7 +1270,7 @@ Partial Public Class ForBc
         Randomize()
         For intI = 0 To intTrapNumber - 1
             arrTrap(intI).word = "WZ一堆柴火.gif"
-            imgSltNew = New Bitmap(strDicAppl & "\image\Icon\常用图片\" & arrTrap(intI).word)
+            imgSltNew = New Bitmap(strDicAppl & "/image/Icon/常用图片/" & arrTrap(intI).word)
             arrTrap(intI).image = imgSltNew
             ' x lies in 5..Width-RECT-11 and y in 25..Height-126, so a fire never starts at the
             ' very edge.
@@ -1294,7 +1352,7 @@ Partial Public Class ForBc
             End If
 
             If strFileName = "CJ黄土高坡.jpg" Then
-                img = New Bitmap(strDicAppl & "\image\TH地面图案.gif")
+                img = New Bitmap(strDicAppl & "/image/TH地面图案.gif")
                 Dim intAx_2, intAy_2 As Integer
                 intAx_2 = Int(recWorkArea.Width / img.Width) + 1
                 intAy_2 = Int(recWorkArea.Height / img.Height) + 1
@@ -1335,7 +1393,7 @@ Partial Public Class ForBc
                 For intI = 1 To intNumber
                     intXP = Int(Rnd() * (recWorkArea.Width() - intW) + 1)
                     intYP = Int(Rnd() * (recWorkArea.Height() - intH) + 1)
-                    img = Image.FromFile(strDicAppl & "\image\" & funGetString(strFile, ",", _
+                    img = Image.FromFile(strDicAppl & "/image/" & funGetString(strFile, ",", _
                                          Int(1 + Rnd() * intUB)))
                     rec = New Rectangle(0, 0, img.Width, img.Height)
                     rec1 = New Rectangle(intXP, intYP, intW, intH)
@@ -1344,7 +1402,7 @@ Partial Public Class ForBc
                 img = ModSm.drawBack.myBitmap.Clone()
                 ModSm.drawBack.bitmapGraphics.Clear(Color.FromArgb(0, 0, 0, 0))
             Else
-                Dim strFile As String = strDicTemp & "\image\" & strFileName
+                Dim strFile As String = strDicTemp & "/image/" & strFileName
                 img = Image.FromFile(strFile)
                 drawBack.bitmapGraphics.DrawImage(img, 0, 0, recWorkArea.Width, recWorkArea.Height)
                 arrBackPz(0).image = drawBack.myBitmap.Clone()
@@ -1665,7 +1723,7 @@ Partial Public Class ForBc
              Graphics.FromImage(drawBack.myBitmap)
         Dim myImage As Image = _
             Image.FromFile(strDicAppl & _
-         "\image\Icon\常用图片\TF蓝圆背景.gif")
+         "/image/Icon/常用图片/TF蓝圆背景.gif")
         Dim stringSize As SizeF
         Dim fltAy As Single = -3
         Dim fltAxc As Short = 1
@@ -1742,6 +1800,71 @@ Partial Public Class ForBc
                 End If
 
             End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The left click of the matching game, added in New. A click on a live word tile selects the
+    ''' word and a click on a free cell of the picture grid selects the picture, in either order.
+    ''' Once both are chosen they are compared by picture name, since a picture can be picked
+    ''' twice. As in the chain game, a match plays the hit sound and scores 1, and the tile moves
+    ''' onto the cell; a wrong pair plays the failure sound and costs 2. After the last match
+    ''' subSldk reveals the grid over the whole window, and a new round is offered.
+    ''' </summary>
+    Private Sub ForBc_MouseUp(ByVal sender As Object, _
+                ByVal e As System.Windows.Forms.MouseEventArgs)
+        If strDoType <> "学习-单词配对" Or e.Button <> System.Windows.Forms.MouseButtons.Left _
+            Or arrBackPz(0).name <> "GameStart" Then Exit Sub
+        Dim intI As Short
+        ' 与thrShowPicture相同的图片区原点
+        Dim intSX As Short = (Me.Width - SLTDX * 6) / 2 - 3
+        Dim intSY As Short = (Me.Height - SLTDX * 4) / 2
+        For intI = 0 To UBound(arrWord)
+            If arrWord(intI).life And New Rectangle(arrWord(intI).x, arrWord(intI).y, _
+                intWordW, intWordH).Contains(e.Location) Then
+                bolWordSelect = True
+                intWordIndex = intI
+            End If
+        Next
+        If e.X >= intSX And e.X < intSX + SLTDX * 6 And e.Y >= intSY And e.Y < intSY + SLTDX * 4 Then
+            ' 格子按行排列，每行6格
+            intI = Int((e.Y - intSY) / SLTDX) * 6 + Int((e.X - intSX) / SLTDX)
+            If arrFronPz(intI).image Is Nothing Then   '已配对的格子不能再选
+                bolImageSelect = True
+                intImageIndex = intI
+            End If
+        End If
+        If Not (bolWordSelect And bolImageSelect) Then Exit Sub
+        If arrWord(intWordIndex).arrow = arrSLT(intImageIndex, 2) Then
+            If 声音打开MenuItem.Checked Then subSoundPlay("SZ咚的一声.wav")
+            intBcjf += 1
+            arrWord(intWordIndex).life = False
+            ' 词块移到格子上，竖直居中
+            arrFronPz(intImageIndex).location = New Point(intSX + CInt(arrSLT(intImageIndex, 0)), _
+                intSY + CInt(arrSLT(intImageIndex, 1)) + (SLTDX - intWordH) \ 2)
+            arrFronPz(intImageIndex).image = arrWord(intWordIndex).image
+            arrWord(intWordIndex).image = Nothing
+        Else
+            If 声音打开MenuItem.Checked Then subSoundPlay("SZ扑的一声.wav")
+            intBcjf -= 2
+        End If
+        bolWordSelect = False
+        bolImageSelect = False
+        For intI = 0 To UBound(arrWord)
+            If arrWord(intI).life Then Exit Sub
+        Next
+        ' 全部配对完成：全图铺满窗口（不再按格子偏移），词块撤下，再揭示
+        arrBackPz(0).name = "GameOver"
+        ReDim arrFronPz(23)
+        bolBjthreCancel = False
+        subSldk()
+        单词配对开始Menu.Enabled = True
+        If MessageBox.Show("恭喜！本轮配对全部完成，积分 = " & intBcjf & vbCrLf & _
+            "是否开始新一轮？", "友情提示", MessageBoxButtons.YesNo, _
+            MessageBoxIcon.Exclamation) = DialogResult.Yes Then
+            单词配对开始Menu.PerformClick()
+        Else
+            退出本窗口MenuItem.PerformClick()
         End If
     End Sub
 

@@ -24,7 +24,48 @@ Public Class ForPic
     End Sub
     '功能：单击窗体
     Private Sub ForPic_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
-
+        ' 单击的缩略图成为表格当前行的背景或前景图片
+        Dim k, intRow As Integer
+        Dim strPic As String = Nothing
+        Dim imgPic As Bitmap
+        If arrSLT Is Nothing Or Mid(strDoType, 1, 2) <> "编辑" Then Exit Sub
+        For k = 0 To UBound(arrSLT, 1)
+            If arrSLT(k, 2) <> Nothing Then
+                If e.X >= Val(arrSLT(k, 0)) And e.X < Val(arrSLT(k, 0)) + SLTDX And e.Y >= Val(arrSLT(k, 1)) And e.Y < Val(arrSLT(k, 1)) + SLTDX Then strPic = arrSLT(k, 2)
+            End If
+        Next
+        If strPic = Nothing Then Exit Sub
+        Try
+            intRow = myQcmd.DataGridView1.CurrentCell.RowIndex
+        Catch ex As Exception
+            MsgBox("必须先在表格中选定图片所在的行！", vbOKOnly + vbInformation, "友情提示")
+            Exit Sub
+        End Try
+        imgPic = New Bitmap(strPic)
+        Select Case strDoType
+            Case "编辑-背景", "编辑-歌词-音乐背景"
+                arrBackPz(intRow).name = strPic
+                arrBackPz(intRow).image = imgPic
+                intBjLayer = intRow
+                myQcmd.DataGridView1.Rows(intRow).Cells("image").Value = imgPic
+                ' 与"背景颜色"相反：开放图片的各列，锁定颜色列
+                subGridColumnEditOk(intRow, ",inWay,speedIn,effect,speedEff,wlfs,")
+                subGridColumnEditCancel(intRow, ",colorBack,colorFron,jbfs,")
+            Case "编辑-前景", "编辑-歌词-音乐前景"
+                arrFronPz(intRow).name = strPic
+                arrFronPz(intRow).gifShow = ImageAnimator.CanAnimate(imgPic)
+                arrFronPz(intRow).souRect = New RectangleF(0, 0, imgPic.Width, imgPic.Height)
+                ' 新图层没有大小时取图片大小，不超出画面
+                If arrFronPz(intRow).size.IsEmpty Then arrFronPz(intRow).size = New Size(Math.Min(imgPic.Width, WIDTH0), Math.Min(imgPic.Height, HEIGHT0))
+                intQjLayer = intRow
+                subDrawFronImage()
+                arrFronPz(intRow).show = True
+                myQcmd.DataGridView1.Rows(intRow).Cells("image").Value = arrFronPz(intRow).image
+                myQcmd.DataGridView1.Rows(intRow).Cells("location").Value = arrFronPz(intRow).location.X & "," & arrFronPz(intRow).location.Y
+                myQcmd.DataGridView1.Rows(intRow).Cells("size").Value = arrFronPz(intRow).size.Width & "," & arrFronPz(intRow).size.Height
+                myQcmd.DataGridView1.Rows(intRow).Cells("souArea").Value = "0,0," & imgPic.Width & "," & imgPic.Height
+        End Select
+        myQcmd.PictureBoxBj1.Refresh()
     End Sub
     Private Sub ForPic_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         eX = e.X    '计算鼠标的位置（边框缩放）

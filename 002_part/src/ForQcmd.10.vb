@@ -49,7 +49,7 @@ subZxplayStop:   '结束在播放的音乐，比如中文歌词播放和英文�
             Catch ex As Exception
             End Try
             Dim Buyao1 As Image 'Buyao1是不要的1
-            Buyao1 = New Bitmap(strDicAppl & "\image\CJ红幕舞台.jpg") 'strDicAppl是程序安装路径
+            Buyao1 = New Bitmap(strDicAppl & "/image/CJ红幕舞台.jpg") 'strDicAppl是程序安装路径
             ' The picture is scaled to WIDTH0 by HEIGHT0.
             drawBack.bitmapGraphics.DrawImage(Buyao1, 0, 0, WIDTH0, HEIGHT0)
         Else
@@ -329,5 +329,218 @@ subHlZt: '回落状态停止
             Case "编辑-专题"
         End Select
         DataGridView1.CurrentCell = Nothing
+    End Sub
+
+    '单击追加图层标签
+    Private Sub labelAddLayer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelAddLayer.Click
+        If labelAddLayer.Cursor = Cursors.No Then Exit Sub
+        Dim i%, IntRow%, L%
+        Dim objButIg As Object
+        objButIg = myQcmd.labelAddLayer
+        Call subAnDtxg(objButIg)
+        If myQcmd.labelOk.Cursor = Cursors.Arrow Then MsgBox("必须先确认此前的操作才能做下一步！", 64, "友情提示") : Exit Sub
+        Try
+            IntRow = DataGridView1.CurrentCell.RowIndex
+        Catch ex As Exception
+            MsgBox("必须选定一行或任一单元格！", vbOKOnly + vbInformation, "友情提示")
+            Exit Sub
+        End Try
+        Select Case strDoType
+            Case "编辑-文字"
+                ' 新的辅助层以选定行的字体、颜色和位置为底
+                L% = UBound(arrWordPz) + 1
+                ReDim Preserve arrWordPz(L%)
+                arrWordPz(L%) = arrWordPz(IntRow%)
+                arrWordPz(L%).word = ""
+                arrWordPz(L%).image = Nothing
+                arrWordPz(L%).inway = "瞬间进出-中速"
+                arrWordPz(L%).style = "普通"
+                arrWordPz(L%).wzfx = "横向"
+                arrWordPz(L%).move = False
+                arrWordPz(L%).show = True
+                DataGridView1.Rows.Add()
+                DataGridView1.Rows(L%).Height = 18
+                DataGridView1.Rows(L%).HeaderCell.Value = "辅助"
+                DataGridView1.Rows(L%).Cells("text").ReadOnly = False
+                For i = 0 To 9
+                    DataGridView1.Rows(L%).Cells(i).Style.BackColor = colorReadCan
+                Next
+                DataGridView1.Rows(L%).Cells("font").Value = arrWordPz(L%).font.Name + "," + arrWordPz(L%).font.Size.ToString
+                DataGridView1.Rows(L%).Cells("colorBack").Style.BackColor = arrWordPz(L%).backColor
+                DataGridView1.Rows(L%).Cells("colorFron").Style.BackColor = arrWordPz(L%).fronColor
+                DataGridView1.Rows(L%).Cells("location").Value = arrWordPz(L%).location.X & "," & arrWordPz(L%).location.Y
+                DataGridView1.Rows(L%).Cells("inWay").Value = "瞬间进出"
+                DataGridView1.Rows(L%).Cells("speedIn").Value = "中速"
+                DataGridView1.Rows(L%).Cells("wordEffect").Value = "普通"
+                DataGridView1.Rows(L%).Cells("wzfx").Value = "横向"
+                DataGridView1.Rows(L%).Cells("size").Value = arrWordPz(L%).size.Width & "," & arrWordPz(L%).size.Height
+                subShowButton(",删除,")
+            Case "编辑-前景"
+                ' 新的前景层在图片浏览框中选图后才显示
+                L% = UBound(arrFronPz) + 1
+                ReDim Preserve arrFronPz(L%)
+                arrFronPz(L%).inTime = 0
+                arrFronPz(L%).inWay = "瞬间进出-中速"
+                DataGridView1.Rows.Add()
+                DataGridView1.Rows(L%).HeaderCell.Value = "前景 " & L%.ToString
+                DataGridView1.Rows(L%).Cells("inTime").Value = "0 秒后"
+                DataGridView1.Rows(L%).Cells("inWay").Value = "瞬间进出"
+                DataGridView1.Rows(L%).Cells("speedIn").Value = "中速"
+                For i = 0 To 8
+                    DataGridView1.Rows(L%).Cells(i).Style.BackColor = colorReadCan
+                Next
+                subShowButton(",删除,")
+            Case Else
+                ' 歌词各行的图层与歌词行一一对应，不能追加
+                Exit Sub
+        End Select
+        DataGridView1.CurrentCell = Nothing
+        提示Status.Text = "提示：已追加一个图层，请编辑新行。"
+        intCdlTime = 0
+    End Sub
+
+    '单击确认标签
+    Private Sub labelOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelOk.Click
+        If labelOk.Cursor = Cursors.No Then Exit Sub
+        Dim intRow As Integer = -1
+        Dim strColName As String = Nothing
+        Dim strValue As String = Nothing
+        Dim objButIg As Object
+        objButIg = myQcmd.labelOk
+        Call subAnDtxg(objButIg)
+        ' 结束单元格编辑，使下拉列表中选定或输入的内容写入单元格
+        DataGridView1.EndEdit()
+        Try
+            intRow = DataGridView1.CurrentCell.RowIndex
+            strColName = DataGridView1.Columns(DataGridView1.CurrentCell.ColumnIndex).Name
+            strValue = CStr(DataGridView1.CurrentCell.Value)
+        Catch ex As Exception
+        End Try
+        Select Case strDoType
+            Case "编辑-文字"
+                Select Case strColName
+                    Case "inWay", "speedIn"
+                        arrWordPz(intRow).inway = DataGridView1.Rows(intRow).Cells("inWay").Value & "-" & DataGridView1.Rows(intRow).Cells("speedIn").Value
+                    Case "wordEffect"
+                        arrWordPz(intRow).style = strValue
+                    Case "wzfx"
+                        arrWordPz(intRow).wzfx = strValue
+                    Case "text"
+                        arrWordPz(intRow).word = strValue
+                        If Len(strValue) > 0 Then
+                            Dim arrWordSize(3) As Single
+                            subGetWordSize(arrWordPz(intRow).font, strValue, arrWordSize)
+                            arrWordPz(intRow).size = New SizeF(arrWordSize(1), arrWordSize(2))
+                        End If
+                    Case "location", "size"
+                        arrWordPz(intRow).location = picCtrl.Location
+                        arrWordPz(intRow).size = New SizeF(picCtrl.Width, picCtrl.Height)
+                End Select
+                If intRow >= 0 Then
+                    DataGridView1.Rows(intRow).Cells("location").Value = arrWordPz(intRow).location.X & "," & arrWordPz(intRow).location.Y
+                    DataGridView1.Rows(intRow).Cells("size").Value = arrWordPz(intRow).size.Width & "," & arrWordPz(intRow).size.Height
+                    subDrawWord(intRow)
+                    arrWordPz(intRow).show = True
+                End If
+            Case "编辑-声音"
+                ' "3 秒后"取3，"100 次"取100
+                Select Case strColName
+                    Case "timeStart"
+                        arrSoundPz(intRow).startTime = Val(strValue)
+                    Case "playNum"
+                        arrSoundPz(intRow).number = Val(strValue)
+                End Select
+            Case "编辑-背景", "编辑-歌词-音乐背景"
+                Select Case strColName
+                    Case "inWay", "speedIn"
+                        arrBackPz(intRow).inWay = DataGridView1.Rows(intRow).Cells("inWay").Value & "-" & DataGridView1.Rows(intRow).Cells("speedIn").Value
+                    Case "effect", "speedEff"
+                        arrBackPz(intRow).Effect = DataGridView1.Rows(intRow).Cells("effect").Value & "-" & DataGridView1.Rows(intRow).Cells("speedEff").Value
+                    Case "jbfs"
+                        arrBackPz(intRow).jbWay = strValue
+                        If arrBackPz(intRow).name = "color" Then
+                            arrBackPz(intRow).image = funDrawJbImage(arrBackPz(intRow).color1, arrBackPz(intRow).color2, strValue, New Size(WIDTH0, HEIGHT0))
+                            DataGridView1.Rows(intRow).Cells("image").Value = arrBackPz(intRow).image
+                        End If
+                    Case "wlfs"
+                        arrBackPz(intRow).tcWay = strValue
+                        subBackShow(intRow)
+                        DataGridView1.Rows(intRow).Cells("image").Value = arrBackPz(intRow).image
+                End Select
+            Case "编辑-前景", "编辑-歌词-音乐前景"
+                Select Case strColName
+                    Case "inTime"
+                        arrFronPz(intRow).inTime = Val(strValue)
+                    Case "inWay", "speedIn"
+                        arrFronPz(intRow).inWay = DataGridView1.Rows(intRow).Cells("inWay").Value & "-" & DataGridView1.Rows(intRow).Cells("speedIn").Value
+                    Case "location", "size"
+                        arrFronPz(intRow).location = picCtrl.Location
+                        arrFronPz(intRow).size = picCtrl.Size
+                    Case "souArea"
+                        ' 裁切框在图层显示大小的坐标中，按比例换算到原图的源矩形；裁下部分留在原处
+                        If Not recDrawRect.IsEmpty Then
+                            Dim rectSou As RectangleF = arrFronPz(intRow).souRect
+                            Dim sngX As Single = rectSou.Width / arrFronPz(intRow).size.Width
+                            Dim sngY As Single = rectSou.Height / arrFronPz(intRow).size.Height
+                            arrFronPz(intRow).souRect = New RectangleF(rectSou.X + recDrawRect.X * sngX, rectSou.Y + recDrawRect.Y * sngY, recDrawRect.Width * sngX, recDrawRect.Height * sngY)
+                            arrFronPz(intRow).location = New Point(arrFronPz(intRow).location.X + recDrawRect.X, arrFronPz(intRow).location.Y + recDrawRect.Y)
+                            arrFronPz(intRow).size = recDrawRect.Size
+                        End If
+                        drawCtrl.myBitmap = Nothing
+                        recDrawRect = Rectangle.Empty
+                    Case "angle"
+                        arrFronPz(intRow).rotAngle = strValue
+                    Case "transparency"
+                        arrFronPz(intRow).transparency = strValue
+                End Select
+                If intRow >= 0 Then
+                    intQjLayer = intRow
+                    subDrawFronImage()
+                    arrFronPz(intRow).show = True
+                    DataGridView1.Rows(intRow).Cells("image").Value = arrFronPz(intRow).image
+                    DataGridView1.Rows(intRow).Cells("location").Value = arrFronPz(intRow).location.X & "," & arrFronPz(intRow).location.Y
+                    DataGridView1.Rows(intRow).Cells("size").Value = arrFronPz(intRow).size.Width & "," & arrFronPz(intRow).size.Height
+                    DataGridView1.Rows(intRow).Cells("souArea").Value = arrFronPz(intRow).souRect.Left & "," & arrFronPz(intRow).souRect.Top & "," & arrFronPz(intRow).souRect.Width & "," & arrFronPz(intRow).souRect.Height
+                End If
+        End Select
+        picCtrl.Visible = False
+        subCancelButton(",确认,取消,搜索,停止,")
+        TextBox1.Text = ""
+        DataGridView1.CurrentCell = Nothing
+        PictureBoxBj1.Refresh()
+        提示Status.Text = "提示：修改已确认！"
+        intCdlTime = 0
+    End Sub
+
+    '单击取消标签
+    Private Sub labelCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelCancel.Click
+        If labelCancel.Cursor = Cursors.No Then Exit Sub
+        Dim objButIg As Object
+        objButIg = myQcmd.labelCancel
+        Call subAnDtxg(objButIg)
+        Select Case strDoType
+            Case "工具-课程表"
+                ' 放弃未保存的修改，按课程表文件重建表格
+                DataGridView1.CancelEdit()
+                课程表ToolStripMenuItem_Click(sender, e)
+            Case "工具-日程表"
+                DataGridView1.CancelEdit()
+                日程表ToolStripMenuItem_Click(sender, e)
+            Case Else
+                ' 放弃裁切
+                Try
+                    arrFronPz(DataGridView1.CurrentCell.RowIndex).show = True
+                Catch ex As Exception
+                End Try
+                drawCtrl.myBitmap = Nothing
+                recDrawRect = Rectangle.Empty
+                picCtrl.Visible = False
+                subCancelButton(",确认,取消,")
+                TextBox1.Text = ""
+                DataGridView1.CurrentCell = Nothing
+                PictureBoxBj1.Refresh()
+        End Select
+        提示Status.Text = "提示：已撤消此前的操作！"
+        intCdlTime = 0
     End Sub
 End Class

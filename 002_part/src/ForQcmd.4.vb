@@ -224,14 +224,14 @@ Partial Public Class ForQcmd
                 If bolNet = True Then
                     myQcmd.提示Status.Text = "正在下载数据，请稍侯!" : intCdlTime = 0 : subDownFile(filename2, Strql)
                 Else
-                    LabTpts.Image = System.Drawing.Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                    LabTpts.Image = System.Drawing.Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                     subSoundPlay("SZ咚的一声.wav") : myQcmd.提示Status.Text = "错误018，网络故障!" : intCdlTime = 0 : Return
                 End If
             End If
             ' subDownFile may leave no file behind, so existence is checked again after the
             ' download attempt and before reading.
             If System.IO.File.Exists(Strql) = False Then
-                LabTpts.Image = System.Drawing.Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                LabTpts.Image = System.Drawing.Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                 subSoundPlay("SZ咚的一声.wav") : myQcmd.提示Status.Text = "错误019，文件不存在!" : intCdlTime = 0 : Return
             End If
             Dim TheArr() As String : TheArr = Nothing

@@ -189,7 +189,7 @@ DownFile:
                     intCdlTime = 0
                     subDownFile(strUrl, strFileName)
                 Else
-                    LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+                    LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
                     subSoundPlay("SZ咚的一声.wav")
                     myQcmd.提示Status.Text = "错误020，因网络不能不能下载数据，请检查！"
                     intCdlTime = 0
@@ -220,7 +220,7 @@ DownFile:
             .TextAlign = ContentAlignment.MiddleCenter
             .Font = New Font("宋体", 25, FontStyle.Bold)
             .ForeColor = Color.Blue
-            .BackgroundImage = Image.FromFile(strDicAppl + "\image\Icon\常用图片\CW黄底花纹.jpg")
+            .BackgroundImage = Image.FromFile(strDicAppl + "/image/Icon/常用图片/CW黄底花纹.jpg")
             .Visible = True
         End With
         '开始显示
@@ -245,15 +245,15 @@ DownFile:
         ReDim arrFronPz(2)
         bitmapCg = PictureBoxBj1.CreateGraphics
         bitmapCg.DrawImage(drawBack.myBitmap, 0, 0)
-        PictureBoxBj1.BackgroundImage = New Bitmap(strDicAppl & "\image\Icon\常用图片\CD蓝色云团.jpg")
-        arrBackPz(0).image = New Bitmap(strDicAppl & "\image\Icon\常用图片\CD蓝色云团.jpg")
+        PictureBoxBj1.BackgroundImage = New Bitmap(strDicAppl & "/image/Icon/常用图片/CD蓝色云团.jpg")
+        arrBackPz(0).image = New Bitmap(strDicAppl & "/image/Icon/常用图片/CD蓝色云团.jpg")
         Dim FronPic As PictureBox
-        pictureBm = New Bitmap(strDicAppl & "\image\Icon\常用图片\XD游戏高手.gif")
+        pictureBm = New Bitmap(strDicAppl & "/image/Icon/常用图片/XD游戏高手.gif")
         FronPic = picCtrl
         With FronPic
             .Location = New Point(200, 250)
             .Size = New Size(pictureBm.Width, pictureBm.Height)
-            .Image = New Bitmap(strDicAppl & "\image\Icon\常用图片\XD游戏高手.gif")
+            .Image = New Bitmap(strDicAppl & "/image/Icon/常用图片/XD游戏高手.gif")
             .BorderStyle = BorderStyle.None
             .Visible = True
         End With
@@ -426,7 +426,7 @@ DownFile:
         End If
         PictureBoxBj1.Refresh()
         '----调整壁纸布局--- 
-        strPicName = strDicAppl + "\image\Icon\常用图片\ZS简笔小树.gif"
+        strPicName = strDicAppl + "/image/Icon/常用图片/ZS简笔小树.gif"
         '显示植物生长树根
         picZs = New Bitmap(strPicName)
         '----位置----

@@ -208,7 +208,7 @@ Partial Public Class ForQcmd
                 intCdlTime = 0
                 subDownFile(KcwjFlqj, PathFlqj)
             Else
-                LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                 subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误021，网络故障!"
                 intCdlTime = 0
@@ -217,7 +217,7 @@ Partial Public Class ForQcmd
         End If
         ' The file is checked again because the download may not have produced it.
         If Not IO.File.Exists(PathFlqj) Then
-            LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+            LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
             subSoundPlay("SZ咚的一声.wav")
             myQcmd.提示Status.Text = "错误022，文件不存在!"
             intCdlTime = 0

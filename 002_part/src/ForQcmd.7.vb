@@ -384,6 +384,48 @@ Partial Public Class ForQcmd
     End Sub
 #End Region
     ''' <summary>
+    ''' “音乐播放”的事件过程，播放音乐并显示歌词。
+    ''' </summary>
+    Private Sub 音乐播放Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 音乐播放Menu.Click
+        '1.更改状态、禁用有关菜单（歌词菜单在编辑菜单下）
+        Label1.Text = strDoType
+        strDoType = "工具-音乐播放"
+        subThreCancel()
+        Threading.Thread.Sleep(50) '毫秒
+        subSaveData()
+        subSetDoTypeStatus(strDoType)
+        subEnabledMenu(False, strDoType)
+        编辑Menu.Enabled = True
+        '2.停止播放，清除歌词配置，显示舞台。
+        Me.AWMP.Ctlcontrols.stop()
+        ReDim arrSoundPz(0)
+        ReDim arrFronPz(0)
+        bolLrc = False
+        strSql = Nothing
+        arrBackPz(0).image = New Bitmap(strDicAppl & "/image/CJ红幕舞台.jpg")
+        PictureBoxBj1.BackgroundImage = arrBackPz(0).image
+        '3.音乐类型的树视图（编辑歌词返回时再显示）。
+        ReDim arrMusicTree(4)
+        arrMusicTree(0) = "歌曲，颂歌，军旅，情歌，悲伤，励志，生活，"
+        arrMusicTree(1) = "伴奏，颂歌，军旅，情歌，悲伤，励志，生活，"
+        arrMusicTree(2) = "器乐，颂歌，军旅，情歌，励志，悲伤，喜庆，节奏，生活，"
+        arrMusicTree(3) = "声效，人物，动物，自然，"
+        arrMusicTree(4) = "本机歌曲，"
+        subShowTreeview(arrMusicTree)
+        TreeView1.Enabled = True
+        ListBoxLb.Enabled = True
+        TreeView1.SelectedNode = Nothing
+        If bolShowPictureStop = True Then
+            bolShowPictureStop = False
+            myQcmd.BackgroundWorkerShow.RunWorkerAsync()
+        End If
+        '
+        subShowButton(",返回,")
+        subCancelButton(",播放,停止,")
+        提示Status.Text = "提示：请先在树视图中选择音乐类型！"
+        intCdlTime = 0.0#
+    End Sub
+    ''' <summary>
     ''' “家庭影集”的事件过程，作为多媒体播放功能。
     ''' </summary>
     Private Sub 家庭影集Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 家庭影集Menu.Click

@@ -342,7 +342,7 @@ Partial Public Class ForQcmd
                 Call System.Diagnostics.Process.Start("http://www.onlinedown.net/soft/69601.htm")
             End If
         Else
-            Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+            Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
             myQcmd.提示Status.Text = "当前版本已是最新版的！"
             intCdlTime = 0
         End If
@@ -480,6 +480,93 @@ Partial Public Class ForQcmd
     Private Sub picCtrl_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picCtrl.MouseLeave
         m_MousePointPosition = EnumMousePointPosition.MouseSizeNone
         Me.Cursor = Cursors.Arrow
+    End Sub
+
+    Private Sub picCtrl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picCtrl.MouseDown
+        ' 打字识记中picCtrl只作装饰
+        If strDoType = "学习-打字识记" Then Exit Sub
+        mouseLeftKey = (e.Button = MouseButtons.Left)
+        point0 = e.Location
+        point1 = e.Location
+        pointMouseStart = e.Location
+        recDrawRect = Rectangle.Empty
+        m_MousePointPosition = MousePointPosition(picCtrl.Size, e)
+    End Sub
+
+    Private Sub picCtrl_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picCtrl.MouseMove
+        If strDoType = "学习-打字识记" Then Exit Sub
+        Dim bolCrop As Boolean = False
+        If Mid(strDoType, 1, 2) = "编辑" And DataGridView1.CurrentCell IsNot Nothing Then
+            bolCrop = (DataGridView1.Columns(DataGridView1.CurrentCell.ColumnIndex).Name = "souArea")
+        End If
+        ' 没有MouseUp事件复位mouseLeftKey，所以同时检查按键
+        If Not (mouseLeftKey And e.Button = MouseButtons.Left) Then
+            m_MousePointPosition = MousePointPosition(picCtrl.Size, e)
+            Select Case m_MousePointPosition
+                Case EnumMousePointPosition.MouseSizeLeft, EnumMousePointPosition.MouseSizeRight
+                    Me.Cursor = Cursors.SizeWE
+                Case EnumMousePointPosition.MouseSizeTop, EnumMousePointPosition.MouseSizeBottom
+                    Me.Cursor = Cursors.SizeNS
+                Case EnumMousePointPosition.MouseSizeTopLeft, EnumMousePointPosition.MouseSizeBottomRight
+                    Me.Cursor = Cursors.SizeNWSE
+                Case EnumMousePointPosition.MouseSizeTopRight, EnumMousePointPosition.MouseSizeBottomLeft
+                    Me.Cursor = Cursors.SizeNESW
+                Case EnumMousePointPosition.MouseDrag
+                    Me.Cursor = Cursors.SizeAll
+                Case Else
+                    Me.Cursor = Cursors.Arrow
+            End Select
+            If bolCrop Then Me.Cursor = Cursors.Cross
+            Exit Sub
+        End If
+        If bolCrop Then
+            ' 裁切：从按下点到当前点的矩形画在drawCtrl上，由picCtrl_Paint显示
+            recDrawRect = New Rectangle(Math.Min(pointMouseStart.X, e.X), Math.Min(pointMouseStart.Y, e.Y), Math.Abs(e.X - pointMouseStart.X), Math.Abs(e.Y - pointMouseStart.Y))
+            recDrawRect.Intersect(New Rectangle(0, 0, picCtrl.Width, picCtrl.Height))
+            drawCtrl.bitmapGraphics.Clear(Color.FromArgb(0, 0, 0, 0))
+            drawCtrl.bitmapGraphics.DrawRectangle(Pens.Red, recDrawRect)
+            picCtrl.Invalidate()
+            Exit Sub
+        End If
+        ' 左、上边缘移动后鼠标相对位置回到按下点point0；右、下边缘按上一点point1计算
+        With picCtrl
+            Select Case m_MousePointPosition
+                Case EnumMousePointPosition.MouseDrag
+                    .Left = .Left + e.X - point0.X
+                    .Top = .Top + e.Y - point0.Y
+                Case EnumMousePointPosition.MouseSizeRight
+                    .Width = .Width + e.X - point1.X
+                Case EnumMousePointPosition.MouseSizeBottom
+                    .Height = .Height + e.Y - point1.Y
+                Case EnumMousePointPosition.MouseSizeBottomRight
+                    .Width = .Width + e.X - point1.X
+                    .Height = .Height + e.Y - point1.Y
+                Case EnumMousePointPosition.MouseSizeLeft
+                    .Left = .Left + e.X - point0.X
+                    .Width = .Width - (e.X - point0.X)
+                Case EnumMousePointPosition.MouseSizeTop
+                    .Top = .Top + e.Y - point0.Y
+                    .Height = .Height - (e.Y - point0.Y)
+                Case EnumMousePointPosition.MouseSizeTopLeft
+                    .Left = .Left + e.X - point0.X
+                    .Width = .Width - (e.X - point0.X)
+                    .Top = .Top + e.Y - point0.Y
+                    .Height = .Height - (e.Y - point0.Y)
+                Case EnumMousePointPosition.MouseSizeTopRight
+                    .Width = .Width + e.X - point1.X
+                    .Top = .Top + e.Y - point0.Y
+                    .Height = .Height - (e.Y - point0.Y)
+                Case EnumMousePointPosition.MouseSizeBottomLeft
+                    .Left = .Left + e.X - point0.X
+                    .Width = .Width - (e.X - point0.X)
+                    .Height = .Height + e.Y - point1.Y
+            End Select
+            If .Width < 10 Then .Width = 10
+            If .Height < 10 Then .Height = 10
+        End With
+        point1 = e.Location
+        ' 调整壁纸布局：小树位置"x,y"由保存写入config.ini第5行
+        If strDoType = "学习-调整壁纸布局" Then TextBox1.Text = picCtrl.Left & "," & picCtrl.Top
     End Sub
 
     Private Sub DataGridView1_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView1.KeyUp

@@ -257,7 +257,7 @@ Module ModDataCl
                     Try
                         bol = ModHs.funImageReg()
                     Catch ex As Exception
-                        ModSm.myQcmd.LabTpts.Image = Image.FromFile(ModSm.strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                        ModSm.myQcmd.LabTpts.Image = Image.FromFile(ModSm.strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                         subSoundPlay("SZ咚的一声.wav")
                         ModSm.myQcmd.提示Status.Text = "错误053，写文件失败！"
                         ModSm.intCdlTime = 0

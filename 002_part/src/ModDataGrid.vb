@@ -282,7 +282,7 @@ Module ModDataGrid
         '无配置图片时显示默认底图
         If bolPzNo = False Then
             intBjLayer = 0
-            image0 = New Bitmap(strDicAppl & "\image\Icon\常用图片\CJ灯光舞台.jpg")
+            image0 = New Bitmap(strDicAppl & "/image/Icon/常用图片/CJ灯光舞台.jpg")
             arrBackPz(intBjLayer).image = image0
         End If
 
@@ -348,7 +348,7 @@ Module ModDataGrid
                 intCdlTime = 0
                 '动画只读不能剪切
                 If arrFronPz(intLayerNo).gifShow = True Then
-                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                     subSoundPlay("SZ咚的一声.wav")
                     myQcmd.提示Status.Text = "错误055，警告：动画不能进行裁切"
                     intCdlTime = 0
@@ -500,8 +500,116 @@ Module ModDataGrid
         End Select
 
     End Sub
+    '编辑文字图层
+    Friend Sub subEditWord(ByVal strColumnName As String, ByVal intLayerNo As Integer)
+        Select Case strColumnName
+            Case "text"
+                myQcmd.DataGridView1.BeginEdit(True)
+                myQcmd.提示Status.Text = "提示：输入文字后单击确认按钮。"
+                intCdlTime = 0
+                subShowButton(",确认,")
+            Case "font"
+                ' 字体对话框选定后立即生效，不需要确认
+                myQcmd.FontDialog1.Font = arrWordPz(intLayerNo).font
+                If myQcmd.FontDialog1.ShowDialog() = DialogResult.OK Then
+                    arrWordPz(intLayerNo).font = myQcmd.FontDialog1.Font
+                    myQcmd.DataGridView1.Rows(intLayerNo).Cells("font").Value = arrWordPz(intLayerNo).font.Name + "," + arrWordPz(intLayerNo).font.Size.ToString
+                    If Len(arrWordPz(intLayerNo).word) > 0 Then
+                        Dim arrWordSize(3) As Single
+                        subGetWordSize(arrWordPz(intLayerNo).font, arrWordPz(intLayerNo).word, arrWordSize)
+                        arrWordPz(intLayerNo).size = New SizeF(arrWordSize(1), arrWordSize(2))
+                        myQcmd.DataGridView1.Rows(intLayerNo).Cells("size").Value = arrWordPz(intLayerNo).size.Width & "," & arrWordPz(intLayerNo).size.Height
+                    End If
+                    subDrawWord(intLayerNo)
+                    myQcmd.DataGridView1.CurrentCell = Nothing
+                    myQcmd.PictureBoxBj1.Refresh()
+                End If
+            Case "colorBack", "colorFron"
+                Dim result1 As DialogResult
+                result1 = myQcmd.ColorDialog1.ShowDialog()
+                If (result1 = DialogResult.OK) Then
+                    If strColumnName = "colorBack" Then
+                        arrWordPz(intLayerNo).backColor = Color.FromArgb(Byte.MaxValue, myQcmd.ColorDialog1.Color)
+                    Else
+                        arrWordPz(intLayerNo).fronColor = Color.FromArgb(Byte.MaxValue, myQcmd.ColorDialog1.Color)
+                    End If
+                    myQcmd.DataGridView1.Rows(intLayerNo).Cells(strColumnName).Style.BackColor = myQcmd.ColorDialog1.Color
+                    subDrawWord(intLayerNo)
+                    myQcmd.DataGridView1.CurrentCell = Nothing
+                    myQcmd.PictureBoxBj1.Refresh()
+                End If
+            Case "location", "size"
+                ' 文字图层由拖动框代替显示，确认后写回
+                myQcmd.picCtrl.Visible = True
+                myQcmd.picCtrl.Location = arrWordPz(intLayerNo).location
+                myQcmd.picCtrl.Size = New Size(CInt(arrWordPz(intLayerNo).size.Width), CInt(arrWordPz(intLayerNo).size.Height))
+                myQcmd.picCtrl.Image = arrWordPz(intLayerNo).image
+                arrWordPz(intLayerNo).show = False
+                myQcmd.提示Status.Text = "提示：拖动文字边框后通过""确认""按钮确定其位置和大小！"
+                intCdlTime = 0
+                subShowButton(",确认,")
+            Case "inWay", "speedIn"
+                myQcmd.提示Status.Text = "提示：单击单元格右侧按钮后从列表中选择，确认请单击确认按钮。"
+                intCdlTime = 0
+                subShowButton(",确认,搜索,停止,")
+            Case "wordEffect", "wzfx"
+                myQcmd.提示Status.Text = "提示：单击单元格右侧的下拉按钮，从列表中选择，再单击确认按钮。"
+                intCdlTime = 0
+                subShowButton(",确认,")
+            Case Else
+        End Select
+    End Sub
 
 #End Region
 
+    '编辑声音：列表中选定的声音文件写入当前行
+    Friend Sub subShowSoundData(ByVal intIndex As Integer)
+        Dim strItem, strName As String
+        Dim intRow, intPos As Integer
+        If myQcmd.DataGridView1.CurrentCell Is Nothing Then Exit Sub
+        intRow = myQcmd.DataGridView1.CurrentCell.RowIndex
+        strItem = myQcmd.ListBoxLb.Items(intIndex).ToString
+        ' 本机文件的列表项为"文件名+20个空格+-+文件夹"，声音文件列表中的为文件名
+        intPos = InStr(strItem, Space(20) & "-")
+        If intPos > 0 Then
+            strName = Mid(strItem, intPos + 21) & Trim(Mid(strItem, 1, intPos - 1))
+        Else
+            strName = Trim(strItem)
+        End If
+        myQcmd.DataGridView1.EndEdit()
+        myQcmd.DataGridView1.Rows(intRow).Cells("soundName").Value = strName
+        arrSoundPz(intRow).name = strName
+        myQcmd.提示Status.Text = "提示：已选择声音" & strName
+        intCdlTime = 0
+    End Sub
+
+    '调整壁纸布局：显示列表中选定的墙纸，其路径存入config.ini第6行
+    Friend Sub subShowWallData(ByVal intIndex As Integer)
+        Dim strItem, strPath As String
+        Dim intPos As Integer
+        strItem = myQcmd.ListBoxLb.Items(intIndex).ToString
+        intPos = InStr(strItem, Space(20) & "-")
+        If intPos > 0 Then
+            strPath = Mid(strItem, intPos + 21) & Trim(Mid(strItem, 1, intPos - 1))
+        Else
+            ' 远程墙纸只有文件名，按首字母存放在缓存image目录中，没有时下载
+            strItem = Trim(strItem)
+            strPath = strDicTemp & "/image/" & Mid(strItem, 1, 1) & "_image/" & strItem
+            If Not IO.File.Exists(strPath) And bolNet Then
+                myQcmd.提示Status.Text = "正在下载数据，请稍侯!"
+                intCdlTime = 0
+                subDownFile(strDicWeb & "/image/" & Mid(strItem, 1, 1) & "_image/" & strItem, strPath)
+            End If
+        End If
+        If Not IO.File.Exists(strPath) Then
+            MsgBox("找不到墙纸!", MsgBoxStyle.Exclamation, "友情提示")
+            Exit Sub
+        End If
+        arrBackPz(0).image = Image.FromFile(strPath)
+        myQcmd.PictureBoxBj1.Refresh()
+        subModifConfig(strPath, 6)
+        myQcmd.提示Status.Text = "提示：墙纸已选定，可以移动小树调整接龙树根生长位置"
+        intCdlTime = 0
+    End Sub
 
 End Module

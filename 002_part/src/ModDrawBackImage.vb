@@ -53,7 +53,7 @@ Module ModDrawBackImage
                             Dim nextBmp As Bitmap
                             ' A picture saved earlier for this intCmId takes precedence over
                             ' rebuilding from the source file.
-                            imagePathFileName = strDicAppl & "\image\" & intCmId & ".jpg"
+                            imagePathFileName = strDicAppl & "/image/" & intCmId & ".jpg"
                             ckw = File.Exists(imagePathFileName)
                             If ckw Then
                                 .bitmapGraphics.DrawImage(New Bitmap(imagePathFileName), 0, 0, WIDTH0, HEIGHT0)
@@ -61,7 +61,7 @@ Module ModDrawBackImage
                                 Dim conWay As String, tSize As Size
                                 conWay = Mid(arrBackPz(intLayerNo).tcWay, 1, 4)
                                 tSize = New Size(WIDTH0, HEIGHT0)
-                                imagePathFileName = strDicTemp & "\image\" & Mid(arrBackPz(intLayerNo).name, 1, shuZw - 1)
+                                imagePathFileName = strDicTemp & "/image/" & Mid(arrBackPz(intLayerNo).name, 1, shuZw - 1)
                                 ckw = IO.File.Exists(imagePathFileName)
                                 ' A missing file leaves the layer image as it was.
                                 If Not ckw Then Exit Sub
@@ -74,7 +74,7 @@ Module ModDrawBackImage
                         Else
                             ' Bare names sit in a folder named after their first letter, e.g.
                             ' "CW光影之三.jpg" under image\C_image.
-                            imagePathFileName = strDicTemp & "\image\" & Mid(arrBackPz(intLayerNo).name, 1, 1) & "_image\" & arrBackPz(intLayerNo).name
+                            imagePathFileName = strDicTemp & "/image/" & Mid(arrBackPz(intLayerNo).name, 1, 1) & "_image/" & arrBackPz(intLayerNo).name
                             ckw = File.Exists(imagePathFileName)
                             If Not ckw Then Exit Sub
                             .bitmapGraphics.DrawImage(New Bitmap(imagePathFileName), 0, 0, WIDTH0, HEIGHT0)
@@ -94,6 +94,66 @@ Module ModDrawBackImage
             .myBitmap.Dispose()
         End With
     End Sub
+    '----------------------------------------------------------------------------------------------------------------------
+    '函数名称：funDrawTcImage
+    '函数目的：在本层两种颜色的渐变底上，按平铺方式铺满图案图片（均匀、斜角、棱形、随机平铺，规则、随机粒子）
+    Friend Function funDrawTcImage(ByVal nextBmp As Bitmap, ByVal conWay As String, ByVal tSize As Size, ByVal intLayerNo As Integer) As Bitmap
+        Dim bmpWork As bitmapWork
+        Dim tw, th, x, y, k As Integer
+        Dim sngScale As Single
+        tw = nextBmp.Width
+        th = nextBmp.Height
+        With bmpWork
+            .myBitmap = New Bitmap(funDrawJbImage(arrBackPz(intLayerNo).color1, arrBackPz(intLayerNo).color2, arrBackPz(intLayerNo).jbWay, tSize))
+            .bitmapGraphics = Graphics.FromImage(.myBitmap)
+            Randomize()
+            Select Case conWay
+                Case "均匀平铺"
+                    For y = 0 To tSize.Height Step th
+                        For x = 0 To tSize.Width Step tw
+                            .bitmapGraphics.DrawImage(nextBmp, x, y, tw, th)
+                        Next
+                    Next
+                Case "斜角平铺"
+                    ' 每行比上一行右移三分之一个图案，连成斜线
+                    For y = 0 To tSize.Height Step th
+                        For x = -tw + (k * tw \ 3) Mod tw To tSize.Width Step tw
+                            .bitmapGraphics.DrawImage(nextBmp, x, y, tw, th)
+                        Next
+                        k = k + 1
+                    Next
+                Case "棱形平铺"
+                    ' 行内间隔一个图案，隔行错开一个图案，各图案中心排成菱形格
+                    For y = 0 To tSize.Height Step th
+                        For x = (k Mod 2) * tw To tSize.Width Step 2 * tw
+                            .bitmapGraphics.DrawImage(nextBmp, x, y, tw, th)
+                        Next
+                        k = k + 1
+                    Next
+                Case "随机平铺"
+                    ' 图案数约等于铺满画布所需的个数
+                    For k = 1 To (tSize.Width \ tw + 1) * (tSize.Height \ th + 1)
+                        .bitmapGraphics.DrawImage(nextBmp, CInt(Rnd() * tSize.Width) - tw \ 2, CInt(Rnd() * tSize.Height) - th \ 2, tw, th)
+                    Next
+                Case "规则粒子"
+                    ' 缩成三分之一的小图案，间隔一个小图案排列
+                    For y = 0 To tSize.Height Step Math.Max(1, 2 * th \ 3)
+                        For x = 0 To tSize.Width Step Math.Max(1, 2 * tw \ 3)
+                            .bitmapGraphics.DrawImage(nextBmp, x, y, Math.Max(1, tw \ 3), Math.Max(1, th \ 3))
+                        Next
+                    Next
+                Case "随机粒子"
+                    ' 大小随机（十分之一到二分之一）的小图案撒在随机位置
+                    For k = 1 To 2 * (tSize.Width \ tw + 1) * (tSize.Height \ th + 1)
+                        sngScale = 0.1 + Rnd() * 0.4
+                        .bitmapGraphics.DrawImage(nextBmp, CInt(Rnd() * tSize.Width), CInt(Rnd() * tSize.Height), Math.Max(1, CInt(tw * sngScale)), Math.Max(1, CInt(th * sngScale)))
+                    Next
+            End Select
+            funDrawTcImage = .myBitmap.Clone
+            .bitmapGraphics.Dispose()
+            .myBitmap.Dispose()
+        End With
+    End Function
     '----------------------------------------------------------------------------------------------------------------------
     '子程序名称：subBackMove
     '子程序目的：设置背景色，纯色，图片
@@ -126,7 +186,7 @@ Module ModDrawBackImage
                 If Not ckw Then
                     Exit Sub
                 End If
-                extBmp = New Bitmap(strDicTemp & "\image\" & Mid(arrBackPz(intBjLayer).name, 1, 1) & "_image\" & arrBackPz(intBjLayer).name)
+                extBmp = New Bitmap(strDicTemp & "/image/" & Mid(arrBackPz(intBjLayer).name, 1, 1) & "_image/" & arrBackPz(intBjLayer).name)
             Else  '图片名称带路径
                 ckw = File.Exists(arrBackPz(intBjLayer).name)
                 If Not ckw Then
@@ -414,7 +474,7 @@ Module ModDrawBackImage
                 If Not ckw Then
                     Exit Sub
                 End If
-                extBmp = New Bitmap(strDicTemp & "\image\" & Mid(arrBackPz(intBjLayer).name, 1, 1) & "_image\" & arrBackPz(intBjLayer).name)
+                extBmp = New Bitmap(strDicTemp & "/image/" & Mid(arrBackPz(intBjLayer).name, 1, 1) & "_image/" & arrBackPz(intBjLayer).name)
             Else  '图片名带路径
                 ckw = File.Exists(arrBackPz(intBjLayer).name)
                 If Not ckw Then
@@ -566,7 +626,7 @@ Module ModDrawBackImage
                     Loop
                 Case Is = "漫天飞雪"
                     Dim quKs As String, snum As Integer, snowFlake() As particle
-                    quKs = strDicAppl & "\image\Icon\常用图片\WZ六角雪花.gif"
+                    quKs = strDicAppl & "/image/Icon/常用图片/WZ六角雪花.gif"
                     '无特效图片继续后继动画
                     ckw = File.Exists(quKs)
                     ' Without the sprite the sub returns before the loop, so the final clearing of
@@ -654,7 +714,7 @@ Module ModDrawBackImage
                         ' One missing sprite ends the whole effect, even when earlier balloons
                         ' were already loaded.
                         If Not ckw Then Exit Sub
-                        airBalloon(cc).image = New Bitmap(strDicAppl & "\image\Icon\常用图片\" & qiqName)
+                        airBalloon(cc).image = New Bitmap(strDicAppl & "/image/Icon/常用图片/" & qiqName)
                         If qiqName = "WT黄热气球.gif" Then
                             airBalloon(cc).scale = Rnd() * 1
                         Else
@@ -728,7 +788,7 @@ Module ModDrawBackImage
                         '无特效图片继续后继动画
                         ckw = File.Exists(strDicAppl & "\image\Icon\常用图片\" & gdLe)
                         If Not ckw Then Exit Sub
-                        huaBa(cc).image = New Bitmap(strDicAppl & "\image\Icon\常用图片\" & gdLe)
+                        huaBa(cc).image = New Bitmap(strDicAppl & "/image/Icon/常用图片/" & gdLe)
                     Next
                     .myBitmap = New Bitmap(WIDTH0, HEIGHT0)
                     .bitmapGraphics = Graphics.FromImage(.myBitmap)
@@ -777,7 +837,7 @@ Module ModDrawBackImage
                     '无特效图片继续后继动画
                     If Not IO.File.Exists(strDicAppl & "\image\Icon\常用图片\TF红色星光.gif") Then Exit Sub
 
-                    extBmp = Image.FromFile(strDicAppl & "\image\Icon\常用图片\TF红色星光.gif")
+                    extBmp = Image.FromFile(strDicAppl & "/image/Icon/常用图片/TF红色星光.gif")
                     sourWidth = extBmp.Width
                     sourHeight = extBmp.Height
                     bmpRect = New Rectangle(0, 0, sourWidth, sourHeight)
@@ -858,10 +918,10 @@ Module ModDrawBackImage
                                 ' spark picks one of the first three sprites and the halo is
                                 ' always red.
                                 If launchX Mod 2 = 0 Then
-                                    yanhua(CK).image = New Bitmap(strDicAppl & "\image\Icon\常用图片\" & hBalls(y))
+                                    yanhua(CK).image = New Bitmap(strDicAppl & "/image/Icon/常用图片/" & hBalls(y))
                                     Clor = Switch(y = 0, "red", y = 1, "green", y = 2, "cyan", y = 3, "red")
                                 Else
-                                    yanhua(CK).image = New Bitmap(strDicAppl & "\image\Icon\常用图片\" & hBalls(Int(Rnd() * 3)))
+                                    yanhua(CK).image = New Bitmap(strDicAppl & "/image/Icon/常用图片/" & hBalls(Int(Rnd() * 3)))
                                     Clor = "red"
                                 End If
                                 yanhua(CK).scale = 0.3
@@ -963,7 +1023,7 @@ Module ModDrawBackImage
                 End Select
                 bolWzthreCancel = False
                 Dim wzThread As New Threading.Thread(AddressOf thrWordMove)
-                wzThread.Start()
+                wzThread.Start(RowNo)
             Case Is = "编辑-背景"
                 ' In "编辑-背景" the background is always layer 0.
                 intBjLayer = 0
@@ -995,7 +1055,7 @@ Module ModDrawBackImage
                         myNext = New Bitmap(arrBackPz(RowNo).name)
                         myNext = drawBack.myBitmap.Clone
                         myQcmd.DataGridView1.Rows(RowNo).Cells("image").Value = myNext
-                        myNext.Save(strDicAppl & "\image\" & intCmId & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                        myNext.Save(strDicAppl & "/image/" & intCmId & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
                 End Select
                 Select Case colName
                     Case Is = "inWay", "speedIn"
@@ -1059,7 +1119,7 @@ Module ModDrawBackImage
         ' Layer 0 always returns to the preset picture; Image.FromFile throws if that file is
         ' absent.
         arrBackPz(0).name = "CW光影之三.jpg"  '预设背景名称
-        Dim mbm As Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\" & arrBackPz(0).name)
+        Dim mbm As Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/" & arrBackPz(0).name)
         arrBackPz(0).image = mbm
         ' ReDim without Preserve drops the old entries, leaving three word layers and two
         ' foreground layers.
@@ -1150,7 +1210,7 @@ Module ModDrawBackImage
         arrBackPz(0).name = "CW光影之三.jpg"  '预设背景名称
         ' When this is called from the handler in subGetBackPz, an exception thrown here is not
         ' caught there.
-        arrBackPz(0).image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\" & arrBackPz(0).name)
+        arrBackPz(0).image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/" & arrBackPz(0).name)
         arrBackPz(0).inWay = "瞬间进出-中速"
         arrBackPz(0).Effect = "正常显示-中速"
         arrBackPz(0).color1 = Color.FromArgb(255, 0, 0, 0)

@@ -36,7 +36,7 @@ Module ModDrawFronImage
             If Not System.IO.File.Exists(strDicTemp & "\image\" & strMyBheadLetter & "_image\" & arrFronPz(ModSm.intQjLayer).name) Then
                 Exit Sub
             End If
-            bmpOriginal = Image.FromFile(strDicTemp & "\image\" & strMyBheadLetter & "_image\" & arrFronPz(ModSm.intQjLayer).name)
+            bmpOriginal = Image.FromFile(strDicTemp & "/image/" & strMyBheadLetter & "_image/" & arrFronPz(ModSm.intQjLayer).name)
         Else
             If Not System.IO.File.Exists(arrFronPz(ModSm.intQjLayer).name) Then
                 Exit Sub
@@ -74,6 +74,107 @@ Module ModDrawFronImage
         ' For animated layers this stores the whole loaded file, not cropped, rotated or made
         ' transparent.
         arrFronPz(intQjLayer).image = bmpOriginal
+    End Sub
+    '----------------------------------------------------------------------------------------------------------------------
+    '子程序名称：subFronMove
+    '子程序目的：前景图层 intQjLayer 按进出方式与速度进出（同 subBackMove：每帧50毫秒，特快…特慢每帧5…1像素），
+    '            结束时恢复图层的位置与大小并置 bolQjthreCancel = True，表示移动完成
+    Friend Sub subFronMove()
+        Dim n As Integer = intQjLayer
+        Dim pntTarget, pntStart As Point
+        Dim sizTarget As Size
+        Dim imgFron As Bitmap = Nothing
+        Dim speedScan, ts, intSteps As Integer
+        Dim sngF As Single
+        Dim conWay As String
+        ' 界面线程随时可能重设 arrFronPz，出错即结束
+        Try
+            pntTarget = arrFronPz(n).location
+            sizTarget = arrFronPz(n).size
+            imgFron = arrFronPz(n).image
+            Select Case Mid(arrFronPz(n).inWay, 6, 2)
+                Case Is = "特快" : speedScan = 5
+                Case Is = "快速" : speedScan = 4
+                Case Is = "慢速" : speedScan = 2
+                Case Is = "特慢" : speedScan = 1
+                Case Else : speedScan = 3
+            End Select
+            conWay = Mid(arrFronPz(n).inWay, 1, 4)
+            pntStart = pntTarget
+            Select Case conWay
+                Case "自左飞入", "向左飞出", "左进循环" : pntStart.X = -sizTarget.Width
+                Case "自右飞入", "向右飞出", "右进循环" : pntStart.X = WIDTH0
+                Case "自顶飞入", "向上飞出", "顶进循环" : pntStart.Y = -sizTarget.Height
+                Case "自底飞入", "向下飞出", "底进循环" : pntStart.Y = HEIGHT0
+                Case "渐大飞入" : pntStart = New Point(0, HEIGHT0)
+            End Select
+            ' 一帧移动 speedScan 像素所需的帧数
+            intSteps = Math.Max(Math.Abs(pntTarget.X - pntStart.X), Math.Abs(pntTarget.Y - pntStart.Y)) \ speedScan
+            arrFronPz(n).show = True
+            Select Case conWay
+                Case "自左飞入", "自右飞入", "自顶飞入", "自底飞入", "渐大飞入"
+                    For ts = 0 To intSteps
+                        If bolQjthreCancel Then Exit For
+                        sngF = ts / Math.Max(intSteps, 1)
+                        arrFronPz(n).location = New Point(pntStart.X + (pntTarget.X - pntStart.X) * sngF, pntStart.Y + (pntTarget.Y - pntStart.Y) * sngF)
+                        If conWay = "渐大飞入" Then arrFronPz(n).size = New Size(Math.Max(1, sizTarget.Width * sngF), Math.Max(1, sizTarget.Height * sngF))
+                        Threading.Thread.Sleep(50)
+                    Next
+                Case "向左飞出", "向右飞出", "向上飞出", "向下飞出"
+                    For ts = 0 To intSteps
+                        If bolQjthreCancel Then Exit For
+                        sngF = ts / Math.Max(intSteps, 1)
+                        arrFronPz(n).location = New Point(pntTarget.X + (pntStart.X - pntTarget.X) * sngF, pntTarget.Y + (pntStart.Y - pntTarget.Y) * sngF)
+                        Threading.Thread.Sleep(50)
+                    Next
+                    arrFronPz(n).show = False
+                Case "由小放大"
+                    ' 以图层中心为准，宽度每帧增加 2*speedScan 像素
+                    intSteps = sizTarget.Width \ (2 * speedScan)
+                    For ts = 1 To intSteps
+                        If bolQjthreCancel Then Exit For
+                        sngF = ts / intSteps
+                        arrFronPz(n).size = New Size(Math.Max(1, sizTarget.Width * sngF), Math.Max(1, sizTarget.Height * sngF))
+                        arrFronPz(n).location = New Point(pntTarget.X + sizTarget.Width * (1 - sngF) / 2, pntTarget.Y + sizTarget.Height * (1 - sngF) / 2)
+                        Threading.Thread.Sleep(50)
+                    Next
+                Case "图片淡入", "图片淡出"
+                    ' 透明度每帧变化 2*speedScan %
+                    Dim iaAttr As New System.Drawing.Imaging.ImageAttributes
+                    Dim cm As New System.Drawing.Imaging.ColorMatrix
+                    For ts = 0 To 100 Step 2 * speedScan
+                        If bolQjthreCancel Or imgFron Is Nothing Then Exit For
+                        cm.Matrix33 = IIf(conWay = "图片淡入", ts, 100 - ts) / 100
+                        iaAttr.SetColorMatrix(cm, Imaging.ColorMatrixFlag.Default, Imaging.ColorAdjustType.Bitmap)
+                        Dim bmpFade As New Bitmap(imgFron.Width, imgFron.Height)
+                        Dim graFade As Graphics = Graphics.FromImage(bmpFade)
+                        graFade.DrawImage(imgFron, New Rectangle(0, 0, imgFron.Width, imgFron.Height), 0, 0, imgFron.Width, imgFron.Height, GraphicsUnit.Pixel, iaAttr)
+                        graFade.Dispose()
+                        arrFronPz(n).image = bmpFade
+                        Threading.Thread.Sleep(50)
+                    Next
+                    arrFronPz(n).image = imgFron
+                    If conWay = "图片淡出" Then arrFronPz(n).show = False
+                Case "左进循环", "右进循环", "顶进循环", "底进循环"
+                    ' 从一边进入，越过另一边后重新进入，直到取消
+                    Dim pntEnd As Point = pntStart
+                    If conWay = "左进循环" Then pntEnd.X = WIDTH0
+                    If conWay = "右进循环" Then pntEnd.X = -sizTarget.Width
+                    If conWay = "顶进循环" Then pntEnd.Y = HEIGHT0
+                    If conWay = "底进循环" Then pntEnd.Y = -sizTarget.Height
+                    intSteps = Math.Max(Math.Abs(pntEnd.X - pntStart.X), Math.Abs(pntEnd.Y - pntStart.Y)) \ speedScan
+                    Do While bolQjthreCancel = False
+                        ts = (ts + 1) Mod (intSteps + 1)
+                        sngF = ts / Math.Max(intSteps, 1)
+                        arrFronPz(n).location = New Point(pntStart.X + (pntEnd.X - pntStart.X) * sngF, pntStart.Y + (pntEnd.Y - pntStart.Y) * sngF)
+                        Threading.Thread.Sleep(50)
+                    Loop
+            End Select
+            arrFronPz(n).location = pntTarget
+            arrFronPz(n).size = sizTarget
+        Catch ex As Exception
+        End Try
+        bolQjthreCancel = True
     End Sub
     Private Sub tranImage(ByVal tranColor As Color, ByVal myBitmap As Bitmap)
 
@@ -173,7 +274,7 @@ Module ModDrawFronImage
             If strDoType = "学习-单词配对" Then
                 ' The collection is 1-based, hence the +1.
                 sltText = collPicture.Item(intLayer + 1)
-                imgPic = Image.FromFile(strDicTemp & "\image\" & Mid(sltText, 1, 1) & "_image\" & sltText)
+                imgPic = Image.FromFile(strDicTemp & "/image/" & Mid(sltText, 1, 1) & "_image/" & sltText)
             Else
                 imgPic = Image.FromFile(collPicture.Item(intLayer + 1))
             End If

@@ -150,7 +150,7 @@ Module ModDrawWord
                 strPicName = Switch(strPicName = "绿叶", "TH绿叶图案.gif",
                                     strPicName = "水膜", "TH水膜图案.gif",
                                     strPicName = "春天", "ZH繁花似锦.jpg")
-                strPicName = strDicAppl + "\image\Icon\常用图片\" + strPicName
+                strPicName = strDicAppl + "/image/Icon/常用图片/" + strPicName
                 '打开一个静态文件时
                 If IO.File.Exists(strPicName) Then
                     Dim _texturebrush As TextureBrush = New TextureBrush(Image.FromFile(strPicName))
@@ -221,22 +221,111 @@ Module ModDrawWord
         Loop
 
     End Sub
-    Private Sub threWordMove(ByVal intLayerNo As Int32)
-        Dim myfont As New Font("隶书", Convert.ToInt16(40), FontStyle.Regular)
-        Dim mysize As SizeF = graWordPiture.MeasureString(arrWordPz(0).word, myfont)
-        Dim myX As Single = (WIDTH0 - Convert.ToInt16(mysize.Width)) / 2
-
-        Dim mybrush1 As New SolidBrush(Color.FromArgb(255, 255, 255, 255))
-        Dim mybrush2 As New SolidBrush(Color.FromArgb(255, 0, 100, 255))
-        Do While True
-            System.Threading.Thread.Sleep(100)
-            myX = myX - 3
-            ' The text moves 3 pixels every 100 ms and restarts at the right edge once it has
-            ' fully left the left side.
-            If myX <= -mysize.Width Then myX = WIDTH0
-            If intLayerNo > 1 Then Exit Do
-        Loop
-
+    ''' <summary>
+    ''' 预览文字图层的进出方式：每50毫秒一帧，速度（特快…特慢）为每帧推进的百分比（5…1）。
+    ''' 显示循环按arrWordPz的location和image绘制，这里只改这两项；结束时恢复原值。
+    ''' </summary>
+    Friend Sub thrWordMove(ByVal objLayer As Object)
+        Dim intLayerNo As Int32 = CInt(objLayer)
+        Dim pointEnd As Point = arrWordPz(intLayerNo).location
+        Dim pointStart As Point = pointEnd
+        Dim imgWord As Bitmap = arrWordPz(intLayerNo).image
+        Dim intSpeed, intStep As Int32
+        Dim sngF As Single
+        ' 同一图层已在预览时不再重复启动
+        If arrWordPz(intLayerNo).move Then Exit Sub
+        Select Case Mid(arrWordPz(intLayerNo).inway, 6, 2)
+            Case Is = "特快" : intSpeed = 5
+            Case Is = "快速" : intSpeed = 4
+            Case Is = "慢速" : intSpeed = 2
+            Case Is = "特慢" : intSpeed = 1
+            Case Else : intSpeed = 3
+        End Select
+        Select Case Mid(arrWordPz(intLayerNo).inway, 1, 4)
+            Case Is = "自左飞入" : pointStart.X = -CInt(arrWordPz(intLayerNo).size.Width)
+            Case Is = "自右飞入" : pointStart.X = WIDTH0
+            Case Is = "自上飞入" : pointStart.Y = -CInt(arrWordPz(intLayerNo).size.Height)
+            Case Is = "自下飞入" : pointStart.Y = HEIGHT0
+        End Select
+        arrWordPz(intLayerNo).move = True
+        arrWordPz(intLayerNo).show = True
+        If imgWord IsNot Nothing And Mid(arrWordPz(intLayerNo).inway, 1, 4) <> "瞬间进出" Then
+            For intStep = intSpeed To 100 Step intSpeed
+                If bolWzthreCancel Or arrWordPz(intLayerNo).move = False Then Exit For
+                sngF = intStep / 100
+                Select Case Mid(arrWordPz(intLayerNo).inway, 1, 4)
+                    Case Is = "由小放大"
+                        ' 以文字区域中心为准放大
+                        arrWordPz(intLayerNo).image = New Bitmap(imgWord, Math.Max(1, CInt(imgWord.Width * sngF)), Math.Max(1, CInt(imgWord.Height * sngF)))
+                        arrWordPz(intLayerNo).location = New Point(pointEnd.X + CInt(imgWord.Width * (1 - sngF) / 2), pointEnd.Y + CInt(imgWord.Height * (1 - sngF) / 2))
+                    Case Is = "文字淡入"
+                        arrWordPz(intLayerNo).image = funTransImage(imgWord, CStr(CInt(255 * sngF)))
+                    Case Else
+                        arrWordPz(intLayerNo).location = New Point(pointStart.X + CInt((pointEnd.X - pointStart.X) * sngF), pointStart.Y + CInt((pointEnd.Y - pointStart.Y) * sngF))
+                End Select
+                System.Threading.Thread.Sleep(50)
+            Next
+        End If
+        arrWordPz(intLayerNo).image = imgWord
+        arrWordPz(intLayerNo).location = pointEnd
+        arrWordPz(intLayerNo).show = True
+        arrWordPz(intLayerNo).move = False
+        bolWzthreCancel = True
+    End Sub
+    '----------------------------------------------------------------------------------------------------------------------
+    '子程序名称：subWordDefault
+    '子程序目的：预设各文字层：字体、颜色、样式、方向、进出方式，由 subGetWordSize 量出的大小和位置（自上而下排列）
+    Friend Sub subWordDefault()
+        Dim arrWordSize(3) As Integer
+        Dim strWord As String
+        Dim intTop As Integer = 0
+        Dim bolChinese As Boolean = (myQcmd.汉语词句Menu.Image IsNot Nothing)
+        For i As Integer = 0 To UBound(arrWordPz)
+            With arrWordPz(i)
+                Select Case i
+                    Case 0  '词目
+                        If bolChinese Then
+                            .font = New Font("隶书", 36, FontStyle.Regular)
+                        Else
+                            .font = New Font("Arial", 36, FontStyle.Bold)
+                        End If
+                        .fronColor = Color.Yellow
+                    Case 1  '拼音或音标
+                        If bolChinese Then
+                            .font = New Font("Arial", 14, FontStyle.Regular)
+                        Else
+                            .font = New Font("Kingsoft Phonetic Plain", 16, FontStyle.Regular)
+                        End If
+                        .fronColor = Color.White
+                    Case 2  '词意
+                        .font = New Font("宋体", 14, FontStyle.Regular)
+                        .fronColor = Color.White
+                    Case Else  '辅助
+                        .font = New Font("宋体", 11, FontStyle.Regular)
+                        .fronColor = Color.White
+                End Select
+                .backColor = Color.Black
+                ' "+词头+词根+" 形式的单词（出处）用分色，各段分别上色
+                .style = IIf(i = 0 And InStr(.word, "+") > 0, "分色", "普通")
+                .wzfx = "横向"
+                .inway = "瞬间进出-中速"
+                strWord = .word
+                If strWord = Nothing Then strWord = " "
+                ' 汉语词目在 subDrawWord 中按"，""；"分行，按分行后的样子量
+                If i = 0 And bolChinese Then strWord = Replace(Replace(strWord, "，", vbCrLf), "；", vbCrLf)
+                ' 缩到最小字号仍放不下时，保留这里的预设：整宽，余下的高度
+                arrWordSize(0) = 0
+                arrWordSize(1) = WIDTH0
+                arrWordSize(2) = HEIGHT0 - intTop
+                subGetWordSize(.font, strWord, arrWordSize)
+                .font = New Font(.font.Name, arrWordSize(3), .font.Style)
+                .size = New SizeF(arrWordSize(1), arrWordSize(2))
+                .location = New Point(arrWordSize(0), intTop)
+                intTop = intTop + arrWordSize(2)
+                .show = True
+                .move = False
+            End With
+        Next
     End Sub
     Friend Sub subGetWordSize(ByVal forFont As Font, ByVal strWord As String, ByRef arrWordSize As Array)
         'subGetWordSize的主要功能是求出文字的占用面积，同时求出汉语句需要显示的行数。计算方法是，将文字填入宽度为窗体宽度的区域中，求出区域的大小。

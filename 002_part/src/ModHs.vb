@@ -908,9 +908,9 @@ Module ModHs
             Dim r22 As Byte = 100 + Val(Mid(strJqm, 8, 2))
             Dim r32 As Byte = 100 + Val(Mid(strJqm, 10, 2))
             '#####   2、读取图片，如果没有图片就提示读写出错
-            Dim strRegFile As String = strDicAppl & "\image\Icon\常用图片\TH水膜图案.gif"
+            Dim strRegFile As String = strDicAppl & "/image/Icon/常用图片/TH水膜图案.gif"
             If Not File.Exists(strRegFile) Then
-                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                 subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误051，写文件失败！"
                 intCdlTime = 0
@@ -947,9 +947,9 @@ Module ModHs
     Function funImageRegRead() As Boolean    '读取图片中的注册码
         Try
             If strJqm = Nothing Then strJqm = funGetMachineId()
-            Dim strRegFile As String = strDicAppl & "\image\Icon\常用图片\TH水膜图案.gif"
+            Dim strRegFile As String = strDicAppl & "/image/Icon/常用图片/TH水膜图案.gif"
             If Not File.Exists(strRegFile) Then
-                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                 subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误052，读文件失败！"
                 intCdlTime = 0

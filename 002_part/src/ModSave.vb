@@ -207,10 +207,10 @@ Module ModSave
                 strL = ""
                 strBfJs = ""
                 strJs = ""
-                ' The tag written here is "(startTime)". If the line has no (..) tag, it goes
-                ' right after the [..] tag, so "[00:12]hello" becomes "[00:12](00:12)hello". With
-                ' no tags at all, it is put in front.
-                strBfJsq = "(" & arrSoundPz(i).startTime & ")"
+                ' The tag written here is "(WordTime)". If the line has no (..) tag, it goes
+                ' right after the [..] tag, so "[00:12]hello" becomes "[00:12](11111,05)hello".
+                ' With no tags at all, it is put in front.
+                strBfJsq = "(" & arrSoundPz(i).WordTime & ")"
                 strL = geci(i)
                 j = InStr(strL, "(")
                 k = InStr(strL, ")")

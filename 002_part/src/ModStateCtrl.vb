@@ -304,7 +304,7 @@ Module ModStateCtrl
             ' The match is by reference with Is, so the caller must pass the menu item itself and
             ' not its text. Anything else clears every mark.
             If arrMenuName(i) Is strMenuName Then
-                arrMenuName(i).image = New Bitmap(strDicAppl & "\image\Icon\book.gif")
+                arrMenuName(i).image = New Bitmap(strDicAppl & "/image/Icon/book.gif")
             Else
                 arrMenuName(i).image = Nothing
             End If
@@ -330,7 +330,7 @@ Module ModStateCtrl
                 intCdlTime = 0
                 subDownFile(strUrl, strUrlFileName)
             Else
-                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                 subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误023，所选词库加载失败，网络故障!"
                 intCdlTime = 0
@@ -341,7 +341,7 @@ Module ModStateCtrl
             myQcmd.提示Status.Text = "《" & strBookMenu & "》词库加载成功！"
             intCdlTime = 0
         Else
-            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
             subSoundPlay("SZ咚的一声.wav")
             myQcmd.提示Status.Text = "错误024，本次下载故障！"
             intCdlTime = 0
@@ -361,7 +361,7 @@ Module ModStateCtrl
     '*******设置学习类型状态*****************
     Friend Sub subSetDoTypeStatus(ByVal strMenuName As String)
         Dim imgIcon As Image
-        imgIcon = New Bitmap(strDicAppl & "\image\Icon\lamp.gif")
+        imgIcon = New Bitmap(strDicAppl & "/image/Icon/lamp.gif")
         ' All marks are cleared first, so at most one mode shows the lamp. An unknown name leaves
         ' none.
         subDoTypeImageNo()
@@ -431,7 +431,7 @@ Module ModStateCtrl
                 Try
                     ' If the flag image fails to load, a message is shown and the menu stays
                     ' without an image. funGetCxfsName then does not count it.
-                    arrCxfsName(i).image = New Bitmap(strDicAppl & "\image\Icon\flag.gif")
+                    arrCxfsName(i).image = New Bitmap(strDicAppl & "/image/Icon/flag.gif")
                 Catch ex As Exception
                     MessageBox.Show(ex.Message, "友情提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try

@@ -111,7 +111,7 @@ lp0:            '起始位置，首先设置参数
                         myQcmd.搜索Text.Enabled = True
                         myQcmd.labelSeek.ImageKey = "seek.gif"
                         myQcmd.labelSeek.Cursor = Cursors.Arrow
-                        myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                        myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                         subSoundPlay("SZ咚的一声.wav")
                         myQcmd.提示Status.Text = "错误042，有两个关键字的依次输入，中间不能有空格。"
                         intCdlTime = 0 '这时进度条暂停
@@ -120,7 +120,7 @@ lp0:            '起始位置，首先设置参数
                         ' A root node with children is a group heading and is rejected.
                         ' GetNodeCount(False) counts direct children only.
                         If nodeCount > 0 And nodeParent Is Nothing Then
-                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                             subSoundPlay("SZ咚的一声.wav")
                             myQcmd.提示Status.Text = "错误043，请选择子结点！"
                             intCdlTime = 0 '这时进度条暂停
@@ -136,7 +136,7 @@ lp0:            '起始位置，首先设置参数
                         strSql = "select * from " & strDictBook & " where (CM  like '" & Replace(strText, "'", "''") & "%')"
                     Case "方式-后缀"
                         If nodeCount > 0 And nodeParent Is Nothing Then
-                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                             subSoundPlay("SZ咚的一声.wav")
                             myQcmd.提示Status.Text = "错误044，请选择子结点！"
                             intCdlTime = 0 '这时进度条暂停
@@ -151,7 +151,7 @@ lp0:            '起始位置，首先设置参数
                         strSql = "select * from " & strDictBook & " where (Right(trim(CM)," & byteLen & ") = '" & Replace(strText, "'", "''") & "')"
                     Case "方式-词根"
                         If nodeCount > 0 And nodeParent Is Nothing Then
-                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                             subSoundPlay("SZ咚的一声.wav")
                             myQcmd.提示Status.Text = "错误045，请选择子结点！"
                             intCdlTime = 0 '这时进度条暂停
@@ -166,7 +166,7 @@ lp0:            '起始位置，首先设置参数
                         ' Unlike the checks above, any node with children is rejected here, root
                         ' or not.
                         If nodeCount > 0 Then
-                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                             subSoundPlay("SZ咚的一声.wav")
                             myQcmd.提示Status.Text = "错误046，请展开加号选择子项"
                             intCdlTime = 0 '这时进度条暂停
@@ -176,7 +176,7 @@ lp0:            '起始位置，首先设置参数
                     Case "方式-词性"
                         If strDoType = "文件-汉语词句" Then
                             If nodeCount > 0 Then
-                                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                                 subSoundPlay("SZ咚的一声.wav")
                                 myQcmd.提示Status.Text = "错误047，请展开加号选择子项"
                                 intCdlTime = 0 '这时进度条暂停
@@ -217,7 +217,7 @@ lp0:            '起始位置，首先设置参数
                         End If
                     Case "方式-分类"
                         If nodeCount > 0 Then
-                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                             subSoundPlay("SZ咚的一声.wav")
                             myQcmd.提示Status.Text = "错误048，请展开加号选择子项"
                             intCdlTime = 0 '这时进度条暂停
@@ -312,7 +312,7 @@ lp0:            '起始位置，首先设置参数
                 myQcmd.提示Status.Text = "在列表中先选择音乐类型！"
                 intCdlTime = 0 '这时进度条暂停
                 If nodeCount > 0 And nodeParent Is Nothing Then
-                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                     subSoundPlay("SZ咚的一声.wav")
                     myQcmd.提示Status.Text = "错误049，请选择子结点！"
                     intCdlTime = 0 '这时进度条暂停
@@ -404,7 +404,7 @@ lp0:            '起始位置，首先设置参数
                 End If
             Case "编辑-声音" '编辑声音
                 If nodeCount > 0 And nodeParent Is Nothing Then
-                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                     subSoundPlay("SZ咚的一声.wav")
                     myQcmd.提示Status.Text = "错误050，请选择子结点！"
                     intCdlTime = 0 '这时进度条暂停
@@ -505,7 +505,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                         End If
                     Next
                 Else
-                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                     subSoundPlay("SZ咚的一声.wav")
                     myQcmd.提示Status.Text = "错误029，网络故障，不能下载资源！"
                     intCdlTime = 0 '这时进度条暂停
@@ -513,7 +513,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                 End If
             Case "编辑-歌词-音乐背景", "编辑-背景" '编辑背景
                 If nodeCount > 0 And nodeParent Is Nothing Then
-                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                     subSoundPlay("SZ咚的一声.wav")
                     myQcmd.提示Status.Text = "错误030，请选择子结点！"
                     intCdlTime = 0 '这时进度条暂停
@@ -670,21 +670,21 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                                                 FtpStream.Close()
                                                 FtpStreamReader.Close()
                                             Catch ex As Exception
-                                                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                                                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                                                 subSoundPlay("SZ咚的一声.wav")
                                                 myQcmd.提示Status.Text = "错误031，网络联接故障!"
                                                 intCdlTime = 0 '这时进度条暂停
                                                 Exit Sub
                                             End Try
                                         Else
-                                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                                             subSoundPlay("SZ咚的一声.wav")
                                             myQcmd.提示Status.Text = "错误032，下载故障!"
                                             intCdlTime = 0 '这时进度条暂停
                                             Exit Sub
                                         End If
                                     Else
-                                        myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                                        myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                                         subSoundPlay("SZ咚的一声.wav")
                                         myQcmd.提示Status.Text = "错误033，网络联接故障!"
                                         intCdlTime = 0 '这时进度条暂停
@@ -697,7 +697,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                             Dim dicl As New DirectoryInfo(strFind)
                             Filecll = dicl.GetFiles()
                         Else
-                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                             subSoundPlay("SZ咚的一声.wav")
                             myQcmd.提示Status.Text = "错误034，目录被破坏，请重新启动!"
                             intCdlTime = 0 '这时进度条暂停
@@ -780,7 +780,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                 intCdlTime = 0 '这时进度条暂停
             Case "编辑-歌词-音乐前景", "编辑-前景"
                 If nodeCount > 0 And nodeParent Is Nothing Then
-                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                     subSoundPlay("SZ咚的一声.wav")
                     myQcmd.提示Status.Text = "错误035，请选择子结点！"
                     intCdlTime = 0 '这时进度条暂停
@@ -1064,21 +1064,21 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                                         FtpStream.Close()
                                         FtpStreamReader.Close()
                                     Catch ex As Exception
-                                        myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                                        myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                                         subSoundPlay("SZ咚的一声.wav")
                                         myQcmd.提示Status.Text = "错误036，网络联接故障!"
                                         intCdlTime = 0 '这时进度条暂停
                                         Exit Sub
                                     End Try
                                 Else
-                                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                                     subSoundPlay("SZ咚的一声.wav")
                                     myQcmd.提示Status.Text = "错误037，下载故障!"
                                     intCdlTime = 0 '这时进度条暂停
                                     Exit Sub
                                 End If
                             Else
-                                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                                 subSoundPlay("SZ咚的一声.wav")
                                 myQcmd.提示Status.Text = "错误038，网络联接故障!"
                                 intCdlTime = 0 '这时进度条暂停
@@ -1094,7 +1094,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                             Dim dicl As New DirectoryInfo(strTypeBd)
                             Filecll = dicl.GetFiles()
                         Else
-                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                             subSoundPlay("SZ咚的一声.wav")
                             myQcmd.提示Status.Text = "错误039，目录被破坏，请重新启动!"
                             intCdlTime = 0 '这时进度条暂停
@@ -1352,7 +1352,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                                 intCdlTime = 0 '这时进度条暂停
                                 subDownFile(strSoundNet, strName)
                             Else
-                                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                                 subSoundPlay("SZ咚的一声.wav")
                                 myQcmd.提示Status.Text = "错误040，网络故障!"
                                 intCdlTime = 0 '这时进度条暂停
@@ -1372,7 +1372,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                             ' chosen until the user picks one.
                             myQcmd.ListBoxLb.SelectedIndex = -1
                         Else
-                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                            myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                             subSoundPlay("SZ咚的一声.wav")
                             myQcmd.提示Status.Text = "错误041，找不到文件!"
                             intCdlTime = 0 '这时进度条暂停

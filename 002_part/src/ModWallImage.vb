@@ -63,7 +63,7 @@ Friend Module ModWallImage
             If bolAbnormal Then
                 intUpper = UBound(arrFourCm)
             Else
-                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                 subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误056，还没有加载基本数据，请先使用'汉语词句'或'英语词句'菜单项！"
                 intCdlTime = 0
@@ -156,7 +156,7 @@ Friend Module ModWallImage
             If IO.File.Exists(strEllipseTitle) Then
                 myImage = New Bitmap(strEllipseTitle)
             Else
-                strEllipseTitle = strDicAppl & "\image\Icon\常用图片\CW光影之三.jpg"
+                strEllipseTitle = strDicAppl & "/image/Icon/常用图片/CW光影之三.jpg"
                 If Not IO.File.Exists(strEllipseTitle) Then     '文件不存在或文件名不是字符串类型
                     MsgBox("文件损坏!", MsgBoxStyle.Information, "友情提示")
                     myQcmd.ToolStripProgressBar1.Value = 100
@@ -167,7 +167,7 @@ Friend Module ModWallImage
 
             myBitmapWork.bitmapGraphics.DrawImage(myImage, 0, 0, intWindowsWidth, intWindowsHeight)
 
-            strEllipseTitle = strDicAppl & "\image\Icon\常用图片\TF蓝圆背景.gif"
+            strEllipseTitle = strDicAppl & "/image/Icon/常用图片/TF蓝圆背景.gif"
             If Not IO.File.Exists(strEllipseTitle) Then     '文件不存在或文件名不是字符串类型
                 MsgBox("文件损坏!", MsgBoxStyle.Information, "友情提示")
                 myQcmd.ToolStripProgressBar1.Value = 100
@@ -428,7 +428,7 @@ ESTL0:
                     intCdlTime = 0
                     Call subDownFile(FileName, strFilePath)
                 Else
-                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                     subSoundPlay("SZ咚的一声.wav")
                     myQcmd.提示Status.Text = "错误057，因网络问题不能下载英语词库数据，请检查！"
                     intCdlTime = 0
@@ -452,7 +452,7 @@ ESTL1:
                     intCdlTime = 0
                     Call subDownFile(FileName, strFilePath)
                 Else
-                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "\image\Icon\常用图片\RQ动态手指.gif")
+                    myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                     subSoundPlay("SZ咚的一声.wav")
                     myQcmd.提示Status.Text = "错误058，因网络问题不能下载英语句子数据，请检查！"
                     intCdlTime = 0
@@ -494,7 +494,7 @@ ESTL1:
             ' str is not cleared in this block, so a value left by earlier steps also lets the
             ' panel draw.
             If str <> vbNullString Then
-                strEllipseTitle = strDicAppl & "\image\Icon\常用图片\TF单词背景.jpg"
+                strEllipseTitle = strDicAppl & "/image/Icon/常用图片/TF单词背景.jpg"
                 If Not IO.File.Exists(strEllipseTitle) Then     '文件不存在
                     MsgBox("文件损坏!", MsgBoxStyle.Information, "友情提示")
                     Exit Sub
@@ -513,17 +513,17 @@ ESTL1:
         End If
 
         myQcmd.ToolStripProgressBar1.Value = 80
-        strEllipseTitle = "C:\WINDOWS\Web\Wallpaper"
+        strEllipseTitle = "C:/WINDOWS/Web/Wallpaper"
         If Not IO.Directory.Exists(strEllipseTitle) Then
-            strEllipseTitle = "D:\WINDOWS\Web\Wallpaper"
+            strEllipseTitle = "D:/WINDOWS/Web/Wallpaper"
         End If
         ' If saving to the Windows wallpaper folder fails, the copy goes to the program's image
         ' folder; a second failure is not caught.
         Try
-            strFile = strEllipseTitle & "\mybj.bmp"
+            strFile = strEllipseTitle & "/mybj.bmp"
             myBitmapWork.myBitMap.Save(strFile, ImageFormat.Bmp)
         Catch ex As Exception
-            strFile = strDicAppl & "\image\Icon\mybj.bmp"
+            strFile = strDicAppl & "/image/Icon/mybj.bmp"
             myBitmapWork.myBitMap.Save(strFile, ImageFormat.Bmp)
         End Try
         myBitmapWork.bitmapGraphics.Dispose()

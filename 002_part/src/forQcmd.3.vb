@@ -49,7 +49,7 @@ Partial Public Class ForQcmd
         ' ReDim without Preserve drops any earlier entries, leaving only the cover picture.
         ReDim arrBackPz(0)
         arrBackPz(0).name = "XD学习封面.gif"
-        arrBackPz(0).image = New Bitmap(strDicAppl & "\image\Icon\常用图片\" + arrBackPz(0).name)
+        arrBackPz(0).image = New Bitmap(strDicAppl & "/image/Icon/常用图片/" + arrBackPz(0).name)
         arrBackPz(0).Effect = "正常显示-中速"
         arrBackPz(0).inWay = "瞬间进出-中速"
 
@@ -233,7 +233,7 @@ checkCopySer1:
                 intCdlTime = 0
                 Call subDownFile(str2, str1)
             Else
-                Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+                Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
                 Call subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误001，网络未通，请检查后重新启动！"
                 intCdlTime = 0
@@ -254,7 +254,7 @@ checkCopySer1:
         ' The main Chinese dictionary is required, so the handler stops here without it. The
         ' pinyin and media files that follow only show an error and loading goes on.
         If File.Exists(str1) = False Then
-            Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+            Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
             Call subSoundPlay("SZ咚的一声.wav")
             myQcmd.提示Status.Text = "错误002，本次下载故障，请排除故障后再重新启动！"
             intCdlTime = 0
@@ -270,7 +270,7 @@ checkCopySer2:
                 intCdlTime = 0
                 Call subDownFile(str2, str1)
             Else
-                Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+                Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
                 Call subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误003，拼音数据不能下载，将不能提供拼音！"
                 intCdlTime = 0
@@ -286,7 +286,7 @@ checkCopySer2:
         End If
 
         If File.Exists(str1) = False Then
-            Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+            Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
             Call subSoundPlay("SZ咚的一声.wav")
             myQcmd.提示Status.Text = "错误004，拼音数据不能下载，将不能提供拼音！"
             intCdlTime = 0
@@ -301,7 +301,7 @@ checkCopySer3:
                 intCdlTime = 0
                 Call subDownFile(str2, str1)
             Else
-                Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+                Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
                 Call subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误005，媒体配置数据不能下载!"
                 intCdlTime = 0
@@ -317,7 +317,7 @@ checkCopySer3:
         End If
 
         If File.Exists(str1) = False Then
-            Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+            Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
             Call subSoundPlay("SZ咚的一声.wav")
             myQcmd.提示Status.Text = "错误006，媒体配置数据不能下载！"
             intCdlTime = 0
@@ -385,7 +385,7 @@ checkCopySer3:
                 File.Copy(strDicAppl & "\data\" & s3, str1 & "\Fonts\" & s3)
                 AddFontResource(str1 & "\Fonts\" & s3)
             Else
-                Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+                Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
                 Call subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误007，字体文件破坏，不能显示音标！"
                 intCdlTime = 0
@@ -401,7 +401,7 @@ checkCopySer1:
                 intCdlTime = 0
                 Call subDownFile(str2, str1)
             Else
-                Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+                Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
                 Call subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误008，因网络问题不能下载数据，请检查！"
                 intCdlTime = 0
@@ -444,7 +444,7 @@ checkCopySer1:
                 End If
             End If
         Else
-            Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+            Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
             Call subSoundPlay("SZ咚的一声.wav")
             myQcmd.提示Status.Text = "错误009，因网络问题不能下载数据，请检查！"
             intCdlTime = 0
@@ -464,7 +464,7 @@ checkCopySer4:
                 intCdlTime = 0
                 Call subDownFile(str2, str1)
             Else
-                Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+                Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
                 Call subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误010，因网络不能不能下载数据，请检查！"
                 intCdlTime = 0
@@ -485,7 +485,7 @@ checkCopySer4:
                 subReadToColl(str1)
             End If
         Else
-            Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+            Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
             Call subSoundPlay("SZ咚的一声.wav")
             myQcmd.提示Status.Text = "错误011，因网络等不能不能下载词根数据！"
             intCdlTime = 0
@@ -500,7 +500,7 @@ checkCopySer5:
                 intCdlTime = 0
                 Call subDownFile(str2, str1)
             Else
-                Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+                Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
                 Call subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误012，因网络不能不能下载数据，请检查！"
                 intCdlTime = 0
@@ -520,7 +520,7 @@ checkCopySer5:
                 subReadToColl(str1)
             End If
         Else
-            Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+            Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
             Call subSoundPlay("SZ咚的一声.wav")
             myQcmd.提示Status.Text = "错误013，因网络等不能不能下载前缀数据！"
             intCdlTime = 0
@@ -534,7 +534,7 @@ checkCopySer6:
                 intCdlTime = 0
                 Call subDownFile(str2, str1)
             Else
-                Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+                Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
                 Call subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误014，因网络不能不能下载数据，请检查！"
                 intCdlTime = 0
@@ -554,7 +554,7 @@ checkCopySer6:
                 subReadToColl(str1)
             End If
         Else
-            Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+            Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
             Call subSoundPlay("SZ咚的一声.wav")
             myQcmd.提示Status.Text = "错误015，因网络等不能不能下载后缀数据！"
             intCdlTime = 0
@@ -570,7 +570,7 @@ checkCopySer7:
                 intCdlTime = 0
                 Call subDownFile(str2, str1)
             Else
-                Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+                Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
                 Call subSoundPlay("SZ咚的一声.wav")
                 myQcmd.提示Status.Text = "错误016，媒体配置数据不能下载!"
                 intCdlTime = 0
@@ -585,7 +585,7 @@ checkCopySer7:
             End If
         End If
         If File.Exists(str1) = False Then
-            Me.LabTpts.Image = Image.FromFile(strDicAppl + "\image\Icon\常用图片\RQ动态手指.gif")
+            Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")
             Call subSoundPlay("SZ咚的一声.wav")
             myQcmd.提示Status.Text = "错误017，媒体配置数据不能下载！"
             intCdlTime = 0

@@ -25,7 +25,7 @@ Module main
         ' The per-user Internet cache folder is the root of the hidden tree, so each Windows user
         ' gets a separate copy.
         strDicTemp = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache)
-        strDicTemp += "\Mshnxp"
+        strDicTemp += "/Mshnxp"
         Dim strImage As String = strDicTemp + "\ysimage"
         ' Each of these nine names is added under both \ysimage and \image, for example
         ' Mshnxp\ysimage\C_image and Mshnxp\image\C_image.

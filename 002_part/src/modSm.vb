@@ -185,7 +185,7 @@ Module ModSm
     Public drawCtrl As bitmapWork
     Public drawParticle As bitmapWork
     Public drawBack As bitmapWork
-    Public myQcmd As New ForQcmd
+    Public myQcmd As ForQcmd = ForQcmd.Itself   '与ForQcmd.Itself为同一窗口
     ''' <summary>
     ''' Mirrors the Win32 BLENDFUNCTION used by AlphaBlend; field order and the four one-byte sizes
     ''' must not change. SourceConstantAlpha runs 0 to 255.

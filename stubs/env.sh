@@ -1,0 +1,17 @@
+# Sourced by tests/run and 002_part/start: the run environment of the program (shared/DESIGN.md).
+# Builds the server stand-in and starts it, starts Xvfb when no display is set, and exports the
+# culture, the path mapping and the proxy that points the program at the server stand-in.
+export LANG=zh_CN.UTF-8 MONO_IOMAP=all DOTNET_CLI_UI_LANGUAGE=en DOTNET_CLI_TELEMETRY_OPTOUT=1
+PART_PORT=${PART_PORT:-8123}
+PART_TMP=${PART_TMP:-/tmp/part-run}
+mkdir -p "$PART_TMP"
+dotnet build -v q -nologo stubs/server/server.vbproj -o "$PART_TMP/server" > "$PART_TMP/server-build.log" || { cat "$PART_TMP/server-build.log"; exit 1; }
+mono "$PART_TMP/server/server.exe" "$PART_PORT" stubs/server/content > "$PART_TMP/server.log" 2>&1 &
+PART_PIDS="$!"
+if [ -z "${DISPLAY:-}" ]; then
+    Xvfb :99 -screen 0 1024x768x24 > /dev/null 2>&1 &
+    PART_PIDS="$PART_PIDS $!"
+    export DISPLAY=:99
+fi
+trap 'kill $PART_PIDS 2> /dev/null || true' EXIT
+export http_proxy=http://127.0.0.1:$PART_PORT
