@@ -9,9 +9,9 @@ dotnet build -v q -nologo stubs/server/server.vbproj -o "$PART_TMP/server" > "$P
 mono "$PART_TMP/server/server.exe" "$PART_PORT" stubs/server/content > "$PART_TMP/server.log" 2>&1 &
 PART_PIDS="$!"
 if [ -z "${DISPLAY:-}" ]; then
-    Xvfb :99 -screen 0 1024x768x24 > /dev/null 2>&1 &
+    Xvfb :${PART_DISPLAY:-99} -screen 0 1024x768x24 > /dev/null 2>&1 &
     PART_PIDS="$PART_PIDS $!"
-    export DISPLAY=:99
+    export DISPLAY=:${PART_DISPLAY:-99}
 fi
 trap 'kill $PART_PIDS 2> /dev/null || true' EXIT
 export http_proxy=http://127.0.0.1:$PART_PORT
