@@ -15,7 +15,7 @@ Public Class ClassGif
             strName = arrFronPz(intGifLayer).name
             If Strings.Right(strName, 2) = "-T" Then strName = Mid(strName, 1, Len(strName) - 2)
             ' 只有文件名时在 image\首字母_image\ 中
-            If InStrRev(strName, "\") = 0 Then
+            If InStrRev(Replace(strName, "/", "\"), "\") = 0 Then
                 strName = strDicTemp & "/image/" & Mid(strName, 1, 1) & "_image/" & strName
             End If
             If Not System.IO.File.Exists(strName) Then Exit Sub
@@ -29,7 +29,6 @@ Public Class ClassGif
             Do While bolGifthreCancel = False
                 imgGif.SelectActiveFrame(Imaging.FrameDimension.Time, intFrame)
                 arrFronPz(intGifLayer).image = New Bitmap(imgGif)
-                arrFronPz(intGifLayer).show = True
                 intDelay = 100
                 If arrDelay IsNot Nothing AndAlso arrDelay.Length >= 4 * (intFrame + 1) Then
                     If BitConverter.ToInt32(arrDelay, 4 * intFrame) > 0 Then intDelay = 10 * BitConverter.ToInt32(arrDelay, 4 * intFrame)

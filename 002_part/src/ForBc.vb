@@ -1843,7 +1843,9 @@ Partial Public Class ForBc
             arrFronPz(intImageIndex).location = New Point(intSX + CInt(arrSLT(intImageIndex, 0)), _
                 intSY + CInt(arrSLT(intImageIndex, 1)) + (SLTDX - intWordH) \ 2)
             arrFronPz(intImageIndex).image = arrWord(intWordIndex).image
-            arrWord(intWordIndex).image = Nothing
+            ' 绘图线程只在图片区重画底图，原处以底色块盖住旧词块
+            arrWord(intWordIndex).image = New Bitmap(intWordW, intWordH)
+            Graphics.FromImage(arrWord(intWordIndex).image).Clear(Me.BackColor)
         Else
             If 声音打开MenuItem.Checked Then subSoundPlay("SZ扑的一声.wav")
             intBcjf -= 2

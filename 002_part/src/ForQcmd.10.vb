@@ -132,6 +132,9 @@ subHlZt: '回落状态停止
         ' These prefix checks are separate Ifs, not ElseIf. strDoType is reassigned inside the
         ' blocks above, so each later check tests the new value.
         If Mid(strDoType, 1, 2) = "编辑" Then  'strDoType是操作类型，比如 学习-汉语词句
+            ' Mono 的表格清除列时不复位横向滚动的首列，重画时越界；先回到第一列，再取消当前单元格
+            If myQcmd.DataGridView1.RowCount > 0 Then myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(0, 0)
+            myQcmd.DataGridView1.CurrentCell = Nothing
             myQcmd.DataGridView1.Columns.Clear()
             myQcmd.DataGridView1.Rows.Clear()
             myQcmd.Height = 450

@@ -227,20 +227,20 @@ Partial Public Class ForQcmd
 #Region "素材来源"
     Private Sub labelSpeaker_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles labelSpeaker.Click
         Dim yysk_sll As String = arrBackPz(0).name
-        ' InStrRev gives 0 when there is no backslash, so the whole string is used as the name.
-        Dim i As Byte = InStrRev(yysk_sll, "\")
+        ' InStrRev gives 0 when there is no separator, so the whole string is used as the name.
+        Dim i As Byte = InStrRev(yysk_sll, Path.DirectorySeparatorChar)
         Dim strBack As String = Mid(yysk_sll, i + 1) '图片名
         Dim strBakHy As String = "暂未知，敬请原作者告知。"
         Dim M As Byte = UBound(arrFronPz)
         Dim strFronArrName(M), strFronArrHz(M) As String
         For j As Byte = 0 To M
             yysk_sll = arrFronPz(j).name
-            i = InStrRev(yysk_sll, "\")
+            i = InStrRev(yysk_sll, Path.DirectorySeparatorChar)
             strFronArrName(j) = Mid(yysk_sll, i + 1) '图片名
             strFronArrHz(j) = "暂未知，敬请原作者告知。"
         Next
         yysk_sll = arrSoundPz(0).name
-        i = InStrRev(yysk_sll, "\")
+        i = InStrRev(yysk_sll, Path.DirectorySeparatorChar)
         Dim strSoundName As String = Mid(yysk_sll, i + 1) '声音名
         Dim strSoundHy As String = "暂未知，敬请原作者告知。"
         Dim strUrl As String = strDicWeb & "\data\素材来源.txt"

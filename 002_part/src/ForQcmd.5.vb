@@ -82,11 +82,11 @@ Partial Public Class ForQcmd
                     strTail = Nothing
                     boolGetGrid = funGetListArray(strTail)
                     If boolGetGrid Then
-                        ' tempSum is a Byte, so UBound must be between 1 and 256. Index 0 is never
-                        ' read: for UBound 4, items 1 to 4 are added.
-                        tempSum = UBound(strTail, 1) - 1
+                        ' tempSum is a Byte, so UBound must be between 0 and 255. Every item is
+                        ' added, from index 0.
+                        tempSum = UBound(strTail, 1)
                         For i = 0 To tempSum
-                            objCl.Add(Trim(strTail(i + 1)))
+                            objCl.Add(Trim(strTail(i)))
                         Next i
                     End If
                 End If
@@ -100,9 +100,9 @@ Partial Public Class ForQcmd
                     strHead = Nothing
                     boolGetGrid = funGetListArray(strHead)
                     If boolGetGrid Then
-                        tempSum = UBound(strHead, 1) - 1
+                        tempSum = UBound(strHead, 1)
                         For i = 0 To tempSum
-                            objCl.Add(Trim(strHead(i + 1)))
+                            objCl.Add(Trim(strHead(i)))
                         Next i
                     End If
                 End If
@@ -118,9 +118,9 @@ Partial Public Class ForQcmd
                     strHeadless = Nothing
                     boolGetGrid = funGetListArray(strHeadless)
                     If boolGetGrid Then
-                        tempSum = UBound(strHeadless, 1) - 1
+                        tempSum = UBound(strHeadless, 1)
                         For i = 0 To tempSum
-                            objCl.Add(Trim(strHeadless(i + 1)))
+                            objCl.Add(Trim(strHeadless(i)))
                         Next i
                     End If
                 End If
@@ -131,15 +131,25 @@ Partial Public Class ForQcmd
                 strText1 = ",_" & Mid(strCi, 2, 4) & "," & Mid(strCi, 1, 4) & "_"
                 i = 2
         End Select
+        If Len(strCi) > 3 Then '按头组、尾组两个模式查找（_ 代表一个字母）
+            Dim myDataSet As New DataSet
+            Dim myDataComm As New OleDb.OleDbDataAdapter("select * from " + strDictBook + " where (CM like @t or CM like @h)", New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password = PASSWORD_PLACEHOLDER" & strDictBook & ";Data Source = " & strDicTemp & "\data\" & strDictBook & ".mdb"))
+            myDataComm.SelectCommand.Parameters.Add("@t", OleDb.OleDbType.Char).Value = funGetString(strText1 & ",", ",", 1)
+            myDataComm.SelectCommand.Parameters.Add("@h", OleDb.OleDbType.Char).Value = funGetString(strText1 & ",", ",", i)
+            myDataComm.Fill(myDataSet, strDictBook) : myTableQt = myDataSet.Tables(0) : strCQ = "QT" : strTail = Nothing
+            If funGetListArray(strTail) Then
+                For k = 0 To UBound(strTail, 1) : objCl.Add(Trim(strTail(k))) : Next k
+            End If
+        End If
 
         ' i and k are Byte, so the collection must hold 255 entries or fewer.
         i = objCl.Count
         If i >= 1 Then '显示查找项目
             strText1 = ""
             For k = 1 To i
-                ' The word itself comes back from all three queries, so it is listed only once. A
-                ' substring test is enough here because every entry is three characters long and
-                ' each line ends in CrLf.
+                ' The word itself comes back from every query, so it is listed only once. A
+                ' substring test is enough here because every entry is one word with its meaning
+                ' and each line ends in CrLf.
                 If InStr(strText1, objCl(k)) = 0 Then
                     strText1 = strText1 & objCl(k) + vbCrLf
                 End If

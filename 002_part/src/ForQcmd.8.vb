@@ -270,7 +270,7 @@ Partial Public Class ForQcmd
             显示单词表Menu.Visible = True
             显示成语树Menu.Checked = CBool(strShowCidXss)
             显示课程表Menu.Checked = CBool(strMediaTemp)
-            显示日程表Menu.Checked = CBool(strMediaTemp)
+            显示日程表Menu.Checked = CBool(strCszm)
             显示单词表Menu.Checked = CBool(strLine2)
         Else
             壁纸识记Menu.Enabled = False

@@ -145,6 +145,7 @@ Partial Public Class ForQcmd
     End Sub
     '原码输入框input的DoubleClick事件（过程）2009年03月19日
     Private Sub TextBox1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.DoubleClick
+        If Mid(strDoType, 1, 2) = "文件" Then TextBox1.Visible = False '关闭形似单词窗口
     End Sub
     '原码输入框input的KeyUp事件（过程）2009年03月19日
     Private Sub TextBox1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyUp

@@ -14,6 +14,8 @@ Module ModDataCl
         Dim Node2 As TreeNode
         Dim intNext As Integer
         Try
+            ' Mono 在清除时会把选中移到下一结点并触发 AfterSelect（按新的方式查询），故先取消选中
+            ModSm.myQcmd.TreeView1.SelectedNode = Nothing
             ModSm.myQcmd.TreeView1.Nodes.Clear()
         Catch ex As Exception
 
@@ -521,7 +523,13 @@ Module ModDataCl
         End If
         If bolShowPicture = True Then
             bolShowPictureStop = False
-            ModSm.myQcmd.BackgroundWorkerShow.RunWorkerAsync()
+            ' Called from a download thread (threGetNetHyzj), the loop is restarted on the window's
+            ' thread: RunWorkerCompleted, where the loop runs, is raised on the starting thread.
+            If ModSm.myQcmd.InvokeRequired Then
+                ModSm.myQcmd.BeginInvoke(New MethodInvoker(AddressOf ModSm.myQcmd.BackgroundWorkerShow.RunWorkerAsync))
+            Else
+                ModSm.myQcmd.BackgroundWorkerShow.RunWorkerAsync()
+            End If
         End If
     End Sub
 

@@ -180,7 +180,7 @@ Module ModDrawBackImage
             '==================================================================================================================
             Dim extBmp As Bitmap = Nothing
             Dim cc As Byte, ckw As Boolean, bmpRect As Rectangle
-            cc = funRat(arrBackPz(intBjLayer).name, "\")
+            cc = funRat(Replace(arrBackPz(intBjLayer).name, "/", "\"), "\")
             If cc = 0 Then  '只有图片名称
                 ckw = File.Exists(strDicTemp & "\image\" & Mid(arrBackPz(intBjLayer).name, 1, 1) & "_image\" & arrBackPz(intBjLayer).name)
                 If Not ckw Then
@@ -467,7 +467,7 @@ Module ModDrawBackImage
             '==================================================================================================================
             .myBitmap = New Bitmap(WIDTH0, HEIGHT0)
             .bitmapGraphics = Graphics.FromImage(.myBitmap)
-            cc = funRat(arrBackPz(intBjLayer).name, "\")
+            cc = funRat(Replace(arrBackPz(intBjLayer).name, "/", "\"), "\")
             Dim extBmp As Bitmap, ckw As Boolean
             If cc = 0 Then  '只有图片名称
                 ckw = File.Exists(strDicTemp & "\image\" & Mid(arrBackPz(intBjLayer).name, 1, 1) & "_image\" & arrBackPz(intBjLayer).name)

@@ -28,9 +28,9 @@ Module ModDrawFronImage
         bitmapWork.myBitmap = New bitmap(sltWidth, sltHeight)
         bitmapWork.bitmapGraphics = Graphics.FromImage(bitmapWork.myBitmap)
         bmpOriginal = Nothing
-        ' With no backslash the name is a bare file name in the lesson folder, under a subfolder
+        ' With no backslash or slash the name is a bare file name in the lesson folder, under a subfolder
         ' named by its first character, e.g. "apple.png" is read from image\a_image\apple.png.
-        lngIndexColor = InStrRev(arrFronPz(ModSm.intQjLayer).name, "\")
+        lngIndexColor = InStrRev(Replace(arrFronPz(ModSm.intQjLayer).name, "/", "\"), "\")
         If lngIndexColor = 0 Then
             strMyBheadLetter = Mid(arrFronPz(ModSm.intQjLayer).name, 1, 1)
             If Not System.IO.File.Exists(strDicTemp & "\image\" & strMyBheadLetter & "_image\" & arrFronPz(ModSm.intQjLayer).name) Then

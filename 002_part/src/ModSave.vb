@@ -498,7 +498,7 @@ Module ModSave
                     j = InStr(arrBackPz(0).name, strDicTemp)
                     b = IIf(j > 0, True, False)
                     If b Then
-                        j = InStrRev(arrBackPz(0).name, "\")
+                        j = InStrRev(Replace(arrBackPz(0).name, "/", "\"), "\")
                         arrBackPz(0).name = Mid(arrBackPz(0).name, j + 1)
                     End If
                     strPzc = "/|" & arrBackPz(0).name & "|" & arrBackPz(0).inWay & "|" & arrBackPz(0).Effect & "|" & arrBackPz(0).color1.R.ToString & "," & arrBackPz(0).color1.G.ToString & "," & arrBackPz(0).color1.B.ToString & "|" & arrBackPz(0).color2.R.ToString & "," & arrBackPz(0).color2.G.ToString & "," & arrBackPz(0).color2.B.ToString & "|" & arrBackPz(0).jbWay & "|" & arrBackPz(0).tcWay & "|/"
@@ -558,7 +558,7 @@ Module ModSave
                         Dim b As Boolean
                         b = IIf(j > 0, True, False)
                         If b Then
-                            j = InStrRev(arrFronPz(i).name, "\")
+                            j = InStrRev(Replace(arrFronPz(i).name, "/", "\"), "\")
                             arrFronPz(i).name = Mid(arrFronPz(i).name, j + 1)
                         End If
                         If arrFronPz(i).gifShow Then

@@ -111,6 +111,8 @@ Module ModShowList
         End If
         subBackShow(0)
         '6.前景配置 QJ（第4列）：/|图名[-T]|出现秒|进出方式|x,y|裁切x,y,w,h|宽,高|旋转|透明度|/…，-T 表示GIF动画
+        ' 图层读完以前，显示循环不得显示或移动它（出现秒不小于0）
+        intMcTime = -1
         ReDim arrFronPz(0)
         Try
             If rowPz IsNot Nothing AndAlso Len(rowPz(4).ToString) > 0 Then
@@ -160,6 +162,7 @@ Module ModShowList
             thrCj.Start()
         End If
         '8.计时器推进 intMcTime，前景图层按出现秒进入
+        intMcTime = 0
         myQcmd.Timer状态栏.Enabled = True
         If bolShowPictureStop Then
             bolShowPictureStop = False

@@ -380,7 +380,7 @@ lp0:            '起始位置，首先设置参数
                     ' InStr looks for the three-letter ending anywhere in stBdw, so ".jpeg" passes
                     ' through the "PEG" inside "JPEG".
                     If InStr(stBdw, UCase(strText)) > 0 Then
-                        shortJl = CShort(funRat(strName, "\"))
+                        shortJl = CShort(funRat(strName, Path.DirectorySeparatorChar))
                         myQcmd.ListBoxLb.Items.Add(Mid(strName, shortJl + 1) & Space(20) & "-" & Mid(strName, 1, shortJl))
                     End If
                 Next
@@ -705,7 +705,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                         End If
                         For Each Filecls In Filecll
                             strName = Filecls.FullName
-                            shortJl = CShort(funRat(strName, "\"))
+                            shortJl = CShort(funRat(strName, Path.DirectorySeparatorChar))
                             strTitle = Mid(strName, shortJl + 1)
                             strFind = Right(strTitle, 3)
                             strText = Mid(strTitle, 1, 2)
@@ -1106,7 +1106,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                         ' end in a lowercase "txt" are collected.
                         For Each Filecls In Filecll '把这个类赋值到一个FILE类中
                             strName = Filecls.FullName
-                            shortJl = CShort(funRat(strName, "\"))
+                            shortJl = CShort(funRat(strName, Path.DirectorySeparatorChar))
                             strTitle = Mid(strName, shortJl + 1)
                             strText = Mid(strTitle, 1, 2)
                             strSoundWz = nodeChildren.Text

@@ -1,8 +1,8 @@
 ' Stand-in for the maker's download server. The program reaches it through http_proxy, so each
-' request names the real host; only the path counts. A GET is answered with the file at that path
-' under the content folder (the second argument, "content" by default), with its Content-Length,
-' or with 404. A database asked for as X.mdb is made from X.sql beside it when X.mdb isn't there,
-' in a temporary folder. Each request is written to standard output.
+' request names the real host; only the path counts. A GET is answered with the file at that path,
+' less its first segment, under the content folder (the second argument, "content" by default),
+' with its Content-Length, or with 404. A database asked for as X.mdb is made from X.sql beside it
+' when X.mdb isn't there, in a temporary folder. Each request is written to standard output.
 ' Start: mono server.exe <port> [content folder]
 Module Server
     Sub Main(ByVal args() As String)
@@ -15,7 +15,9 @@ Module Server
         Do
             Dim myContext As Net.HttpListenerContext = myListener.GetContext()
             Dim strPath As String = Uri.UnescapeDataString(myContext.Request.Url.AbsolutePath)
-            Dim strFile As String = Path.Combine(strContent, strPath.TrimStart("/"c))
+            ' The program's download address is a folder on the maker's host, the first segment of
+            ' every path; the content folder stands for that folder.
+            Dim strFile As String = Path.Combine(strContent, strPath.Substring(strPath.IndexOf("/"c, 1) + 1).TrimStart("/"c))
             Dim bytData() As Byte = Nothing
             Try
                 If File.Exists(strFile) Then

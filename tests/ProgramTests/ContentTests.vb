@@ -1,0 +1,100 @@
+Imports System.Reflection
+
+''' <summary>The served pictures and sources: the 编辑 picture trees with the picture window, and 资源出处.</summary>
+<Collection("Program")>
+Public Class ContentTests
+    Private Shared Function Ui(Of T)(ByVal func As Func(Of T)) As T
+        Return ProgramFixture.Ui(func)
+    End Function
+
+    Private Shared Sub Ui(ByVal action As Action)
+        ProgramFixture.Ui(action)
+    End Sub
+
+    ''' <summary>Raises a control's On… event as the user's click does.</summary>
+    Private Shared Sub Raise(ByVal ctl As Object, ByVal strOn As String, ByVal e As EventArgs)
+        Ui(Sub() ctl.GetType().GetMethod(strOn, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(ctl, {e}))
+    End Sub
+
+    ''' <summary>返回 from the last test's mode, 文件 → 英语词句 → 一年级, 音码 "C", then the entry "cat".</summary>
+    Private Shared Sub ShowCat()
+        Raise(myQcmd.labelBack, "OnClick", EventArgs.Empty)
+        Ui(Sub() myQcmd.英语词句Menu.PerformClick())
+        Ui(Sub() myQcmd.一年级Menu.PerformClick())
+        Ui(Sub() myQcmd.音码Menu.PerformClick())
+        SelectNode("C")
+        Ui(Sub() myQcmd.ListBoxLb.SelectedIndex = myQcmd.ListBoxLb.Items.IndexOf("cat"))
+        Raise(myQcmd.ListBoxLb, "OnClick", EventArgs.Empty)
+    End Sub
+
+    Private Shared Sub SelectNode(ByVal ParamArray strPath() As String)
+        Ui(Sub()
+               Dim nodes As TreeNodeCollection = myQcmd.TreeView1.Nodes, node As TreeNode = Nothing
+               For Each strText As String In strPath
+                   node = nodes.Cast(Of TreeNode).First(Function(n) n.Text = strText) : nodes = node.Nodes
+               Next
+               myQcmd.TreeView1.SelectedNode = Nothing
+               myQcmd.TreeView1.SelectedNode = node
+           End Sub)
+    End Sub
+
+    ''' <summary>Clicks a grid cell by row and column name.</summary>
+    Private Shared Sub ClickCell(ByVal intRow As Integer, ByVal strCol As String)
+        Dim intCol As Integer = Ui(Function() myQcmd.DataGridView1.Columns(strCol).Index)
+        Ui(Sub() myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(intCol, intRow))
+        Raise(myQcmd.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(intCol, intRow))
+    End Sub
+
+    Private Shared Function Pictures() As String()
+        Return Ui(Function() collPicture.Cast(Of String).Select(Function(s) Path.GetFileName(s)).OrderBy(Function(s) s).ToArray)
+    End Function
+
+    <Fact>
+    Public Sub AScenePictureChosenInThePictureWindowBecomesTheBackground()
+        ShowCat()
+        Ui(Sub() myQcmd.背景Menu.PerformClick())
+        Try
+            ClickCell(0, "image")
+            SelectNode("场景", "湖海")
+            Assert.Equal({"CH湖光山色.jpg", "CH碧海蓝天.jpg"}, Pictures())
+            Assert.True(File.Exists("/Mshnxp/ysimage/C_image/CH_image.txt"))
+            ProgramFixture.WaitFor(Function() Ui(Function() arrSLT IsNot Nothing AndAlso arrSLT(1, 2) <> Nothing))
+            Raise(ForPic.Itself, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, CInt(Val(arrSLT(1, 0))) + 2, CInt(Val(arrSLT(1, 1))) + 2, 0))
+            Assert.Equal(arrSLT(1, 2), arrBackPz(0).name)
+            Assert.Equal(Image.FromFile(arrSLT(1, 2)).Size, arrBackPz(0).image.Size)
+            Assert.Same(arrBackPz(0).image, Ui(Function() myQcmd.DataGridView1.Rows(0).Cells("image").Value))
+        Finally
+            Raise(myQcmd.labelBack, "OnClick", EventArgs.Empty)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AForegroundCategoryListsItsServedPictures()
+        ShowCat()
+        Ui(Sub() myQcmd.前景Menu.PerformClick())
+        Try
+            ClickCell(0, "image")
+            SelectNode("情感", "欢喜")
+            Assert.Equal({"QH欢喜一.gif", "QH欢喜二.gif"}, Pictures())
+            Assert.True(File.Exists("/Mshnxp/ysimage/Q_image/QH_image.txt"))
+        Finally
+            Raise(myQcmd.labelBack, "OnClick", EventArgs.Empty)
+        End Try
+    End Sub
+
+    ''' <summary>The entry's foreground is saved by bare name; the background is a full path, as the picture window sets it.</summary>
+    <Fact>
+    Public Sub 资源出处NamesTheSourcesOfTheEntrysPicturesByFileName()
+        ShowCat()
+        arrBackPz(0).name = "/Mshnxp/ysimage/C_image/CH碧海蓝天.jpg"
+        Dim strText As String = Nothing
+        myQcmd.BeginInvoke(New Action(Sub() Raise(myQcmd.labelSpeaker, "OnClick", EventArgs.Empty)))
+        Dim box As Func(Of Form) = Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal)
+        ProgramFixture.WaitFor(Function() Ui(Function() box() IsNot Nothing))
+        Ui(Sub()
+               strText = CStr(box().GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box()))
+               box().DialogResult = DialogResult.OK
+           End Sub)
+        Assert.Equal("背景图来源：本项目自制的占位图片" & vbCr & "前景图来源：" & vbCrLf & "本项目自制的占位图片" & vbCrLf & "声音素材来源：暂未知，敬请原作者告知。" & vbCrLf & "向原作者致敬！", strText)
+    End Sub
+End Class

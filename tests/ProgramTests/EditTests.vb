@@ -1,0 +1,252 @@
+Imports System.Reflection
+
+''' <summary>编辑 → 文字/声音/背景/前景 and 学习 → 壁纸识记 → 调整壁纸布局, then the rules they rest on.</summary>
+<Collection("Program")>
+Public Class EditTests
+    Private Shared Function Ui(Of T)(ByVal func As Func(Of T)) As T
+        Return ProgramFixture.Ui(func)
+    End Function
+
+    Private Shared Sub Ui(ByVal action As Action)
+        ProgramFixture.Ui(action)
+    End Sub
+
+    ''' <summary>Raises a control's Click (or another On… event) as the user's click does.</summary>
+    Private Shared Sub Raise(ByVal ctl As Object, ByVal strOn As String, ByVal e As EventArgs)
+        Ui(Sub() ctl.GetType().GetMethod(strOn, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(ctl, {e}))
+    End Sub
+
+    Private Shared Sub Click(ByVal ctl As Object)
+        Raise(ctl, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>返回 from whatever mode the last test left, then 文件 → 汉语词句.</summary>
+    Private Shared Sub OpenDictionary()
+        Click(myQcmd.labelBack)
+        Ui(Sub() myQcmd.汉语词句Menu.PerformClick())
+    End Sub
+
+    ''' <summary>文件 → 汉语词句, 音码 "Y", click the first entry.</summary>
+    Private Shared Sub ShowEntry()
+        OpenDictionary()
+        Ui(Sub() myQcmd.音码Menu.PerformClick())
+        Ui(Sub() myQcmd.搜索Text.Text = "Y")
+        Click(myQcmd.搜索Text)
+        Click(myQcmd.labelSeek)
+        ClickItem(0)
+        ProgramFixture.WaitFor(Function() Ui(Function() myQcmd.编辑Menu.Enabled))
+    End Sub
+
+    ''' <summary>Clicks list item intIndex.</summary>
+    Private Shared Sub ClickItem(ByVal intIndex As Integer)
+        ProgramFixture.WaitFor(Function() Ui(Function() myQcmd.ListBoxLb.Items.Count > intIndex))
+        Ui(Sub() myQcmd.ListBoxLb.SelectedIndex = intIndex)
+        Click(myQcmd.ListBoxLb)
+    End Sub
+
+    ''' <summary>Chooses a tree node by its path of texts, as a click does.</summary>
+    Private Shared Sub SelectNode(ByVal ParamArray strPath() As String)
+        Ui(Sub()
+               Dim nodes As TreeNodeCollection = myQcmd.TreeView1.Nodes
+               Dim node As TreeNode = Nothing
+               For Each strText As String In strPath
+                   node = nodes.Cast(Of TreeNode).First(Function(n) n.Text = strText)
+                   nodes = node.Nodes
+               Next
+               myQcmd.TreeView1.SelectedNode = Nothing
+               myQcmd.TreeView1.SelectedNode = node
+           End Sub)
+    End Sub
+
+    ''' <summary>Clicks a grid cell by row and column name.</summary>
+    Private Shared Sub ClickCell(ByVal intRow As Integer, ByVal strCol As String)
+        Dim intCol As Integer = Ui(Function() myQcmd.DataGridView1.Columns(strCol).Index)
+        Ui(Sub() myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(intCol, intRow))
+        Raise(myQcmd.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(intCol, intRow))
+    End Sub
+
+    ''' <summary>Chooses a value in the current cell's drop-down list, as the user does.</summary>
+    Private Shared Sub Choose(ByVal strValue As String)
+        Ui(Sub()
+               myQcmd.DataGridView1.BeginEdit(True)
+               CType(myQcmd.DataGridView1.EditingControl, ComboBox).SelectedItem = strValue
+           End Sub)
+    End Sub
+
+    ''' <summary>Presses at (x,y) on picCtrl and moves the mouse by (dx,dy) with the left button held.</summary>
+    Private Shared Sub Drag(ByVal x As Integer, ByVal y As Integer, ByVal dx As Integer, ByVal dy As Integer)
+        Raise(myQcmd.picCtrl, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+        Raise(myQcmd.picCtrl, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, x + dx, y + dy, 0))
+    End Sub
+
+    ''' <summary>Clicks the first thumbnail in the picture window.</summary>
+    Private Shared Sub ClickThumbnail()
+        ProgramFixture.WaitFor(Function() Ui(Function() arrSLT IsNot Nothing AndAlso arrSLT(0, 2) <> Nothing), 60)
+        Raise(ForPic.Itself, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, CInt(Val(arrSLT(0, 0))) + 2, CInt(Val(arrSLT(0, 1))) + 2, 0))
+    End Sub
+
+    ''' <summary>One column of the entry's hybj0 row, read through the program's database layer.</summary>
+    Private Shared Function SavedColumn(ByVal strCol As String) As String
+        Dim asm As Assembly = GetType(ForQcmd).Assembly
+        Dim cn As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbConnection"), "Data Source=/Mshnxp/data/hybj0.mdb")
+        Dim da As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbDataAdapter"), "select " & strCol & " from hybj0 where ID = " & intCmId, cn)
+        Dim ds As New DataSet
+        da.Fill(ds, "T")
+        cn.Close()
+        Return ds.Tables(0).Rows(0)(0).ToString
+    End Function
+
+    <Fact>
+    Public Sub EditWordEffectIsSaved()
+        ShowEntry()
+        Ui(Sub() myQcmd.文字Menu.PerformClick())
+        ClickCell(0, "wordEffect")
+        Choose("浮雕")
+        Click(myQcmd.labelOk)
+        Assert.Equal("浮雕", arrWordPz(0).style)
+        Click(myQcmd.labelSave)
+        Assert.Contains("|浮雕|", SavedColumn("WZ"))
+    End Sub
+
+    <Fact>
+    Public Sub EditSoundIsSaved()
+        ShowEntry()
+        Ui(Sub() myQcmd.声音Menu.PerformClick())
+        ClickCell(0, "soundName")
+        SelectNode("声效", "自然")
+        ClickItem(0)
+        Dim strName As String = Ui(Function() CStr(myQcmd.ListBoxLb.Items(0)))
+        Assert.Equal(strName, arrSoundPz(0).name)
+        ClickCell(0, "playNum")
+        Choose("3 次")
+        Click(myQcmd.labelOk)
+        Click(myQcmd.labelSave)
+        Assert.StartsWith("/|" & strName & "|", SavedColumn("SY"))
+        Assert.EndsWith("|3|/", SavedColumn("SY"))
+    End Sub
+
+    <Fact>
+    Public Sub EditBackgroundIsSaved()
+        ShowEntry()
+        Ui(Sub() myQcmd.背景Menu.PerformClick())
+        ClickCell(0, "image")
+        SelectNode("场景", "山地")
+        ClickThumbnail()
+        Dim strName As String = Path.GetFileName(arrSLT(0, 2))
+        Assert.Equal(arrSLT(0, 2), arrBackPz(0).name)
+        Click(myQcmd.labelSave)
+        Assert.StartsWith("/|" & strName & "|", SavedColumn("BJ"))
+    End Sub
+
+    <Fact>
+    Public Sub EditForegroundIsSaved()
+        ShowEntry()
+        Ui(Sub() myQcmd.前景Menu.PerformClick())
+        ClickCell(0, "image")
+        SelectNode("动物", "鸟类")
+        ClickThumbnail()
+        Dim strName As String = Path.GetFileName(arrSLT(0, 2))
+        Assert.NotNull(arrFronPz(0).image)
+        ClickCell(0, "location")
+        Dim pt As Point = Ui(Function() myQcmd.picCtrl.Location)
+        Drag(20, 20, 7, 9)
+        Click(myQcmd.labelOk)
+        Assert.Equal(New Point(pt.X + 7, pt.Y + 9), arrFronPz(0).location)
+        Click(myQcmd.labelSave)
+        Assert.StartsWith("/|" & strName, SavedColumn("QJ"))
+        Assert.Contains("|" & (pt.X + 7) & "," & (pt.Y + 9) & "|", SavedColumn("QJ"))
+    End Sub
+
+    <Fact>
+    Public Sub WallpaperLayoutIsSaved()
+        Dim strConfig() As String = File.ReadAllLines("data/config.ini")
+        Try
+            OpenDictionary()
+            Ui(Sub() myQcmd.调整壁纸布局Menu.PerformClick())
+            SelectNode("远程墙纸")
+            ClickItem(0)
+            Dim strWall As String = Ui(Function() CStr(myQcmd.ListBoxLb.Items(0)))
+            Assert.EndsWith("/" & strWall, File.ReadAllLines("data/config.ini")(5))
+            Dim pt As Point = Ui(Function() myQcmd.picCtrl.Location)
+            Drag(10, 10, 30, 40)
+            Assert.Equal((pt.X + 30) & "," & (pt.Y + 40), Ui(Function() myQcmd.TextBox1.Text))
+            Click(myQcmd.labelSave)
+            Dim sz As Size = Screen.PrimaryScreen.Bounds.Size
+            Assert.Equal(Int((pt.X + 30) * sz.Width / WIDTH0) & "," & Int((pt.Y + 40) * sz.Height / HEIGHT0), File.ReadAllLines("data/config.ini")(4))
+        Finally
+            File.WriteAllLines("data/config.ini", strConfig)
+        End Try
+    End Sub
+    ' ---- the rules the jobs rest on ----
+
+    <Fact>
+    Public Sub AnotherCellIsRefusedUntilThePendingEditIsConfirmed()
+        ShowEntry()
+        Ui(Sub() myQcmd.文字Menu.PerformClick())
+        ClickCell(1, "wordEffect")
+        Assert.Equal(Cursors.Arrow, Ui(Function() myQcmd.labelOk.Cursor))
+        Dim intCol As Integer = Ui(Function() myQcmd.DataGridView1.Columns("inWay").Index)
+        Ui(Sub() myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(intCol, 2))
+        ' The refusal shows a message box: click the cell from a posted message, then close the box.
+        Ui(Sub() myQcmd.BeginInvoke(Sub() Raise(myQcmd.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(intCol, 2))))
+        Dim frmBox As Form = Nothing
+        ProgramFixture.WaitFor(Function() Ui(Function()
+                                                  frmBox = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "友情提示")
+                                                  Return frmBox IsNot Nothing
+                                              End Function))
+        Ui(Sub() frmBox.Close())
+        ProgramFixture.WaitFor(Function() Ui(Function() Not frmBox.Visible))
+        Assert.Equal(New Point(myQcmd.DataGridView1.Columns("wordEffect").Index, 1), Ui(Function() myQcmd.DataGridView1.CurrentCellAddress))
+        Click(myQcmd.labelCancel)
+        Assert.Equal(Cursors.No, Ui(Function() myQcmd.labelOk.Cursor))
+    End Sub
+
+    <Fact>
+    Public Sub AddingAndDeletingATextLayerKeepArrayAndGridInStep()
+        ShowEntry()
+        Ui(Sub() myQcmd.文字Menu.PerformClick())
+        Dim intRows As Integer = arrWordPz.Length
+        Ui(Sub() myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(0, 2))
+        Click(myQcmd.labelAddLayer)
+        Assert.Equal(intRows + 1, arrWordPz.Length)
+        Assert.Equal(intRows + 1, Ui(Function() myQcmd.DataGridView1.RowCount))
+        Assert.Equal(arrWordPz(2).font, arrWordPz(intRows).font)
+        Assert.Equal("辅助", Ui(Function() myQcmd.DataGridView1.Rows(intRows).HeaderCell.Value))
+        Ui(Sub() myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(0, intRows))
+        Click(myQcmd.labelDelLayer)
+        Assert.Equal(intRows, arrWordPz.Length)
+        Assert.Equal(intRows, Ui(Function() myQcmd.DataGridView1.RowCount))
+    End Sub
+
+    <Fact>
+    Public Sub DraggingTheFrameEdgesResizesIt()
+        ShowEntry()
+        Ui(Sub() myQcmd.文字Menu.PerformClick())
+        ClickCell(0, "size")
+        Dim rect As Rectangle = Ui(Function() myQcmd.picCtrl.Bounds)
+        Drag(rect.Width - 2, rect.Height - 2, 10, 6)
+        Assert.Equal(New Rectangle(rect.X, rect.Y, rect.Width + 10, rect.Height + 6), Ui(Function() myQcmd.picCtrl.Bounds))
+        Drag(2, rect.Height \ 2, 4, 0)
+        Assert.Equal(New Rectangle(rect.X + 4, rect.Y, rect.Width + 6, rect.Height + 6), Ui(Function() myQcmd.picCtrl.Bounds))
+        Drag(rect.Width \ 2, rect.Height - 2, 0, -rect.Height)
+        Assert.Equal(10, Ui(Function() myQcmd.picCtrl.Height))
+        Click(myQcmd.labelOk)
+        Assert.Equal(New SizeF(rect.Width + 6, 10), arrWordPz(0).size)
+        Assert.Equal(New Point(rect.X + 4, rect.Y), arrWordPz(0).location)
+    End Sub
+
+    <Fact>
+    Public Sub PreviewFliesTheTextInAndPutsItBack()
+        ShowEntry()
+        Ui(Sub() myQcmd.文字Menu.PerformClick())
+        Dim pt As Point = arrWordPz(0).location
+        ClickCell(0, "inWay")
+        Choose("自左飞入")
+        Click(myQcmd.labelSeek)
+        Assert.StartsWith("自左飞入", arrWordPz(0).inway)
+        ProgramFixture.WaitFor(Function() arrWordPz(0).location.X < pt.X)
+        ProgramFixture.WaitFor(Function() bolWzthreCancel)
+        Assert.Equal(pt, arrWordPz(0).location)
+        Assert.False(arrWordPz(0).move)
+    End Sub
+End Class
