@@ -75,8 +75,11 @@ Public Class EditTests
 
     ''' <summary>Presses at (x,y) on picCtrl and moves the mouse by (dx,dy) with the left button held.</summary>
     Private Shared Sub Drag(ByVal x As Integer, ByVal y As Integer, ByVal dx As Integer, ByVal dy As Integer)
-        Raise(myQcmd.picCtrl, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
-        Raise(myQcmd.picCtrl, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, x + dx, y + dy, 0))
+        ' In one UI call, so that no pointer event of the display's own comes in between
+        Ui(Sub()
+               Raise(myQcmd.picCtrl, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+               Raise(myQcmd.picCtrl, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, x + dx, y + dy, 0))
+           End Sub)
     End Sub
 
     ''' <summary>Clicks the first thumbnail in the picture window.</summary>
@@ -197,8 +200,9 @@ Public Class EditTests
         Ui(Sub() frmBox.Close())
         ProgramFixture.WaitFor(Function() Ui(Function() Not frmBox.Visible))
         Assert.Equal(New Point(myQcmd.DataGridView1.Columns("wordEffect").Index, 1), Ui(Function() myQcmd.DataGridView1.CurrentCellAddress))
-        Click(myQcmd.labelCancel)
-        Assert.Equal(Cursors.No, Ui(Function() myQcmd.labelOk.Cursor))
+        Click(myQcmd.labelOk)
+        ClickCell(2, "inWay")
+        Assert.Equal("," & 2 & "," & intCol & ",", Ui(Function() myQcmd.TextBox1.Text))
     End Sub
 
     <Fact>
@@ -228,7 +232,7 @@ Public Class EditTests
         Assert.Equal(New Rectangle(rect.X, rect.Y, rect.Width + 10, rect.Height + 6), Ui(Function() myQcmd.picCtrl.Bounds))
         Drag(2, rect.Height \ 2, 4, 0)
         Assert.Equal(New Rectangle(rect.X + 4, rect.Y, rect.Width + 6, rect.Height + 6), Ui(Function() myQcmd.picCtrl.Bounds))
-        Drag(rect.Width \ 2, rect.Height - 2, 0, -rect.Height)
+        Drag(rect.Width \ 2, rect.Height + 4, 0, -rect.Height - 10)
         Assert.Equal(10, Ui(Function() myQcmd.picCtrl.Height))
         Click(myQcmd.labelOk)
         Assert.Equal(New SizeF(rect.Width + 6, 10), arrWordPz(0).size)
