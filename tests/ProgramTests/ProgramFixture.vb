@@ -21,6 +21,9 @@ Public Class ProgramFixture
             thrUi.Start()
             WaitFor(Function() Application.OpenForms.Count > 0, 60)
             WaitFor(Function() Ui(Function() myQcmd.Visible), 60)
+            ' The pointer goes to the screen's corner, off the window, so that no real mouse
+            ' move comes between a test's own mouse events.
+            Ui(Sub() Cursor.Position = Point.Empty)
             bolStarted = True
         End SyncLock
     End Sub
