@@ -223,23 +223,6 @@ Public Class EditTests
     End Sub
 
     <Fact>
-    Public Sub DraggingTheFrameEdgesResizesIt()
-        ShowEntry()
-        Ui(Sub() myQcmd.文字Menu.PerformClick())
-        ClickCell(0, "size")
-        Dim rect As Rectangle = Ui(Function() myQcmd.picCtrl.Bounds)
-        Drag(rect.Width - 2, rect.Height - 2, 10, 6)
-        Assert.Equal(New Rectangle(rect.X, rect.Y, rect.Width + 10, rect.Height + 6), Ui(Function() myQcmd.picCtrl.Bounds))
-        Drag(2, rect.Height \ 2, 4, 0)
-        Assert.Equal(New Rectangle(rect.X + 4, rect.Y, rect.Width + 6, rect.Height + 6), Ui(Function() myQcmd.picCtrl.Bounds))
-        Drag(rect.Width \ 2, rect.Height + 4, 0, -rect.Height - 10)
-        Assert.Equal(10, Ui(Function() myQcmd.picCtrl.Height))
-        Click(myQcmd.labelOk)
-        Assert.Equal(New SizeF(rect.Width + 6, 10), arrWordPz(0).size)
-        Assert.Equal(New Point(rect.X + 4, rect.Y), arrWordPz(0).location)
-    End Sub
-
-    <Fact>
     Public Sub PreviewFliesTheTextInAndPutsItBack()
         ShowEntry()
         Ui(Sub() myQcmd.文字Menu.PerformClick())

@@ -30,12 +30,23 @@ Public Class ProgramFixture
 
     ''' <summary>Runs an action on the program's UI thread.</summary>
     Public Shared Sub Ui(ByVal action As Action)
+        Settle()
         Application.OpenForms(0).Invoke(action)
     End Sub
 
     Public Shared Function Ui(Of T)(ByVal func As Func(Of T)) As T
+        Settle()
         Return CType(Application.OpenForms(0).Invoke(func), T)
     End Function
+
+    ''' <summary>
+    ''' A user's next click comes after the picture loop has ended once it was told to stop; under
+    ''' Mono the worker stays busy until its loop returns. A modal window may hold the loop, so
+    ''' the wait is short.
+    ''' </summary>
+    Private Shared Sub Settle()
+        SpinWait.SpinUntil(Function() Not (bolShowPictureStop AndAlso myQcmd.BackgroundWorkerShow.IsBusy), 2000)
+    End Sub
 
     ''' <summary>Waits until the condition holds, letting the UI thread work meanwhile.</summary>
     Public Shared Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal intSeconds As Integer = 20)
