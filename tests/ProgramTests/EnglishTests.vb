@@ -115,10 +115,10 @@ Public Class EnglishTests
 
     <Fact>
     Public Sub 播放ReadsTheWordInEnglishAndItsMeaningInChinese()
-        Choose(Function() myQcmd.一年级Menu, Function() myQcmd.音码Menu, "F")
-        ClickItem("fox")
+        Choose(Function() myQcmd.一年级Menu, Function() myQcmd.音码Menu, "C")
+        ClickItem("cut")
         Dim strOut As String = Spoken(Sub() Handler("labelPlay_Click"))
-        Assert.Equal("SAPI voice=409 rate=1 text=fox" & vbLf & "SAPI voice=804 rate=5 text=n. 狐狸" & vbLf, strOut.Replace(vbCr, ""))
+        Assert.Equal("SAPI voice=409 rate=1 text=cut" & vbLf & "SAPI voice=804 rate=5 text=v. 切" & vbLf, strOut.Replace(vbCr, ""))
     End Sub
 
     <Fact>
