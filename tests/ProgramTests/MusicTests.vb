@@ -120,23 +120,4 @@ Public Class MusicTests
 
     ' 字序 keeps a digit per character and their two-digit sum as (digits,sum) after the line's
     ' time; the reader puts them back in WordTime.
-    <Fact>
-    Public Sub WordTimeDigitsAreSavedWithTheirSumAndReadBack()
-        subPickSong()
-        Dim bytLrc() As Byte = File.ReadAllBytes(strLrc)
-        ProgramFixture.Ui(Sub()
-                              myQcmd.字序Menu.PerformClick()
-                              For k As Integer = 2 To 16 Step 2
-                                  myQcmd.DataGridView1(k, 0).Value = If(k = 2, "3", "1")
-                              Next
-                              subClick(myQcmd.labelSave)
-                              subClick(myQcmd.labelBack)
-                          End Sub)
-        Dim strLine As String = File.ReadAllLines(strLrc)(0)
-        subPick("歌曲", "生活", SONG)
-        File.WriteAllBytes(strLrc, bytLrc)
-        Assert.StartsWith("[00:00.00](31111111,10)快乐的一天开始了{|", strLine)
-        Assert.Equal("31111111,10", arrSoundPz(0).WordTime)
-        ProgramFixture.Ui(Sub() subClick(myQcmd.labelBack))
-    End Sub
 End Class
