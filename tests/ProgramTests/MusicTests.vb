@@ -117,7 +117,4 @@ Public Class MusicTests
         Assert.StartsWith("简介", strSql)
         ProgramFixture.Ui(Sub() subClick(myQcmd.labelBack))
     End Sub
-
-    ' 字序 keeps a digit per character and their two-digit sum as (digits,sum) after the line's
-    ' time; the reader puts them back in WordTime.
 End Class
