@@ -191,7 +191,7 @@ Partial Public Class ForQcmd
                 If strCurrentWord = "" Then Exit Sub
             End If
             '访问谷歌字典的网站
-            System.Diagnostics.Process.Start("http://www.google.com/dictionary?q=" & strCurrentWord & "&hl=zh-CN&langpair=en|zh-CN")
+            System.Diagnostics.Process.Start("xdg-open", "http://www.google.com/dictionary?q=" & strCurrentWord & "&hl=zh-CN&langpair=en|zh-CN")
             Return
         End If
         If strDoType = "文件-汉语词句" Then
@@ -208,18 +208,18 @@ Partial Public Class ForQcmd
                     If Mid(strurl, 1, 4) = "http" Then
                         Dim uriLink As Uri = Nothing
                         If Uri.TryCreate(strurl, UriKind.Absolute, uriLink) AndAlso (uriLink.Scheme = Uri.UriSchemeHttp OrElse uriLink.Scheme = Uri.UriSchemeHttps) Then
-                            System.Diagnostics.Process.Start(uriLink.AbsoluteUri)
+                            System.Diagnostics.Process.Start("xdg-open", uriLink.AbsoluteUri)
                         Else
-                            Process.Start("http://www.baidu.com/s?tn=sitehao123&word=" & ListBoxLb.Items(ListBoxLb.SelectedIndex))
+                            Process.Start("xdg-open", "http://www.baidu.com/s?tn=sitehao123&word=" & ListBoxLb.Items(ListBoxLb.SelectedIndex))
                         End If
                     Else
-                        System.Diagnostics.Process.Start("http://baike.baidu.com/view/" & strurl & ".htm")
+                        System.Diagnostics.Process.Start("xdg-open", "http://baike.baidu.com/view/" & strurl & ".htm")
                     End If
                 Else
-                    Process.Start("http://www.baidu.com/s?tn=sitehao123&word=" & ListBoxLb.Items(ListBoxLb.SelectedIndex))
+                    Process.Start("xdg-open", "http://www.baidu.com/s?tn=sitehao123&word=" & ListBoxLb.Items(ListBoxLb.SelectedIndex))
                 End If
             Catch ex As Exception
-                Process.Start("http://www.baidu.com/s?tn=sitehao123&word=" & ListBoxLb.Items(ListBoxLb.SelectedIndex))
+                Process.Start("xdg-open", "http://www.baidu.com/s?tn=sitehao123&word=" & ListBoxLb.Items(ListBoxLb.SelectedIndex))
             End Try
         End If
     End Sub

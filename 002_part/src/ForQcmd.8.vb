@@ -303,7 +303,7 @@ Partial Public Class ForQcmd
 
     Private Sub 帮助ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 帮助ToolStripMenuItem1.Click
         If bolNet = True Then
-            System.Diagnostics.Process.Start("http://www.learnsoft.example/downdata/data/help.htm")
+            System.Diagnostics.Process.Start("xdg-open", "http://www.learnsoft.example/downdata/data/help.htm")
         Else
             提示Status.Text = "因网络问题，不能联接服务器!"
             intCdlTime = 0
@@ -339,7 +339,7 @@ Partial Public Class ForQcmd
         If Val(sngBbhLocal) > Val(sngBbh) Then
             sngResult = MsgBox("发现新版本，是否马上下载新版本？", MsgBoxStyle.YesNo, "友情提示")
             If sngResult = 6 Then
-                Call System.Diagnostics.Process.Start("http://www.onlinedown.net/soft/69601.htm")
+                Call System.Diagnostics.Process.Start("xdg-open", "http://www.onlinedown.net/soft/69601.htm")
             End If
         Else
             Me.LabTpts.Image = Image.FromFile(strDicAppl + "/image/Icon/常用图片/RQ动态手指.gif")

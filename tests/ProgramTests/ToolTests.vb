@@ -121,6 +121,18 @@ Public Class ToolTests
     End Sub
 
     <Fact>
+    Public Sub HelpOnlineHandsTheHelpPageToTheBrowser()
+        Dim bolNetWas As Boolean = bolNet
+        bolNet = True
+        Try
+            Ui(Sub() myQcmd.帮助ToolStripMenuItem1.PerformClick())
+            ProgramFixture.WaitFor(Function() File.Exists(Environment.GetEnvironmentVariable("STUB_LOG")) AndAlso File.ReadAllText(Environment.GetEnvironmentVariable("STUB_LOG")).Contains("xdg-open http://www.learnsoft.example/downdata/data/help.htm"))
+        Finally
+            bolNet = bolNetWas
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UpgradingWithTheServersVersionNoNewerSaysThisIsTheLatest()
         Ui(Sub() myQcmd.升级Menu.PerformClick())
         Assert.Equal("当前版本已是最新版的！", Ui(Function() myQcmd.提示Status.Text))
