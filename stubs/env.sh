@@ -1,9 +1,9 @@
 # Sourced by tests/run and 002_part/start: the run environment of the program (shared/DESIGN.md).
 # Builds the server stand-in and starts it, starts Xvfb when no display is set, and exports the
-# culture, the path mapping, the browser stand-in and the proxy that points the program at the
-# server stand-in.
+# culture, the path mapping, the browser and sound-card stand-ins and the proxy that points the
+# program at the server stand-in.
 export LANG=zh_CN.UTF-8 MONO_IOMAP=all DOTNET_CLI_UI_LANGUAGE=en DOTNET_CLI_TELEMETRY_OPTOUT=1
-export PATH="$PWD/stubs/browser:$PATH"
+export PATH="$PWD/stubs/browser:$PATH" ALSA_CONFIG_PATH="$PWD/stubs/asound.conf"
 PART_PORT=${PART_PORT:-8123}
 PART_TMP=${PART_TMP:-/tmp/part-run}
 mkdir -p "$PART_TMP"
