@@ -3,19 +3,6 @@ Imports System.Reflection
 ''' <summary>The served pictures and sources: the 编辑 picture trees with the picture window, and 资源出处.</summary>
 <Collection("Program")>
 Public Class ContentTests
-    Private Shared Function Ui(Of T)(ByVal func As Func(Of T)) As T
-        Return ProgramFixture.Ui(func)
-    End Function
-
-    Private Shared Sub Ui(ByVal action As Action)
-        ProgramFixture.Ui(action)
-    End Sub
-
-    ''' <summary>Raises a control's On… event as the user's click does.</summary>
-    Private Shared Sub Raise(ByVal ctl As Object, ByVal strOn As String, ByVal e As EventArgs)
-        Ui(Sub() ctl.GetType().GetMethod(strOn, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(ctl, {e}))
-    End Sub
-
     ''' <summary>返回 from the last test's mode, 文件 → 英语词句 → 一年级, 音码 "C", then the entry "cat".</summary>
     Private Shared Sub ShowCat()
         Raise(myQcmd.labelBack, "OnClick", EventArgs.Empty)
@@ -25,24 +12,6 @@ Public Class ContentTests
         SelectNode("C")
         Ui(Sub() myQcmd.ListBoxLb.SelectedIndex = myQcmd.ListBoxLb.Items.IndexOf("cat"))
         Raise(myQcmd.ListBoxLb, "OnClick", EventArgs.Empty)
-    End Sub
-
-    Private Shared Sub SelectNode(ByVal ParamArray strPath() As String)
-        Ui(Sub()
-               Dim nodes As TreeNodeCollection = myQcmd.TreeView1.Nodes, node As TreeNode = Nothing
-               For Each strText As String In strPath
-                   node = nodes.Cast(Of TreeNode).First(Function(n) n.Text = strText) : nodes = node.Nodes
-               Next
-               myQcmd.TreeView1.SelectedNode = Nothing
-               myQcmd.TreeView1.SelectedNode = node
-           End Sub)
-    End Sub
-
-    ''' <summary>Clicks a grid cell by row and column name.</summary>
-    Private Shared Sub ClickCell(ByVal intRow As Integer, ByVal strCol As String)
-        Dim intCol As Integer = Ui(Function() myQcmd.DataGridView1.Columns(strCol).Index)
-        Ui(Sub() myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(intCol, intRow))
-        Raise(myQcmd.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(intCol, intRow))
     End Sub
 
     Private Shared Function Pictures() As String()

@@ -4,32 +4,12 @@ Imports System.Reflection
 ''' <summary>The Chinese dictionary's jobs on the served data, then the Jet stand-in they rest on.</summary>
 <Collection("Program")>
 Public Class DictionaryTests
-    Private Shared Function Ui(Of T)(ByVal func As Func(Of T)) As T
-        Return ProgramFixture.Ui(func)
-    End Function
-
-    Private Shared Sub Ui(ByVal action As Action)
-        ProgramFixture.Ui(action)
-    End Sub
-
-    ''' <summary>Runs a private event handler of the main window, as the control's event does.</summary>
-    Private Shared Sub Handler(ByVal strName As String, ByVal e As EventArgs)
-        Ui(Sub() GetType(ForQcmd).GetMethod(strName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(myQcmd, {myQcmd, e}))
-    End Sub
-
     ''' <summary>文件 → 汉语词句, then a 方式 item and (when given) a tree node "parent/child".</summary>
     Private Shared Sub Choose(ByVal mnuMethod As Func(Of ToolStripMenuItem), Optional ByVal strNode As String = Nothing)
         Ui(Sub() myQcmd.汉语词句Menu.PerformClick())
         Ui(Sub() mnuMethod().PerformClick())
         If strNode Is Nothing Then Exit Sub
-        Ui(Sub()
-               Dim nodes As TreeNodeCollection = myQcmd.TreeView1.Nodes, node As TreeNode = Nothing
-               For Each strPart As String In strNode.Split("/"c)
-                   node = nodes.Cast(Of TreeNode).First(Function(n) n.Text = strPart) : nodes = node.Nodes
-               Next
-               myQcmd.TreeView1.SelectedNode = Nothing
-               myQcmd.TreeView1.SelectedNode = node
-           End Sub)
+        SelectNode(strNode.Split("/"c))
     End Sub
 
     ''' <summary>Types into the search box, clicks it and presses Enter.</summary>
@@ -38,14 +18,6 @@ Public Class DictionaryTests
         Handler("搜索Text_Click", EventArgs.Empty)
         Handler("搜索Text_KeyDown", New KeyEventArgs(Keys.Enter))
     End Sub
-
-    Private Shared Function Items() As String()
-        Return Ui(Function() myQcmd.ListBoxLb.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray)
-    End Function
-
-    Private Shared Function Status() As String
-        Return Ui(Function() myQcmd.提示Status.Text)
-    End Function
 
     Private Shared Sub ClickItem(ByVal intIndex As Integer)
         Ui(Sub() myQcmd.ListBoxLb.SelectedIndex = intIndex)

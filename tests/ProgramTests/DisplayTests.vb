@@ -3,14 +3,6 @@ Imports System.Reflection
 ''' <summary>Showing a dictionary entry (a click on a list item), then the rules it rests on.</summary>
 <Collection("Program")>
 Public Class DisplayTests
-    Private Shared Function Ui(Of T)(ByVal func As Func(Of T)) As T
-        Return ProgramFixture.Ui(func)
-    End Function
-
-    Private Shared Sub Ui(ByVal action As Action)
-        ProgramFixture.Ui(action)
-    End Sub
-
     ''' <summary>文件 → 汉语词句, 方式 → 字数, then the tree node 四个字 (31 entries, in ID order).</summary>
     Private Shared Sub QueryIdioms()
         Ui(Sub() myQcmd.汉语词句Menu.PerformClick())

@@ -3,19 +3,6 @@ Imports System.Reflection
 ''' <summary>编辑 → 文字/声音/背景/前景 and 学习 → 壁纸识记 → 调整壁纸布局, then the rules they rest on.</summary>
 <Collection("Program")>
 Public Class EditTests
-    Private Shared Function Ui(Of T)(ByVal func As Func(Of T)) As T
-        Return ProgramFixture.Ui(func)
-    End Function
-
-    Private Shared Sub Ui(ByVal action As Action)
-        ProgramFixture.Ui(action)
-    End Sub
-
-    ''' <summary>Raises a control's Click (or another On… event) as the user's click does.</summary>
-    Private Shared Sub Raise(ByVal ctl As Object, ByVal strOn As String, ByVal e As EventArgs)
-        Ui(Sub() ctl.GetType().GetMethod(strOn, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(ctl, {e}))
-    End Sub
-
     Private Shared Sub Click(ByVal ctl As Object)
         Raise(ctl, "OnClick", EventArgs.Empty)
     End Sub
@@ -42,27 +29,6 @@ Public Class EditTests
         ProgramFixture.WaitFor(Function() Ui(Function() myQcmd.ListBoxLb.Items.Count > intIndex))
         Ui(Sub() myQcmd.ListBoxLb.SelectedIndex = intIndex)
         Click(myQcmd.ListBoxLb)
-    End Sub
-
-    ''' <summary>Chooses a tree node by its path of texts, as a click does.</summary>
-    Private Shared Sub SelectNode(ByVal ParamArray strPath() As String)
-        Ui(Sub()
-               Dim nodes As TreeNodeCollection = myQcmd.TreeView1.Nodes
-               Dim node As TreeNode = Nothing
-               For Each strText As String In strPath
-                   node = nodes.Cast(Of TreeNode).First(Function(n) n.Text = strText)
-                   nodes = node.Nodes
-               Next
-               myQcmd.TreeView1.SelectedNode = Nothing
-               myQcmd.TreeView1.SelectedNode = node
-           End Sub)
-    End Sub
-
-    ''' <summary>Clicks a grid cell by row and column name.</summary>
-    Private Shared Sub ClickCell(ByVal intRow As Integer, ByVal strCol As String)
-        Dim intCol As Integer = Ui(Function() myQcmd.DataGridView1.Columns(strCol).Index)
-        Ui(Sub() myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(intCol, intRow))
-        Raise(myQcmd.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(intCol, intRow))
     End Sub
 
     ''' <summary>Chooses a value in the current cell's drop-down list, as the user does.</summary>

@@ -3,19 +3,6 @@ Imports System.Reflection
 ''' <summary>The English word books (文件 → 英语词句) and their jobs, then the rules they rest on.</summary>
 <Collection("Program")>
 Public Class EnglishTests
-    Private Shared Function Ui(Of T)(ByVal func As Func(Of T)) As T
-        Return ProgramFixture.Ui(func)
-    End Function
-
-    Private Shared Sub Ui(ByVal action As Action)
-        ProgramFixture.Ui(action)
-    End Sub
-
-    ''' <summary>Runs a private event handler of the main window, as the control's event does.</summary>
-    Private Shared Sub Handler(ByVal strName As String, Optional ByVal e As EventArgs = Nothing)
-        Ui(Sub() GetType(ForQcmd).GetMethod(strName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(myQcmd, {myQcmd, If(e, EventArgs.Empty)}))
-    End Sub
-
     ''' <summary>文件 → 英语词句 → a book, then a 方式 item and (when given) a tree node "parent/child".</summary>
     Private Shared Sub Choose(ByVal mnuBook As Func(Of ToolStripMenuItem), ByVal mnuMethod As Func(Of ToolStripMenuItem), Optional ByVal strNode As String = Nothing)
         Handler("labelBack_Click")
@@ -23,23 +10,8 @@ Public Class EnglishTests
         Ui(Sub() mnuBook().PerformClick())
         Ui(Sub() mnuMethod().PerformClick())
         If strNode Is Nothing Then Exit Sub
-        Ui(Sub()
-               Dim nodes As TreeNodeCollection = myQcmd.TreeView1.Nodes, node As TreeNode = Nothing
-               For Each strPart As String In strNode.Split("/"c)
-                   node = nodes.Cast(Of TreeNode).First(Function(n) n.Text = strPart) : nodes = node.Nodes
-               Next
-               myQcmd.TreeView1.SelectedNode = Nothing
-               myQcmd.TreeView1.SelectedNode = node
-           End Sub)
+        SelectNode(strNode.Split("/"c))
     End Sub
-
-    Private Shared Function Items() As String()
-        Return Ui(Function() myQcmd.ListBoxLb.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray)
-    End Function
-
-    Private Shared Function Status() As String
-        Return Ui(Function() myQcmd.提示Status.Text)
-    End Function
 
     Private Shared Sub ClickItem(ByVal strWord As String)
         Ui(Sub() myQcmd.ListBoxLb.SelectedIndex = myQcmd.ListBoxLb.Items.IndexOf(strWord))

@@ -80,14 +80,6 @@ Public Class GameTests
 
     ' ---- 操作 ----
 
-    Private Shared Function Ui(Of T)(ByVal func As Func(Of T)) As T
-        Return ProgramFixture.Ui(func)
-    End Function
-
-    Private Shared Sub Ui(ByVal action As Action)
-        ProgramFixture.Ui(action)
-    End Sub
-
     Private Shared Sub WaitUntil(ByVal condition As Func(Of Boolean))
         ProgramFixture.WaitFor(Function() Ui(condition))
     End Sub

@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -47,6 +48,43 @@ Public Class ProgramFixture
     Private Shared Sub Settle()
         SpinWait.SpinUntil(Function() Not (bolShowPictureStop AndAlso myQcmd.BackgroundWorkerShow.IsBusy), 2000)
     End Sub
+
+    ''' <summary>Runs a private event handler of the main window, as the control's event does.</summary>
+    Public Shared Sub Handler(ByVal strName As String, Optional ByVal e As EventArgs = Nothing)
+        Ui(Sub() GetType(ForQcmd).GetMethod(strName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(myQcmd, {myQcmd, If(e, EventArgs.Empty)}))
+    End Sub
+
+    ''' <summary>Raises a control's On… event as the user's click does.</summary>
+    Public Shared Sub Raise(ByVal ctl As Object, ByVal strOn As String, ByVal e As EventArgs)
+        Ui(Sub() ctl.GetType().GetMethod(strOn, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(ctl, {e}))
+    End Sub
+
+    ''' <summary>Chooses a tree node by its path of texts, as a click does.</summary>
+    Public Shared Sub SelectNode(ByVal ParamArray strPath() As String)
+        Ui(Sub()
+               Dim nodes As TreeNodeCollection = myQcmd.TreeView1.Nodes, node As TreeNode = Nothing
+               For Each strText As String In strPath
+                   node = nodes.Cast(Of TreeNode).First(Function(n) n.Text = strText) : nodes = node.Nodes
+               Next
+               myQcmd.TreeView1.SelectedNode = Nothing
+               myQcmd.TreeView1.SelectedNode = node
+           End Sub)
+    End Sub
+
+    ''' <summary>Clicks a grid cell by row and column name.</summary>
+    Public Shared Sub ClickCell(ByVal intRow As Integer, ByVal strCol As String)
+        Dim intCol As Integer = Ui(Function() myQcmd.DataGridView1.Columns(strCol).Index)
+        Ui(Sub() myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(intCol, intRow))
+        Raise(myQcmd.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(intCol, intRow))
+    End Sub
+
+    Public Shared Function Items() As String()
+        Return Ui(Function() myQcmd.ListBoxLb.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray)
+    End Function
+
+    Public Shared Function Status() As String
+        Return Ui(Function() myQcmd.提示Status.Text)
+    End Function
 
     ''' <summary>Waits until the condition holds, letting the UI thread work meanwhile.</summary>
     Public Shared Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal intSeconds As Integer = 20)

@@ -6,14 +6,6 @@ Imports System.Reflection
 Public Class ToolTests
     Private Const CONFIG As String = "data/config.ini"
 
-    Private Shared Sub Ui(ByVal action As Action)
-        ProgramFixture.Ui(action)
-    End Sub
-
-    Private Shared Function Ui(Of T)(ByVal func As Func(Of T)) As T
-        Return ProgramFixture.Ui(func)
-    End Function
-
     ''' <summary>A click on a button-bar label, as the user gives it.</summary>
     Private Shared Sub Click(ByVal ctl As Control)
         Ui(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty}))
