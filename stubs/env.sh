@@ -11,7 +11,8 @@ dotnet build -v q -nologo stubs/server/server.vbproj -o "$PART_TMP/server" > "$P
 mono "$PART_TMP/server/server.exe" "$PART_PORT" stubs/server/content > "$PART_TMP/server.log" 2>&1 &
 PART_PIDS="$!"
 if [ -z "${DISPLAY:-}" ]; then
-    Xvfb :${PART_DISPLAY:-99} -screen 0 1024x768x24 > /dev/null 2>&1 &
+    # -noreset: Xvfb otherwise resets when the last program leaves and refuses the next one meanwhile.
+    Xvfb :${PART_DISPLAY:-99} -screen 0 1024x768x24 -noreset > /dev/null 2>&1 &
     PART_PIDS="$PART_PIDS $!"
     export DISPLAY=:${PART_DISPLAY:-99}
 fi
