@@ -164,8 +164,8 @@ Public Class EditTests
                                                   Return frmBox IsNot Nothing
                                               End Function))
         Ui(Sub() frmBox.Close())
-        ProgramFixture.WaitFor(Function() Ui(Function() Not frmBox.Visible))
-        Assert.Equal(New Point(myQcmd.DataGridView1.Columns("wordEffect").Index, 1), Ui(Function() myQcmd.DataGridView1.CurrentCellAddress))
+        ' The handler puts the current cell back once the box's modal loop has returned.
+        ProgramFixture.WaitFor(Function() Ui(Function() myQcmd.DataGridView1.CurrentCellAddress = New Point(myQcmd.DataGridView1.Columns("wordEffect").Index, 1)))
         Click(myQcmd.labelOk)
         ClickCell(2, "inWay")
         Assert.Equal("," & 2 & "," & intCol & ",", Ui(Function() myQcmd.TextBox1.Text))
