@@ -29,8 +29,6 @@ Module Server
                 Console.WriteLine(ex.Message)
             End Try
             With myContext.Response
-                ' Each connection ends with its answer, and says so, so that no client waits on it.
-                .KeepAlive = False
                 If bytData Is Nothing Then
                     .StatusCode = 404
                     .ContentLength64 = 0
