@@ -111,7 +111,7 @@ Public Class DictionaryTests
         Choose(Function() myQcmd.词类Menu, "成语")
         ClickItem(0)
         Handler("labelShowPx_Click", EventArgs.Empty)
-        ProgramFixture.WaitFor(Function() File.Exists(Environment.GetEnvironmentVariable("STUB_LOG")) AndAlso File.ReadAllText(Environment.GetEnvironmentVariable("STUB_LOG")).Contains("xdg-open http://www.baidu.com/s?tn=sitehao123&word=一马当先"))
+        ProgramFixture.WaitFor(Function() StubLog().Contains("xdg-open http://www.baidu.com/s?tn=sitehao123&word=一马当先"))
     End Sub
 
     <Fact>

@@ -82,6 +82,12 @@ Public Class ProgramFixture
         Return Ui(Function() myQcmd.ListBoxLb.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray)
     End Function
 
+    ''' <summary>What the stand-ins have recorded in $STUB_LOG so far ("" before the first record).</summary>
+    Public Shared Function StubLog() As String
+        Dim strLog As String = Environment.GetEnvironmentVariable("STUB_LOG")
+        Return If(File.Exists(strLog), File.ReadAllText(strLog), "")
+    End Function
+
     Public Shared Function Status() As String
         Return Ui(Function() myQcmd.提示Status.Text)
     End Function

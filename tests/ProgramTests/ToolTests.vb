@@ -101,24 +101,15 @@ Public Class ToolTests
     End Sub
 
     <Fact>
-    Public Sub HelpOfflineSaysTheServerCannotBeReached()
+    Public Sub HelpSaysTheServerCannotBeReachedOfflineAndHandsItsPageToTheBrowserOnline()
         Dim bolNetWas As Boolean = bolNet
-        bolNet = False
         Try
+            bolNet = False
             Ui(Sub() myQcmd.帮助ToolStripMenuItem1.PerformClick())
             Assert.Equal("因网络问题，不能联接服务器!", Ui(Function() myQcmd.提示Status.Text))
-        Finally
-            bolNet = bolNetWas
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub HelpOnlineHandsTheHelpPageToTheBrowser()
-        Dim bolNetWas As Boolean = bolNet
-        bolNet = True
-        Try
+            bolNet = True
             Ui(Sub() myQcmd.帮助ToolStripMenuItem1.PerformClick())
-            ProgramFixture.WaitFor(Function() File.Exists(Environment.GetEnvironmentVariable("STUB_LOG")) AndAlso File.ReadAllText(Environment.GetEnvironmentVariable("STUB_LOG")).Contains("xdg-open http://www.learnsoft.example/downdata/data/help.htm"))
+            ProgramFixture.WaitFor(Function() StubLog().Contains("xdg-open http://www.learnsoft.example/downdata/data/help.htm"))
         Finally
             bolNet = bolNetWas
         End Try
