@@ -28,7 +28,7 @@ Module ModSound
         strFilepath = strDicAppl & "\music\" & strSoundName
         If System.IO.File.Exists(strFilepath) Then
             myWavPlayer.SoundLocation = strFilepath
-            myWavPlayer.LoadAsync()
+            myWavPlayer.Load()
             myWavPlayer.Play()
         End If
     End Sub
