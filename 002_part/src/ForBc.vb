@@ -120,6 +120,9 @@ Partial Public Class ForBc
         ' Lets the form's KeyDown see the arrow keys even when another control has focus.
         Me.KeyPreview = True
         Label1.BackgroundImage = Image.FromFile(strDicAppl & "/image/Icon/菜单背景倒.jpg")
+        ' The menu takes the form's font, which Windows gives it too; Mono's menu font is larger,
+        ' and the titles would run under the hint strip Label1.
+        MenuStrip1.Font = Me.Font
         界面背景MenuItem.Enabled = True
         Select Case strDoType
             Case "学习-词句联播"

@@ -235,7 +235,7 @@ Public Class ForPic
             ' thumbnail fits the window.
             pageA = pageP                    '页数
         Else
-            pageA = pageP + 1                    '页数
+            pageA = Int(pageP) + 1                    '页数
         End If
         Return pageA
     End Function

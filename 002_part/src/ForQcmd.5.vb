@@ -523,7 +523,6 @@ DownFile:
             '----新的单元格----
             .Columns.Add("text", "文本内容")
             .Columns(0).Width = 125
-            .Columns(0).ReadOnly = True
             .Columns.Add("font", "字体字号")
             .Columns(1).Width = 70
             .Columns.Add("colorBack", "背景色")
@@ -552,6 +551,9 @@ DownFile:
             For i = 0 To intRound
                 .Rows.Add()
                 .Rows(i).Height = 18
+                ' Only the auxiliary rows from 3 on get editable text. The text cells are locked one
+                ' by one: Mono keeps a cell of a read-only column from editing, whatever the cell says.
+                .Rows(i).Cells("text").ReadOnly = (i <= 2)
 
                 Select Case i
                     Case 0
@@ -562,9 +564,6 @@ DownFile:
                         .Rows(2).HeaderCell.Value = "词意"
                     Case Else
                         .Rows(i).HeaderCell.Value = "辅助"
-                        ' Column 0 is read-only for the whole grid, so only the auxiliary rows get
-                        ' editable text.
-                        .Rows(i).Cells("text").ReadOnly = False
                 End Select
                 For intj = 0 To 9
                     Select Case intj

@@ -43,7 +43,7 @@ Partial Public Class ForQcmd
         xmlString = ",正常显示,左进循环,右进循环,上进循环,下进循环,倾盆大雨,漫天飞雪,气球飘泊,落英缤纷,火树银花,场景中止,"
         effectCbc = CreateComboBoxColumn("effect", "场景效果", xmlString)
         '渐变方式 jbfs
-        xmlString = ",从左到右,从上到下,左上到右下,右上到左下,"
+        xmlString = ",左右对半,左少右多,上下对半,上少下多,左上到右下,右上到左下,"
         jbfsCbc = CreateComboBoxColumn("jbfs", "渐变方式", xmlString)
         '平铺方式 wlfs
         xmlString = ",均匀平铺,斜角平铺,棱形平铺,随机平铺,规则粒子,随机粒子,"

@@ -264,6 +264,7 @@ Partial Public Class ForQcmd
         objReader = Nothing
         If Me.使用壁纸识记Menu.Checked Then
             壁纸识记Menu.Enabled = True
+            壁纸识记Menu.Visible = True
             显示成语树Menu.Visible = True
             显示课程表Menu.Visible = True
             显示日程表Menu.Visible = True
@@ -325,15 +326,15 @@ Partial Public Class ForQcmd
         Dim streamFile As System.IO.Stream
         Dim webClient As System.Net.WebClient
         Dim streamReader As System.IO.StreamReader
-        Dim sngBbh As Short = CShort(Val(Mid(Me.Text, 10)))
+        Dim sngBbh As Single = CSng(Val(Mid(Me.Text, 10)))
         Dim strBbhLocal As String
         Dim sngResult As Short
-        Dim sngBbhLocal As Short
+        Dim sngBbhLocal As Single
         webClient = New System.Net.WebClient()
         streamFile = webClient.OpenRead(strDicWeb & "/data/bbh.txt")
         streamReader = New StreamReader(streamFile)
         strBbhLocal = streamReader.ReadLine
-        sngBbhLocal = CShort(Val(strBbhLocal))
+        sngBbhLocal = CSng(Val(strBbhLocal))
         streamFile.Close()
         streamReader.Close()
         If Val(sngBbhLocal) > Val(sngBbh) Then
@@ -355,6 +356,9 @@ Partial Public Class ForQcmd
 
     Private Sub 粘贴ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 粘贴ToolStripMenuItem.Click
         If DataGridView1.CurrentCell Is Nothing Then Return
+        ' The right click opens the current cell's editor under Mono; it is closed first, so
+        ' that its old text is not written back over the pasted value.
+        DataGridView1.EndEdit()
         Dim txt As String = Clipboard.GetText()
         If String.IsNullOrEmpty(txt) Then Return
         txt = txt.Replace(vbCrLf, vbLf)

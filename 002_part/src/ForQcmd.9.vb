@@ -72,6 +72,9 @@ Partial Public Class ForQcmd
             Case Is = "编辑-歌词-行序"
                 If strColName = "lineTime" Then
                     Dim intRowCnt = DataGridView1.Rows.Count
+                    ' A click on the current cell opens its editor under Mono, whose old text
+                    ' would be written back over the time when the current cell moves on.
+                    DataGridView1.EndEdit()
                     DataGridView1.CurrentCell.Style.BackColor = Color.BlueViolet
                     DataGridView1.CurrentCell.Value = Space(3) & 文件Status.Text.ToString
                     ' This stops on the last row, e.g. with 5 rows, row 4 gives 6 > 5, so no move
@@ -372,9 +375,9 @@ Partial Public Class ForQcmd
         If Not arrSoundPz Is Nothing And strDoType = "文件-汉语词句" Then
             Dim strMusicPath As String = arrSoundPz(0).name
             Dim intLoc As Int16 = InStrRev(strMusicPath, "\")
-            ' Only a bare file name is looked for in the local music folder and downloaded; a full
-            ' path is used as it stands.
-            If intLoc = 0 Then
+            ' Only a bare file name, not the "nosound" marker of an entry without sound, is looked
+            ' for in the local music folder and downloaded; a full path is used as it stands.
+            If intLoc = 0 And strMusicPath <> "nosound" Then
                 Dim strLocalFileName As String = strDicTemp & "\music\" & strMusicPath
                 If Not IO.File.Exists(strLocalFileName) Then
                     If bolNet Then '有联网

@@ -59,8 +59,8 @@ Module ModDataCl
         Dim arrList() As String
         Dim j As Boolean
         Dim ie As Integer
+        ModSm.strCQ = "CM"
         If ModSm.myQcmd.原始词库Menu.Checked Then
-            ModSm.strCQ = "CM"
             '开始连接
             j = funDataJoin(ModSm.strDictBook & ".mdb", ModSm.strDictBook, "YOUR_DB_PASSWORD" & ModSm.strDictBook, 0, ModSm.strCQ)
         Else

@@ -129,6 +129,14 @@ Partial Public Class ForQcmd
     End Sub
 
     Private Sub ForQcmd_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        ' Under Mono a close inside the picture loop's DoEvents loses the message that ends
+        ' Application.Run to that DoEvents: the loop is stopped first and closes the window itself.
+        If Not bolShowPictureStop Then
+            bolShowPictureStop = True
+            bolCloseAfterShow = True
+            e.Cancel = True
+            Exit Sub
+        End If
         ' The player is disposed first so that no media keeps playing while the wallpaper is
         ' rebuilt.
         AWMP.Dispose()

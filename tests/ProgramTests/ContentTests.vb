@@ -51,6 +51,25 @@ Public Class ContentTests
         End Try
     End Sub
 
+    ''' <summary>A last page more than half full is one page: two pages less one picture are two pages.</summary>
+    <Fact>
+    Public Sub ThePictureWindowCountsAPartFilledLastPageOnce()
+        Dim collWas As Collection = collPicture
+        Try
+            Ui(Sub()
+                   Dim frm As ForPic = ForPic.Itself
+                   Dim intPerPage As Integer = Int(frm.Width / SLTDX) * Int((frm.Height - frm.StatusStrip1.Height) / SLTDX)
+                   collPicture = New Collection
+                   For i As Integer = 2 To 2 * intPerPage
+                       collPicture.Add("p" & i)
+                   Next
+               End Sub)
+            Assert.Equal(2, Ui(Function() ForPic.Itself.funAllPage()))
+        Finally
+            collPicture = collWas
+        End Try
+    End Sub
+
     ''' <summary>The entry's foreground is saved by bare name; the background is a full path, as the picture window sets it.</summary>
     <Fact>
     Public Sub 资源出处NamesTheSourcesOfTheEntrysPicturesByFileName()

@@ -81,14 +81,21 @@ Public Class DictionaryTests
     End Sub
 
     <Fact>
-    Public Sub SynonymsAndAntonymsShareTheThemeOfTheChosenEntry()
-        Choose(Function() myQcmd.词类Menu, "成语")
-        ClickItem(7)
-        Ui(Sub() myQcmd.近义Menu.PerformClick())
-        Assert.Equal("心花怒放,欣喜若狂,喜气洋洋,兴高采烈,高兴,愉快,高高兴兴,快快乐乐", String.Join(",", Items()))
-        ClickItem(0)
-        Ui(Sub() myQcmd.反义Menu.PerformClick())
-        Assert.Equal("悲痛欲绝,痛不欲生", String.Join(",", Items()))
+    Public Sub SynonymsAndAntonymsShareTheThemeOfTheChosenEntryInEitherLibrary()
+        For Each bolResult As Boolean In {False, True}
+            Choose(Function() myQcmd.词类Menu, "成语")
+            If bolResult Then Ui(Sub() myQcmd.结果词库Menu.PerformClick())
+            Try
+                ClickItem(7)
+                Ui(Sub() myQcmd.近义Menu.PerformClick())
+                Assert.Equal("心花怒放,欣喜若狂,喜气洋洋,兴高采烈,高兴,愉快,高高兴兴,快快乐乐", String.Join(",", Items()))
+                ClickItem(0)
+                Ui(Sub() myQcmd.反义Menu.PerformClick())
+                Assert.Equal("悲痛欲绝,痛不欲生", String.Join(",", Items()))
+            Finally
+                Ui(Sub() myQcmd.原始词库Menu.PerformClick())
+            End Try
+        Next
     End Sub
 
     <Fact>

@@ -103,6 +103,25 @@ Public Class DisplayTests
         Assert.Equal(0, UBound(arrFronPz))
         Assert.Null(arrFronPz(0).name)
     End Sub
+    ' 播放 on an entry with no sound of its own (the served entries have none) asks the server for
+    ' nothing and shows no box.
+    <Fact>
+    Public Sub PlayOnAnEntryWithoutSoundDownloadsNothing()
+        QueryIdioms()
+        ClickItem(0)
+        Assert.Equal("nosound", arrSoundPz(0).name)
+        Dim bolDone As Boolean
+        Dim box As Func(Of Form) = Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal)
+        myQcmd.BeginInvoke(New Action(Sub()
+                                          Raise(myQcmd.labelPlay, "OnClick", EventArgs.Empty)
+                                          bolDone = True
+                                      End Sub))
+        ProgramFixture.WaitFor(Function() bolDone OrElse Ui(Function() box() IsNot Nothing))
+        Dim frmBox As Form = Ui(Function() box())
+        If frmBox IsNot Nothing Then Ui(Sub() frmBox.DialogResult = DialogResult.OK)
+        Assert.Null(frmBox)
+        Assert.NotEqual("正在搜索资源，请稍候！", Ui(Function() myQcmd.提示Status.Text))
+    End Sub
     ' A saved foreground that flies in moves from outside to its place and marks the move done; one
     ' saved as a GIF animation ("-T") keeps changing its frame (a 2-frame GIF of 4x4 pixels).
     <Fact>

@@ -65,6 +65,27 @@ Public Class EditTests
         Return ds.Tables(0).Rows(0)(0).ToString
     End Function
 
+    ''' <summary>
+    ''' The button bar, the search box and the list lie in the window above the status bar, where
+    ''' the designer placed them, and the edit grid lies below the bar, not over it.
+    ''' </summary>
+    <Fact>
+    Public Sub TheBarSearchBoxAndListLieInsideTheWindowAboveTheEditGrid()
+        ShowEntry()
+        For Each bolEdit As Boolean In {False, True}
+            If bolEdit Then Ui(Sub() myQcmd.文字Menu.PerformClick())
+            Ui(Sub()
+                   Dim rectInside As New Rectangle(0, 0, myQcmd.ClientSize.Width, myQcmd.StatusStrip1.Top)
+                   For Each ctl As Control In {myQcmd.搜索Text, myQcmd.ListBoxLb}.Concat(myQcmd.Panel1.Controls.OfType(Of Label))
+                       Dim rect As Rectangle = myQcmd.RectangleToClient(ctl.RectangleToScreen(ctl.ClientRectangle))
+                       Assert.True(rectInside.Contains(rect), ctl.Name & " at " & rect.ToString & ", outside " & rectInside.ToString)
+                   Next
+                   Assert.True(Not bolEdit OrElse myQcmd.DataGridView1.Top >= myQcmd.Panel1.Bottom)
+               End Sub)
+        Next
+        Click(myQcmd.labelBack)
+    End Sub
+
     <Fact>
     Public Sub EditWordEffectIsSaved()
         ShowEntry()

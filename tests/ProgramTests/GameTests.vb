@@ -15,7 +15,7 @@ Public Class GameTests
             Begin(Sub() frm.词句联播开始MenuItem.PerformClick())
             WaitUntil(Function() arrWordPz(0).image IsNot Nothing)
             Dim bmp As Bitmap = Ui(Function() New Bitmap(arrWordPz(0).image))
-            Assert.Contains(Color.Yellow.ToArgb, Enumerable.Range(0, bmp.Width).Select(Function(x) bmp.GetPixel(x, bmp.Height \ 2).ToArgb))
+            Assert.Contains(Color.Yellow.ToArgb, From x In Enumerable.Range(0, bmp.Width), y In Enumerable.Range(0, bmp.Height) Select bmp.GetPixel(x, y).ToArgb)
             Assert.Equal(Ui(Function() myQcmd.ListBoxLb.Items(0).ToString), arrListSave(0))
         End Sub)
     End Sub

@@ -106,6 +106,18 @@ Public Class MusicTests
         Assert.Equal(strBefore, File.ReadAllLines(strLrc))
     End Sub
 
+    ' 编辑 → 歌词 → 音乐背景 lists each line's gradient under the names the gradient drawing knows.
+    <Fact>
+    Public Sub TheBackgroundGridShowsEachLinesGradient()
+        subPickSong()
+        ProgramFixture.Ui(Sub() myQcmd.音乐背景Menu.PerformClick())
+        Assert.Equal("左右对半", ProgramFixture.Ui(Function() myQcmd.DataGridView1.Rows(0).Cells("jbfs").Value))
+        ProgramFixture.Ui(Sub()
+                              subClick(myQcmd.labelBack)
+                              subClick(myQcmd.labelBack)
+                          End Sub)
+    End Sub
+
     ' [mm:ss.xx] is a line's start; a line lasts until the next line starts, and the last line
     ' only ends the one before. A last line starting 简介 is the song's introduction.
     <Fact>

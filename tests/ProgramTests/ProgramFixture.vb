@@ -11,12 +11,14 @@ Imports System.Threading
 Public Class ProgramFixture
     Private Shared ReadOnly objLock As New Object
     Private Shared bolStarted As Boolean
+    ''' <summary>The thread that runs Sub Main; it ends when Application.Run returns.</summary>
+    Friend Shared thrUi As Thread
 
     Public Sub New()
         SyncLock objLock
             If bolStarted Then Exit Sub
             Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
-            Dim thrUi As New Thread(AddressOf main.Main)
+            thrUi = New Thread(AddressOf main.Main)
             thrUi.SetApartmentState(ApartmentState.STA)
             thrUi.IsBackground = True
             thrUi.Start()

@@ -116,9 +116,25 @@ Public Class ToolTests
     End Sub
 
     <Fact>
-    Public Sub UpgradingWithTheServersVersionNoNewerSaysThisIsTheLatest()
+    Public Sub UpgradingOffersANewerMinorVersionAndOtherwiseSaysThisIsTheLatest()
         Ui(Sub() myQcmd.升级Menu.PerformClick())
         Assert.Equal("当前版本已是最新版的！", Ui(Function() myQcmd.提示Status.Text))
+        ' The server's bbh.txt says 1.30: a program at V1.20 is offered it.
+        Dim strTitle As String = Ui(Function() myQcmd.Text)
+        Dim strText As String = Nothing
+        Dim box As Func(Of Form) = Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal)
+        Try
+            Ui(Sub() myQcmd.Text = strTitle.Replace("V1.30", "V1.20"))
+            myQcmd.BeginInvoke(New Action(Sub() myQcmd.升级Menu.PerformClick()))
+            ProgramFixture.WaitFor(Function() Ui(Function() box() IsNot Nothing))
+            Ui(Sub()
+                   strText = CStr(box().GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box()))
+                   box().DialogResult = DialogResult.No
+               End Sub)
+        Finally
+            Ui(Sub() myQcmd.Text = strTitle)
+        End Try
+        Assert.Equal("发现新版本，是否马上下载新版本？", strText)
     End Sub
 
     <Fact>
@@ -167,8 +183,10 @@ Public Class ToolTests
     Public Sub TurningTheWallpaperOnReadsEachShowItemFromItsOwnPair()
         Restoring(Sub()
                       File.WriteAllLines(CONFIG, File.ReadAllLines(CONFIG).Select(Function(s, i) If(i = 3, "cszm-False,Cys-False,Kcb-True,Rcb-False,Dcb-True,", s)))
+                      ' Hidden, as a start with the wallpaper off leaves it; turning it on shows it.
+                      Ui(Sub() myQcmd.壁纸识记Menu.Visible = False)
                       Ui(Sub() myQcmd.使用壁纸识记Menu.PerformClick())
-                      Assert.Equal({True, False, True, False, True}, Ui(Function() {myQcmd.壁纸识记Menu.Enabled, myQcmd.显示成语树Menu.Checked,
+                      Assert.Equal({True, True, False, True, False, True}, Ui(Function() {myQcmd.壁纸识记Menu.Available, myQcmd.壁纸识记Menu.Enabled, myQcmd.显示成语树Menu.Checked,
                                    myQcmd.显示课程表Menu.Checked, myQcmd.显示日程表Menu.Checked, myQcmd.显示单词表Menu.Checked}))
                   End Sub, AddressOf WallpaperOff, CONFIG)
     End Sub
