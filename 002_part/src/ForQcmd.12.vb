@@ -5,8 +5,6 @@ Partial Public Class ForQcmd
 	Inherits System.Windows.Forms.Form
 
 #Region "窗体变量定义"
-	' Set by a close that came while the picture loop ran; the loop closes the window when it ends.
-	Private bolCloseAfterShow As Boolean
 #End Region
 
 #Region "主界面TIMER绘制"
@@ -434,7 +432,6 @@ End Sub
 			End Try
 		 	Threading.Thread.Sleep(Byt_ShowLong)
 		Loop 
-		If bolCloseAfterShow Then Close()
 	End Sub
 
 	Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorkerShow.ProgressChanged

@@ -129,12 +129,13 @@ Partial Public Class ForQcmd
     End Sub
 
     Private Sub ForQcmd_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' Under Mono a close inside the picture loop's DoEvents loses the message that ends
-        ' Application.Run to that DoEvents: the loop is stopped first and closes the window itself.
+        ' Under Mono a close that comes inside the picture loop's DoEvents loses the message that
+        ' ends Application.Run to the DoEvents loops still running. The loop is stopped first, and
+        ' the window is closed again from the message loop once the program is idle.
         If Not bolShowPictureStop Then
             bolShowPictureStop = True
-            bolCloseAfterShow = True
             e.Cancel = True
+            AddHandler Application.Idle, AddressOf subCloseWhenIdle
             Exit Sub
         End If
         ' The player is disposed first so that no media keeps playing while the wallpaper is
@@ -188,6 +189,15 @@ Partial Public Class ForQcmd
             End Try
 
         End If
+    End Sub
+
+    Private Sub subCloseWhenIdle(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler Application.Idle, AddressOf subCloseWhenIdle
+        Dim tmrClose As New Timer With {.Interval = 1, .Enabled = True}
+        AddHandler tmrClose.Tick, Sub()
+                                      tmrClose.Enabled = False
+                                      Close()
+                                  End Sub
     End Sub
 
     Private Sub 汉语词句MenuItem_Click(ByVal sender As Object, ByVal eventArgs As System.EventArgs) Handles 汉语词句Menu.Click

@@ -209,6 +209,22 @@ Public Class EditTests
         Assert.Equal(intRows, Ui(Function() myQcmd.DataGridView1.RowCount))
     End Sub
 
+    ''' <summary>An added layer's text cell, unlocked by the code in a read-only column, opens its editor.</summary>
+    <Fact>
+    Public Sub AnAddedLayersTextIsTypedAndConfirmed()
+        ShowEntry()
+        Ui(Sub() myQcmd.文字Menu.PerformClick())
+        Ui(Sub() myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(0, 2))
+        Click(myQcmd.labelAddLayer)
+        Dim intRow As Integer = arrWordPz.Length - 1
+        ClickCell(intRow, "text")
+        Assert.True(Ui(Function() myQcmd.DataGridView1.IsCurrentCellInEditMode))
+        Ui(Sub() myQcmd.DataGridView1.EditingControl.Text = "马到成功")
+        Click(myQcmd.labelOk)
+        Assert.Equal("马到成功", arrWordPz(intRow).word)
+        Click(myQcmd.labelBack)
+    End Sub
+
     <Fact>
     Public Sub PreviewFliesTheTextInAndPutsItBack()
         ShowEntry()

@@ -59,6 +59,7 @@ Public Class MusicTests
         Dim strStamp As String = ProgramFixture.Ui(Function()
                                                        Dim grid As DataGridView = myQcmd.DataGridView1
                                                        grid.CurrentCell = grid(0, 1)
+                                                       grid.BeginEdit(True)   ' as Mono's click on the current cell does
                                                        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {New DataGridViewCellEventArgs(0, 1)})
                                                        subClick(myQcmd.labelStop)
                                                        subClick(myQcmd.labelSave)

@@ -72,7 +72,9 @@ Public Class ToolTests
                grid(2, 0).Selected = True
                myQcmd.复制ToolStripMenuItem.PerformClick()
                grid.CurrentCell = grid(0, 3)
+               grid.BeginEdit(True)   ' as Mono's right click on the current cell does
                myQcmd.粘贴ToolStripMenuItem.PerformClick()
+               grid.CurrentCell = grid(0, 4)
            End Sub)
         Assert.Equal({"数学", "英语"}, Ui(Function() {grid(0, 3).Value, grid(1, 3).Value}))
         Click(myQcmd.labelCancel)
