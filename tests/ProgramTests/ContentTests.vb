@@ -75,14 +75,8 @@ Public Class ContentTests
     Public Sub 资源出处NamesTheSourcesOfTheEntrysPicturesByFileName()
         ShowCat()
         arrBackPz(0).name = "/Mshnxp/ysimage/C_image/CH碧海蓝天.jpg"
-        Dim strText As String = Nothing
         myQcmd.BeginInvoke(New Action(Sub() Raise(myQcmd.labelSpeaker, "OnClick", EventArgs.Empty)))
-        Dim box As Func(Of Form) = Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal)
-        ProgramFixture.WaitFor(Function() Ui(Function() box() IsNot Nothing))
-        Ui(Sub()
-               strText = CStr(box().GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box()))
-               box().DialogResult = DialogResult.OK
-           End Sub)
+        Dim strText As String = AnswerBox(DialogResult.OK)
         Assert.Equal("背景图来源：本项目自制的占位图片" & vbCr & "前景图来源：" & vbCrLf & "本项目自制的占位图片" & vbCrLf & "声音素材来源：暂未知，敬请原作者告知。" & vbCrLf & "向原作者致敬！", strText)
     End Sub
 End Class

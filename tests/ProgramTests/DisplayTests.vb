@@ -111,13 +111,12 @@ Public Class DisplayTests
         ClickItem(0)
         Assert.Equal("nosound", arrSoundPz(0).name)
         Dim bolDone As Boolean
-        Dim box As Func(Of Form) = Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal)
         myQcmd.BeginInvoke(New Action(Sub()
                                           Raise(myQcmd.labelPlay, "OnClick", EventArgs.Empty)
                                           bolDone = True
                                       End Sub))
-        ProgramFixture.WaitFor(Function() bolDone OrElse Ui(Function() box() IsNot Nothing))
-        Dim frmBox As Form = Ui(Function() box())
+        ProgramFixture.WaitFor(Function() bolDone OrElse Ui(Function() Box() IsNot Nothing))
+        Dim frmBox As Form = Ui(Function() Box())
         If frmBox IsNot Nothing Then Ui(Sub() frmBox.DialogResult = DialogResult.OK)
         Assert.Null(frmBox)
         Assert.NotEqual("正在搜索资源，请稍候！", Ui(Function() myQcmd.提示Status.Text))

@@ -84,6 +84,22 @@ Public Class ProgramFixture
         Return Ui(Function() myQcmd.ListBoxLb.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray)
     End Function
 
+    ''' <summary>The message box now open, if any (run on the UI thread).</summary>
+    Public Shared Function Box() As Form
+        Return Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal)
+    End Function
+
+    ''' <summary>Waits for the message box, answers it with result and returns its text.</summary>
+    Public Shared Function AnswerBox(ByVal result As DialogResult) As String
+        WaitFor(Function() Ui(Function() Box() IsNot Nothing))
+        Return Ui(Function()
+                      Dim frm As Form = Box()
+                      Dim strText As String = CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm))
+                      frm.DialogResult = result
+                      Return strText
+                  End Function)
+    End Function
+
     ''' <summary>What the stand-ins have recorded in $STUB_LOG so far ("" before the first record).</summary>
     Public Shared Function StubLog() As String
         Dim strLog As String = Environment.GetEnvironmentVariable("STUB_LOG")

@@ -124,15 +124,10 @@ Public Class ToolTests
         ' The server's bbh.txt says 1.30: a program at V1.20 is offered it.
         Dim strTitle As String = Ui(Function() myQcmd.Text)
         Dim strText As String = Nothing
-        Dim box As Func(Of Form) = Function() Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal)
         Try
             Ui(Sub() myQcmd.Text = strTitle.Replace("V1.30", "V1.20"))
             myQcmd.BeginInvoke(New Action(Sub() myQcmd.升级Menu.PerformClick()))
-            ProgramFixture.WaitFor(Function() Ui(Function() box() IsNot Nothing))
-            Ui(Sub()
-                   strText = CStr(box().GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box()))
-                   box().DialogResult = DialogResult.No
-               End Sub)
+            strText = AnswerBox(DialogResult.No)
         Finally
             Ui(Sub() myQcmd.Text = strTitle)
         End Try
