@@ -54,6 +54,8 @@ Partial Public Class ForBc
     Private arrWord(), arrTrap(), arrSnake() As particle
     Private bolImageSelect, bolWordSelect As Boolean
     Private bolShowPic As Boolean = True
+    ''' <summary>The drawing thread now running thrShowPicture; one runs at a time.</summary>
+    Private thrShow As Threading.Thread
     ''' <summary>
     ''' One shared instance. Itself builds a new form after the old one has been disposed.
     ''' </summary>
@@ -143,7 +145,7 @@ Partial Public Class ForBc
                 词句联播终止MenuItem.Enabled = False
                 subDrawBackground("一团漆黑")
                 bolShowPic = True
-                Dim thrShow As New Threading.Thread _
+                thrShow = New Threading.Thread _
                     (AddressOf thrShowPicture)
                 thrShow.Start()
             Case "学习-词语接龙"
@@ -191,7 +193,7 @@ Partial Public Class ForBc
                 subDrawBackground("CS崇山峻岭.jpg")
                 subGetTrap()
                 bolShowPic = True
-                Dim thrShow As New Threading.Thread _
+                thrShow = New Threading.Thread _
                     (AddressOf thrShowPicture)
                 thrShow.Start()
             Case "学习-单词配对"
@@ -261,7 +263,7 @@ Partial Public Class ForBc
                     ReDim Preserve arrCmLb(intJ - 1), arrQjLb(intJ - 1)
                     subGetWordImage()
                     bolShowPic = True
-                    Dim thrShow As New Threading.Thread _
+                    thrShow = New Threading.Thread _
                         (AddressOf thrShowPicture)
                     thrShow.Start()
                 Else
@@ -280,10 +282,12 @@ Partial Public Class ForBc
         词句联播终止MenuItem.Enabled = True
         词句联播开始MenuItem.Enabled = False
         界面背景MenuItem.Enabled = False
-        bolShowPic = True
-        Dim thrShow As New Threading.Thread _
-            (AddressOf thrShowPicture)
-        thrShow.Start()
+        If Not bolShowPic Then
+            bolShowPic = True
+            thrShow = New Threading.Thread _
+                (AddressOf thrShowPicture)
+            thrShow.Start()
+        End If
         subPlayCm()
     End Sub
 
@@ -405,7 +409,7 @@ Partial Public Class ForBc
             (strDicAppl & "/image/Icon/" & arrSnake(0).word)
         If Not bolShowPic Then
             bolShowPic = True
-            Dim thrShow As New Threading.Thread _
+            thrShow = New Threading.Thread _
                 (AddressOf thrShowPicture)
             thrShow.Start()
         End If
@@ -691,16 +695,17 @@ Partial Public Class ForBc
     Private Sub 障碍数目中MenuItem_Click(ByVal sender As Object, _
                         ByVal e As System.EventArgs) _
                         Handles 障碍数目中MenuItem.Click
-        ' Clearing the flag makes the running drawing loop exit at its next check. The traps are
-        ' then rebuilt, and a fresh drawing thread is started.
+        ' Clearing the flag makes the running drawing loop exit at its next check, which is waited
+        ' for. The traps are then rebuilt, and a fresh drawing thread is started.
         Me.bolShowPic = False
+        thrShow.Join()
         Me.intTrapNumber = RECT
         障碍数目中MenuItem.Checked = True
         障碍数目少MenuItem.Checked = False
         障碍数目多MenuItem.Checked = False
         subGetTrap()
         bolShowPic = True
-        Dim thrShow As New Threading.Thread _
+        thrShow = New Threading.Thread _
             (AddressOf thrShowPicture)
         thrShow.Start()
     End Sub
@@ -708,13 +713,14 @@ Partial Public Class ForBc
                          ByVal e As System.EventArgs) _
                          Handles 障碍数目多MenuItem.Click
         Me.bolShowPic = False
+        thrShow.Join()
         intTrapNumber = 80
         障碍数目中MenuItem.Checked = False
         障碍数目少MenuItem.Checked = False
         障碍数目多MenuItem.Checked = True
         subGetTrap()
         bolShowPic = True
-        Dim thrShow As New Threading.Thread _
+        thrShow = New Threading.Thread _
             (AddressOf thrShowPicture)
         thrShow.Start()
     End Sub
@@ -722,13 +728,14 @@ Partial Public Class ForBc
                          ByVal e As System.EventArgs) _
                          Handles 障碍数目少MenuItem.Click
         Me.bolShowPic = False
+        thrShow.Join()
         intTrapNumber = 20
         障碍数目中MenuItem.Checked = False
         障碍数目少MenuItem.Checked = True
         障碍数目多MenuItem.Checked = False
         subGetTrap()
         bolShowPic = True
-        Dim thrShow As New Threading.Thread _
+        thrShow = New Threading.Thread _
                     (AddressOf thrShowPicture)
         thrShow.Start()
     End Sub

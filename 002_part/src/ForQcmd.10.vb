@@ -69,7 +69,7 @@ subHlZt: '回落状态停止
 
     '单击保存标签
     Private Sub labelSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelSave.Click
-        If Me.Cursor = Cursors.No Then Exit Sub
+        If labelSave.Cursor = Cursors.No Then Exit Sub
         Dim objButIg As Object
         objButIg = myQcmd.labelSave
         ' Every toolbar handler passes its own label to subAnDtxg before doing its work.
@@ -79,7 +79,7 @@ subHlZt: '回落状态停止
 
     '单击返回标签
     Private Sub labelBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelBack.Click
-        If Me.Cursor = Cursors.No Then Exit Sub
+        If labelBack.Cursor = Cursors.No Then Exit Sub
         Dim objButIg As Object
         objButIg = myQcmd.labelBack
         Call subAnDtxg(objButIg)

@@ -64,7 +64,7 @@ Module ModDataCl
             '开始连接
             j = funDataJoin(ModSm.strDictBook & ".mdb", ModSm.strDictBook, "YOUR_DB_PASSWORD" & ModSm.strDictBook, 0, ModSm.strCQ)
         Else
-            j = funDataJoin("hyck0.mdb", "hyck1", "YOUR_DB_PASSWORDhyck0", 1, ModSm.strCQ)
+            j = funDataJoin("hyck0.mdb", "hyck1", "YOUR_DB_PASSWORDhyck0", 0, ModSm.strCQ)
         End If
         If j = False Then
             ModSm.myQcmd.提示Status.Text = "查到的总记录数为：0"

@@ -161,7 +161,7 @@ Module ModSound
             '只有文件名的图片在临时目录，没有就从网上下载，然后绘制
             For Each strT In New String() {arrBackPz(i).name, arrFronPz(i).name}
                 strC = strDicTemp & "\image\" & Mid(strT, 1, 1) & "_image\" & strT
-                If strT <> Nothing And strT <> "color" And InStr(strT, "\") = 0 And bolNet And Not IO.File.Exists(strC) Then subDownFile(strDicWeb & "/image/" & Mid(strT, 1, 1) & "_image/" & strT, strC)
+                If strT <> Nothing And strT <> "color" And InStr(Replace(strT, "/", "\"), "\") = 0 And bolNet And Not IO.File.Exists(strC) Then subDownFile(strDicWeb & "/image/" & Mid(strT, 1, 1) & "_image/" & strT, strC)
             Next
             If arrBackPz(i).name <> Nothing Then subBackShow(i)
             If arrFronPz(i).name <> Nothing Then

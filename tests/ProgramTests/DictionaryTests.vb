@@ -73,6 +73,8 @@ Public Class DictionaryTests
             Assert.True(Ui(Function() myQcmd.结果词库Menu.Checked AndAlso myQcmd.结果词库Menu.Text <> "结果词库"))
             Choose(Function() myQcmd.音码Menu) : Seek("x")
             Assert.Equal("先发制人,心花怒放,秀外慧中,欣欣向荣,喜气洋洋,欣喜若狂,兴高采烈", String.Join(",", Items()))
+            Seek("xhnf")
+            Assert.Equal({"心花怒放"}, Items())   'a single hit too
         Finally
             Ui(Sub() myQcmd.原始词库Menu.PerformClick())
         End Try

@@ -86,6 +86,18 @@ Public Class EditTests
         Click(myQcmd.labelBack)
     End Sub
 
+    ''' <summary>A greyed 返回 or 保存 does nothing, as every other greyed button.</summary>
+    <Fact>
+    Public Sub AGreyedBackOrSaveDoesNothing()
+        ShowEntry()
+        Assert.Equal(Cursors.No, Ui(Function() myQcmd.labelBack.Cursor))
+        Click(myQcmd.labelBack)
+        Assert.NotEqual(Cursors.No, Ui(Function() myQcmd.labelPlay.Cursor))
+        Ui(Sub() myQcmd.英语词句Menu.PerformClick())
+        Assert.Equal(Cursors.No, Ui(Function() myQcmd.labelSave.Cursor))
+        Click(myQcmd.labelSave)
+    End Sub
+
     <Fact>
     Public Sub EditWordEffectIsSaved()
         ShowEntry()

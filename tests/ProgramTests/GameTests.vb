@@ -11,9 +11,11 @@ Public Class GameTests
     <Fact>
     Public Sub TheSlideshowDrawsTheFirstEntryOfTheList()
         OpenChineseList()
-        Play(myQcmd.词句联播Menu, Function(frm) arrBackPz(0).image IsNot Nothing, Sub(frm)
+        Play(myQcmd.词句联播Menu, Function(frm) Value(frm, "thrShow") IsNot Nothing, Sub(frm)
+            Dim thrLoad As Object = Ui(Function() Value(frm, "thrShow"))
             Begin(Sub() frm.词句联播开始MenuItem.PerformClick())
             WaitUntil(Function() arrWordPz(0).image IsNot Nothing)
+            Assert.Same(thrLoad, Ui(Function() Value(frm, "thrShow")))   '开始 starts no second drawing thread
             Dim bmp As Bitmap = Ui(Function() New Bitmap(arrWordPz(0).image))
             Assert.Contains(Color.Yellow.ToArgb, From x In Enumerable.Range(0, bmp.Width), y In Enumerable.Range(0, bmp.Height) Select bmp.GetPixel(x, y).ToArgb)
             Assert.Equal(Ui(Function() myQcmd.ListBoxLb.Items(0).ToString), arrListSave(0))
@@ -46,6 +48,17 @@ Public Class GameTests
             Ui(Sub() PutOnHead(frm, "arrWord", 0))
             WaitUntil(Function() UBound(Value(frm, "arrSnake")) >= 1)
             Assert.Equal(strEaten, Ui(Function() Value(frm, "arrSnake")(1).word))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ATrapChoiceLetsTheOldDrawingThreadEndBeforeItStartsANewOne()
+        OpenChineseList()
+        Play(myQcmd.词语接龙Menu, Function(frm) Value(frm, "thrShow") IsNot Nothing, Sub(frm)
+            Dim thrOld As Threading.Thread = Ui(Function() Value(frm, "thrShow"))
+            Ui(Sub() frm.障碍数目少MenuItem.PerformClick())
+            Assert.False(thrOld.IsAlive)
+            Assert.True(CType(Ui(Function() Value(frm, "thrShow")), Threading.Thread).IsAlive)
         End Sub)
     End Sub
 

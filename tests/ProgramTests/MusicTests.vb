@@ -107,6 +107,28 @@ Public Class MusicTests
         Assert.Equal(strBefore, File.ReadAllLines(strLrc))
     End Sub
 
+    ' A picture picked in the picture window is stored by its full path, which under Mono holds no
+    ' "\": the reader opens it from there and asks the server for nothing (a 404 shows a box).
+    <Fact>
+    Public Sub APictureStoredByItsPathIsReadFromThatPath()
+        subPickSong()   ' the lyric file is downloaded
+        ProgramFixture.Ui(Sub() subClick(myQcmd.labelBack))
+        Dim bytLrc() As Byte = File.ReadAllBytes(strLrc)
+        Dim strPath As String = Path.GetFullPath("image/CJ红幕舞台.jpg"), strBox As String = Nothing
+        File.WriteAllText(strLrc, File.ReadAllText(strLrc).Replace("CH碧海蓝天.jpg", strPath))
+        Try
+            Dim tskPick As Task = Task.Run(AddressOf subPickSong)
+            ProgramFixture.WaitFor(Function() tskPick.IsCompleted OrElse ProgramFixture.Ui(Function() ProgramFixture.Box() IsNot Nothing))
+            If Not tskPick.IsCompleted Then strBox = ProgramFixture.AnswerBox(DialogResult.OK)
+            tskPick.Wait()
+        Finally
+            File.WriteAllBytes(strLrc, bytLrc)
+        End Try
+        Assert.Null(strBox)
+        Assert.Equal(strPath, arrBackPz(2).name)
+        ProgramFixture.Ui(Sub() subClick(myQcmd.labelBack))
+    End Sub
+
     ' 编辑 → 歌词 → 音乐背景 lists each line's gradient under the names the gradient drawing knows.
     <Fact>
     Public Sub TheBackgroundGridShowsEachLinesGradient()
