@@ -352,7 +352,7 @@ Partial Public Class ForQcmd
         End Try
         For XXtime As Integer = 0 To lll
             DataGridView1.Rows.Add()
-            DataGridView1.Rows(XXtime).Height = 16
+            DataGridView1.Rows(XXtime).Height = 18
             DataGridView1.Rows(XXtime).HeaderCell.Value = XXtime.ToString
             ' The three leading spaces are part of the displayed time text.
             DataGridView1.Rows(XXtime).Cells(0).Value = Space(3) & arrSoundPz(XXtime).startTime
@@ -403,7 +403,7 @@ Partial Public Class ForQcmd
         End Try
         For XXtime As Integer = 0 To SsfanK
             DataGridView1.Rows.Add()
-            DataGridView1.Rows(XXtime).Height = 16
+            DataGridView1.Rows(XXtime).Height = 18
             DataGridView1.Rows(XXtime).HeaderCell.Value = XXtime.ToString
             ' One leading space is placed in front of the start time.
             DataGridView1.Rows(XXtime).Cells(0).Value = Space(1) & arrSoundPz(XXtime).startTime

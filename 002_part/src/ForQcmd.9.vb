@@ -96,6 +96,11 @@ Partial Public Class ForQcmd
 
     '单击DataGridView1事件（过程）2008年07月11日
     Private Sub DataGridView1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.Click
+        ' A row-header click makes a cell of that row current, as Windows does and Mono doesn't;
+        ' 添加, 删除 and the picture window read the current row.
+        Dim ptClick As Point = DataGridView1.PointToClient(MousePosition)
+        Dim hitInfo As DataGridView.HitTestInfo = DataGridView1.HitTest(ptClick.X, ptClick.Y)
+        If hitInfo.Type = DataGridViewHitTestType.RowHeader Then DataGridView1.CurrentCell = DataGridView1(0, hitInfo.RowIndex)
     End Sub
 
     '文本框搜索Text.Text的TextChanged事件（过程）2011年05月10日

@@ -57,6 +57,9 @@ Module ModDataGrid
 
             .Columns.Clear()
             .Rows.Clear()
+            ' 编辑-声音 turns on EditOnEnter for its sound cell; with it Mono opens an editor on the
+            ' first cell of the next grid as its rows are added and writes it back empty.
+            .EditMode = DataGridViewEditMode.EditOnKeystroke
             '设置网络线样式
             .CellBorderStyle = DataGridViewCellBorderStyle.Single
 

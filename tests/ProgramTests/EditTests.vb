@@ -54,6 +54,17 @@ Public Class EditTests
         Raise(ForPic.Itself, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, CInt(Val(arrSLT(0, 0))) + 2, CInt(Val(arrSLT(0, 1))) + 2, 0))
     End Sub
 
+    ''' <summary>Clicks row intRow's header: the pointer is on it when the grid's Click comes.</summary>
+    Private Shared Sub ClickRowHeader(ByVal intRow As Integer)
+        Ui(Sub()
+               Dim rect As Rectangle = myQcmd.DataGridView1.GetRowDisplayRectangle(intRow, False)
+               Cursor.Position = myQcmd.DataGridView1.PointToScreen(New Point(5, rect.Y + rect.Height \ 2))
+               Raise(myQcmd.DataGridView1, "OnClick", EventArgs.Empty)
+               Cursor.Position = Point.Empty
+           End Sub)
+        Assert.Equal(intRow, Ui(Function() myQcmd.DataGridView1.CurrentCellAddress.Y))
+    End Sub
+
     ''' <summary>One column of the entry's hybj0 row, read through the program's database layer.</summary>
     Private Shared Function SavedColumn(ByVal strCol As String) As String
         Dim asm As Assembly = GetType(ForQcmd).Assembly
@@ -125,6 +136,9 @@ Public Class EditTests
         Click(myQcmd.labelSave)
         Assert.StartsWith("/|" & strName & "|", SavedColumn("SY"))
         Assert.EndsWith("|3|/", SavedColumn("SY"))
+        Click(myQcmd.labelBack)
+        Ui(Sub() myQcmd.文字Menu.PerformClick())   '词目 keeps its text after the sound cell's EditOnEnter
+        Assert.Equal(Trim(arrWordPz(0).word), Ui(Function() myQcmd.DataGridView1(0, 0).Value))
     End Sub
 
     <Fact>
@@ -209,13 +223,13 @@ Public Class EditTests
         ShowEntry()
         Ui(Sub() myQcmd.文字Menu.PerformClick())
         Dim intRows As Integer = arrWordPz.Length
-        Ui(Sub() myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(0, 2))
+        ClickRowHeader(2)
         Click(myQcmd.labelAddLayer)
         Assert.Equal(intRows + 1, arrWordPz.Length)
         Assert.Equal(intRows + 1, Ui(Function() myQcmd.DataGridView1.RowCount))
         Assert.Equal(arrWordPz(2).font, arrWordPz(intRows).font)
         Assert.Equal("辅助", Ui(Function() myQcmd.DataGridView1.Rows(intRows).HeaderCell.Value))
-        Ui(Sub() myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(0, intRows))
+        ClickRowHeader(intRows)
         Click(myQcmd.labelDelLayer)
         Assert.Equal(intRows, arrWordPz.Length)
         Assert.Equal(intRows, Ui(Function() myQcmd.DataGridView1.RowCount))

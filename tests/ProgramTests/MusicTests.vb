@@ -129,6 +129,18 @@ Public Class MusicTests
         ProgramFixture.Ui(Sub() subClick(myQcmd.labelBack))
     End Sub
 
+    ' The rows of 行序 and 字序 are tall enough for Mono to draw their 9-pt text (17 px and up).
+    <Fact>
+    Public Sub TheLineAndCharacterGridsRowsHoldTheirText()
+        subPickSong()
+        For Each mnu As ToolStripMenuItem In {myQcmd.行序Menu, myQcmd.字序Menu}
+            ProgramFixture.Ui(Sub() mnu.PerformClick())
+            Assert.All(ProgramFixture.Ui(Function() myQcmd.DataGridView1.Rows.Cast(Of DataGridViewRow).ToArray), Sub(r) Assert.True(r.Height >= 17))
+            ProgramFixture.Ui(Sub() subClick(myQcmd.labelBack))
+        Next
+        ProgramFixture.Ui(Sub() subClick(myQcmd.labelBack))
+    End Sub
+
     ' 编辑 → 歌词 → 音乐背景 lists each line's gradient under the names the gradient drawing knows.
     <Fact>
     Public Sub TheBackgroundGridShowsEachLinesGradient()
