@@ -110,15 +110,7 @@ Public Class DisplayTests
         QueryIdioms()
         ClickItem(0)
         Assert.Equal("nosound", arrSoundPz(0).name)
-        Dim bolDone As Boolean
-        myQcmd.BeginInvoke(New Action(Sub()
-                                          Raise(myQcmd.labelPlay, "OnClick", EventArgs.Empty)
-                                          bolDone = True
-                                      End Sub))
-        ProgramFixture.WaitFor(Function() bolDone OrElse Ui(Function() Box() IsNot Nothing))
-        Dim frmBox As Form = Ui(Function() Box())
-        If frmBox IsNot Nothing Then Ui(Sub() frmBox.DialogResult = DialogResult.OK)
-        Assert.Null(frmBox)
+        Assert.Null(BoxDuring(Sub() Raise(myQcmd.labelPlay, "OnClick", EventArgs.Empty)))
         Assert.NotEqual("正在搜索资源，请稍候！", Ui(Function() myQcmd.提示Status.Text))
     End Sub
     ' A saved foreground that flies in moves from outside to its place and marks the move done; one

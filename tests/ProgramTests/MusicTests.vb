@@ -117,10 +117,7 @@ Public Class MusicTests
         Dim strPath As String = Path.GetFullPath("image/CJ红幕舞台.jpg"), strBox As String = Nothing
         File.WriteAllText(strLrc, File.ReadAllText(strLrc).Replace("CH碧海蓝天.jpg", strPath))
         Try
-            Dim tskPick As Task = Task.Run(AddressOf subPickSong)
-            ProgramFixture.WaitFor(Function() tskPick.IsCompleted OrElse ProgramFixture.Ui(Function() ProgramFixture.Box() IsNot Nothing))
-            If Not tskPick.IsCompleted Then strBox = ProgramFixture.AnswerBox(DialogResult.OK)
-            tskPick.Wait()
+            strBox = ProgramFixture.BoxDuring(AddressOf subPickSong)
         Finally
             File.WriteAllBytes(strLrc, bytLrc)
         End Try

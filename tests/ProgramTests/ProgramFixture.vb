@@ -100,6 +100,18 @@ Public Class ProgramFixture
                   End Function)
     End Function
 
+    ''' <summary>
+    ''' Runs the action off the UI thread as a user's click; a message box shown meanwhile is
+    ''' answered OK. Returns the box's text, or Nothing when none came.
+    ''' </summary>
+    Public Shared Function BoxDuring(ByVal action As Action) As String
+        Dim tskAction As Tasks.Task = Tasks.Task.Run(action)
+        WaitFor(Function() tskAction.IsCompleted OrElse Ui(Function() Box() IsNot Nothing))
+        Dim strText As String = If(tskAction.IsCompleted, Nothing, AnswerBox(DialogResult.OK))
+        tskAction.Wait()
+        Return strText
+    End Function
+
     ''' <summary>What the stand-ins have recorded in $STUB_LOG so far ("" before the first record).</summary>
     Public Shared Function StubLog() As String
         Dim strLog As String = Environment.GetEnvironmentVariable("STUB_LOG")
