@@ -53,7 +53,8 @@ Partial Public Class ForQcmd
                     ' Characters per column. For example, a height of 300 with a font height of 22
                     ' gives 1 + Int(13.6) = 14.
                     Dim k As Integer = 1 + Int(HEIGHT0 / myFont.Height)
-                    myFormat.FormatFlags = Drawing.StringFormatFlags.DirectionVertical '旁边
+                    ' Each clause is drawn into a box one character wide, which wraps it into a column
+                    ' of characters one under another (Mono draws no DirectionVertical text).
                     Dim strZj1 As String = Mid(strZj, 1, i)
                     Dim strZj2 As String = Mid(strZj, i + 1)
                     ' Columns needed for the first clause. For example, with k = 14, 20 characters
@@ -67,29 +68,29 @@ Partial Public Class ForQcmd
                         If Len(Trim(strLCharZj)) = 0 Then Exit For
                         If j = 1 Then
                             drawCtrl.bitmapGraphics.FillRectangle(mySolidBrushBg, Left1, Left1, Width1, HEIGHT0 - Left1 * 2)  '画背景
-                            drawCtrl.bitmapGraphics.DrawString(strLCharZj, myFont, mySolidBrushChar, Left1 * 2, Left1 * 2, myFormat) '画字
+                            drawCtrl.bitmapGraphics.DrawString(strLCharZj, myFont, mySolidBrushChar, New Drawing.RectangleF(Left1 * 2, Left1 * 2, mySizeF.Width, HEIGHT0), myFormat) '画字
                         Else
                             drawCtrl.bitmapGraphics.FillRectangle(mySolidBrushBg, Width1 * (j - 1), Left1, Width1, HEIGHT0 - Left1 * 2)  '画背景
                             If j = Num Then
                                 ' The last column is drawn bottom-aligned, so a short remainder
                                 ' sits at the foot of the scroll.
                                 Dim N1 As Integer = Len(Trim(strLCharZj)) * myFont.Height
-                                drawCtrl.bitmapGraphics.DrawString(strLCharZj, myFont, mySolidBrushChar, Width1 * (j - 1), HEIGHT0 - Left1 - N1, myFormat) '画字
+                                drawCtrl.bitmapGraphics.DrawString(strLCharZj, myFont, mySolidBrushChar, New Drawing.RectangleF(Width1 * (j - 1), HEIGHT0 - Left1 - N1, mySizeF.Width, HEIGHT0), myFormat) '画字
                             Else
-                                drawCtrl.bitmapGraphics.DrawString(strLCharZj, myFont, mySolidBrushChar, Width1 * (j - 1), Left1 * 2, myFormat)  '画字
+                                drawCtrl.bitmapGraphics.DrawString(strLCharZj, myFont, mySolidBrushChar, New Drawing.RectangleF(Width1 * (j - 1), Left1 * 2, mySizeF.Width, HEIGHT0), myFormat)  '画字
                             End If
                         End If
                         Dim strChar As String = Trim(Mid(strZj1, (j - 1) * k + 1, k)) '总幅数----后一个字
                         If j = 1 Then
                             drawCtrl.bitmapGraphics.FillRectangle(mySolidBrushBg, WIDTH0 - Left1 - Width1, Left1, Width1, HEIGHT0 - Left1 * 2)  '画背景
-                            drawCtrl.bitmapGraphics.DrawString(strChar, myFont, mySolidBrushChar, WIDTH0 - Width1 - 7, Left1 * 2, myFormat) '画字
+                            drawCtrl.bitmapGraphics.DrawString(strChar, myFont, mySolidBrushChar, New Drawing.RectangleF(WIDTH0 - Width1 - 7, Left1 * 2, mySizeF.Width, HEIGHT0), myFormat) '画字
                         Else
                             drawCtrl.bitmapGraphics.FillRectangle(mySolidBrushBg, WIDTH0 - Width1 * j - Left1, Left1, Width1, HEIGHT0 - Left1 * 2)  '画背景
                             If j = Num Then
                                 Dim N2 As Integer = Len(Trim(strChar)) * myFont.Height
-                                drawCtrl.bitmapGraphics.DrawString(strChar, myFont, mySolidBrushChar, WIDTH0 - Width1 * j, HEIGHT0 - Left1 - N2, myFormat) '画字
+                                drawCtrl.bitmapGraphics.DrawString(strChar, myFont, mySolidBrushChar, New Drawing.RectangleF(WIDTH0 - Width1 * j, HEIGHT0 - Left1 - N2, mySizeF.Width, HEIGHT0), myFormat) '画字
                             Else
-                                drawCtrl.bitmapGraphics.DrawString(strChar, myFont, mySolidBrushChar, WIDTH0 - Width1 * j, Left1 * 2, myFormat)  '画字
+                                drawCtrl.bitmapGraphics.DrawString(strChar, myFont, mySolidBrushChar, New Drawing.RectangleF(WIDTH0 - Width1 * j, Left1 * 2, mySizeF.Width, HEIGHT0), myFormat)  '画字
                             End If
                         End If
                     Next

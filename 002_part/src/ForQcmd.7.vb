@@ -492,6 +492,7 @@ Partial Public Class ForQcmd
         Dim isEditB As Boolean
         With myQcmd.DataGridView1
             .GridColor = Color.Blue
+            .EditMode = DataGridViewEditMode.EditOnKeystroke
             .CellBorderStyle = DataGridViewCellBorderStyle.Single
             .ColumnHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single
             .RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.Raised

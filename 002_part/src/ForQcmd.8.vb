@@ -21,6 +21,7 @@ Partial Public Class ForQcmd
         myQcmd.DataGridView1.Rows.Clear()
         With myQcmd.DataGridView1
             .GridColor = System.Drawing.Color.Blue  '表格颜色为蓝色
+            .EditMode = DataGridViewEditMode.EditOnKeystroke
             .CellBorderStyle = DataGridViewCellBorderStyle.Single   '表格单元格边框
             .ColumnHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single    '列头单元格边框
             .ColumnHeadersHeight = 25   '列头高度

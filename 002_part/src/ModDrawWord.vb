@@ -95,8 +95,10 @@ Module ModDrawWord
             StrFmt.Alignment = StringAlignment.Far
 
         End If
+        ' Mono draws no DirectionVertical text, so a vertical layer puts one character to a line.
+        Dim strDrawWord As String = arrWordPz(intLayerNo).word
         If arrWordPz(intLayerNo).wzfx = "纵向" Then
-            StrFmt.FormatFlags = StringFormatFlags.DirectionVertical
+            strDrawWord = Text.RegularExpressions.Regex.Replace(strDrawWord, "(?<=[^\r\n])(?=[^\r\n])", vbCrLf)
         End If
 
         Dim rect1 As Rectangle = New Rectangle(0, 0, arrWordPz(intLayerNo).size.Width, arrWordPz(intLayerNo).size.Height)
@@ -118,21 +120,21 @@ Module ModDrawWord
         Select Case Mid(arrWordPz(intLayerNo).style, 1, 2)
             Case "普通"
                 If strDoType = "文件-汉语词句" Then
-                    bitmapWork.bitmapGraphics.DrawString(arrWordPz(intLayerNo).word, arrWordPz(intLayerNo).font, brushX, rect1, StrFmt)
+                    bitmapWork.bitmapGraphics.DrawString(strDrawWord, arrWordPz(intLayerNo).font, brushX, rect1, StrFmt)
                 Else
                     If intLayerNo >= 4 Then
                         ' brushK is filled only outside the "文件-汉语词句" branch, which is always the
                         ' case here; layers 4 to 11 map to its eight colours.
                         brushX = brushK(intLayerNo - 4)
                     End If
-                    bitmapWork.bitmapGraphics.DrawString(Trim(arrWordPz(intLayerNo).word), arrWordPz(intLayerNo).font, brushX, rect1, StrFmt)
+                    bitmapWork.bitmapGraphics.DrawString(Trim(strDrawWord), arrWordPz(intLayerNo).font, brushX, rect1, StrFmt)
                 End If
 
             Case "浮雕"
                 ' The back colour goes down and to the right first, then the front colour on top,
                 ' giving the raised look.
-                bitmapWork.bitmapGraphics.DrawString(arrWordPz(intLayerNo).word, arrWordPz(intLayerNo).font, brushY, rect, StrFmt)
-                bitmapWork.bitmapGraphics.DrawString(arrWordPz(intLayerNo).word, arrWordPz(intLayerNo).font, brushX, rect1, StrFmt)
+                bitmapWork.bitmapGraphics.DrawString(strDrawWord, arrWordPz(intLayerNo).font, brushY, rect, StrFmt)
+                bitmapWork.bitmapGraphics.DrawString(strDrawWord, arrWordPz(intLayerNo).font, brushX, rect1, StrFmt)
             Case "渐变"
                 Dim upBrushColor As Color = Color.FromArgb(255, arrWordPz(intLayerNo).backColor.R, arrWordPz(intLayerNo).backColor.G, arrWordPz(intLayerNo).backColor.B)
                 Dim dnBrushColor As Color = Color.FromArgb(255, arrWordPz(intLayerNo).fronColor.R, arrWordPz(intLayerNo).fronColor.G, arrWordPz(intLayerNo).fronColor.B)
@@ -144,7 +146,7 @@ Module ModDrawWord
                     Case "渐变-对角"
                         mybrushgra = New Drawing2D.LinearGradientBrush(rect1, upBrushColor, dnBrushColor, Drawing2D.LinearGradientMode.ForwardDiagonal)
                 End Select
-                bitmapWork.bitmapGraphics.DrawString(arrWordPz(intLayerNo).word, arrWordPz(intLayerNo).font, mybrushgra, rect1, StrFmt)
+                bitmapWork.bitmapGraphics.DrawString(strDrawWord, arrWordPz(intLayerNo).font, mybrushgra, rect1, StrFmt)
             Case "纹理"
                 Dim strPicName As String = Mid(arrWordPz(intLayerNo).style, 4, 2)
                 strPicName = Switch(strPicName = "绿叶", "TH绿叶图案.gif",
@@ -154,7 +156,7 @@ Module ModDrawWord
                 '打开一个静态文件时
                 If IO.File.Exists(strPicName) Then
                     Dim _texturebrush As TextureBrush = New TextureBrush(Image.FromFile(strPicName))
-                    bitmapWork.bitmapGraphics.DrawString(arrWordPz(intLayerNo).word, arrWordPz(intLayerNo).font, _texturebrush, rect1, StrFmt)
+                    bitmapWork.bitmapGraphics.DrawString(strDrawWord, arrWordPz(intLayerNo).font, _texturebrush, rect1, StrFmt)
                 Else
                     MsgBox("文件损坏!", vbInformation, "友情提示")
                     Exit Sub

@@ -109,6 +109,9 @@ Public Class DictionaryTests
         Assert.Equal("一马当先", Ui(Function() Clipboard.GetText()))
         Handler("labelShowZj_Click", EventArgs.Empty)
         Assert.Equal("造句：一马当先；战士们一马当先冲在最前面", Ui(Function() myQcmd.TextBox1.Text))
+        ' Black characters on the left scroll's orange, one under another down to its foot
+        Dim arrDark = Ui(Function() Enumerable.Range(10, HEIGHT0 - 20).Where(Function(y) Enumerable.Range(5, 20).Any(Function(x) drawCtrl.myBitmap.GetPixel(x, y).R < 100)).ToArray)
+        Assert.True(arrDark.Length > 0 AndAlso arrDark.Last - arrDark.First > 10 * 20, String.Join(",", arrDark))
         Ui(Sub() myQcmd.复制例句Menu.PerformClick())
         Assert.Equal("造句：一马当先；战士们一马当先冲在最前面", Ui(Function() Clipboard.GetText()))
         Handler("labelShowZj_Click", EventArgs.Empty)

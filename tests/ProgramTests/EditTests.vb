@@ -110,6 +110,30 @@ Public Class EditTests
     End Sub
 
     <Fact>
+    Public Sub AVerticalLayerStandsItsCharactersOneUnderAnother()
+        ShowEntry()
+        Ui(Sub() myQcmd.文字Menu.PerformClick())
+        ClickRowHeader(0)
+        Click(myQcmd.labelAddLayer)
+        Dim intRow As Integer = arrWordPz.Length - 1
+        ClickCell(intRow, "text")
+        Ui(Sub() myQcmd.DataGridView1.EditingControl.Text = "一马当先")
+        Click(myQcmd.labelOk)
+        ClickCell(intRow, "wzfx")
+        Choose("纵向")
+        Click(myQcmd.labelOk)
+        ClickCell(intRow, "size")   'a narrow, tall area typed into its cell
+        Ui(Sub() myQcmd.DataGridView1.CurrentCell.Value = "60,231")
+        Raise(myQcmd.DataGridView1, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+        ' The ink of 一马当先 runs down more than two characters
+        Dim arrY = Ui(Function() (From x In Enumerable.Range(0, arrWordPz(intRow).image.Width) From y In Enumerable.Range(0, arrWordPz(intRow).image.Height)
+                                  Where arrWordPz(intRow).image.GetPixel(x, y).A > 0 Select y).ToArray)
+        Click(myQcmd.labelOk)
+        Click(myQcmd.labelBack)
+        Assert.True(arrY.Length > 0 AndAlso arrY.Max - arrY.Min > 2 * arrWordPz(0).font.Height)
+    End Sub
+
+    <Fact>
     Public Sub EditWordEffectIsSaved()
         ShowEntry()
         Ui(Sub() myQcmd.文字Menu.PerformClick())
@@ -139,6 +163,13 @@ Public Class EditTests
         Click(myQcmd.labelBack)
         Ui(Sub() myQcmd.文字Menu.PerformClick())   '词目 keeps its text after the sound cell's EditOnEnter
         Assert.Equal(Trim(arrWordPz(0).word), Ui(Function() myQcmd.DataGridView1(0, 0).Value))
+        Click(myQcmd.labelBack)
+        Ui(Sub() myQcmd.声音Menu.PerformClick())
+        ClickCell(0, "soundName")
+        Click(myQcmd.labelBack)
+        Ui(Sub() myQcmd.课程表MenuItem.PerformClick())   '课程表 and 日程表 keep their first cell too
+        Assert.Equal("语文", Ui(Function() myQcmd.DataGridView1(0, 0).Value))
+        Click(myQcmd.labelBack)
     End Sub
 
     <Fact>

@@ -38,7 +38,7 @@ Public Class StartTests
     Public Sub LineFourSetsTheWallpaperMenusPairByPair()
         Dim strOld As String = File.ReadAllText("data/config.ini")
         Try
-            File.WriteAllText("data/config.ini", strOld.Replace("cszm-False,Cys-False,Kcb-False,Rcb-False,Dcb-False,", "cszm-True,Cys-True,Kcb-False,Rcb-True,Dcb-False,"))
+            File.WriteAllText("data/config.ini", strOld.Replace("cszm-False,Cys-True,Kcb-False,Rcb-False,Dcb-True,", "cszm-True,Cys-True,Kcb-False,Rcb-True,Dcb-False,"))
             ProgramFixture.Ui(Load)
             Assert.True(ProgramFixture.Ui(Function() myQcmd.使用壁纸识记Menu.Checked))
             Assert.True(ProgramFixture.Ui(Function() myQcmd.显示成语树Menu.Checked))

@@ -151,7 +151,7 @@ Public Class ToolTests
                       Assert.True(New FileInfo(strBmp).Length > 0)
                       Assert.Equal("SystemParametersInfo 20 0 " & strBmp & " 3", File.ReadAllLines(Environment.GetEnvironmentVariable("STUB_LOG")).Last)
                       Dim strLines() As String = File.ReadAllLines(CONFIG)
-                      Assert.Equal("cszm-True,Cys-False,Kcb-True,Rcb-True,Dcb-False,", strLines(3))
+                      Assert.Equal("cszm-True,Cys-True,Kcb-True,Rcb-True,Dcb-True,", strLines(3))
                       Assert.Equal(CStr(Now.Date), strLines(6))
                       ' A second close today finds line 7 not older and does not rebuild.
                       Assert.False(CStr(Now.Date) > strLines(6))
