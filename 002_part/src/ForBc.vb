@@ -758,34 +758,44 @@ Partial Public Class ForBc
     Private Sub 时空密码ToolStripMenuItem_Click(ByVal sender As Object, _
                   ByVal e As System.EventArgs) _
                   Handles 时空密码MenuItem.Click
-        subDrawBackground("CY时空密码.jpg")
-        ' Fires are painted into the background itself. A new background therefore needs
-        ' subGetTrap to run again, and the fires get new positions.
-        If strDoType = "学习-词语接龙" Then subGetTrap()
+        subChangeBackground("CY时空密码.jpg")
     End Sub
     Private Sub 荒山野岭MenuItem_Click(ByVal sender As Object, _
                          ByVal e As System.EventArgs) _
                          Handles 荒山野岭MenuItem.Click
-        subDrawBackground("CW光影之三.jpg")
-        If strDoType = "学习-词语接龙" Then subGetTrap()
+        subChangeBackground("CW光影之三.jpg")
     End Sub
     Private Sub 黄土高坡MenuItem_Click(ByVal sender As Object, _
                         ByVal e As System.EventArgs) _
                         Handles 黄土高坡MenuItem.Click
-        subDrawBackground("CS崇山峻岭.jpg")
-        If strDoType = "学习-词语接龙" Then subGetTrap()
+        subChangeBackground("CS崇山峻岭.jpg")
     End Sub
     Private Sub 南山白云MenuItem_Click(ByVal sender As Object, _
                          ByVal e As System.EventArgs) _
                          Handles 南山白云MenuItem.Click
-        subDrawBackground("CS南山白云.jpg")
-        If strDoType = "学习-词语接龙" Then subGetTrap()
+        subChangeBackground("CS南山白云.jpg")
     End Sub
     Private Sub 用户图片MenuItem_Click(ByVal sender As Object, _
                              ByVal e As System.EventArgs) _
                              Handles 用户图片MenuItem.Click
-        subDrawBackground("用户图片")
+        subChangeBackground("用户图片")
+    End Sub
+
+    ''' <summary>
+    ''' 界面背景: as in the 障碍数目 handlers, the drawing thread is stopped and waited for while the
+    ''' background it draws is replaced, and a fresh one is started after. Fires are painted into the
+    ''' background itself. A new background therefore needs subGetTrap to run again, and the fires
+    ''' get new positions.
+    ''' </summary>
+    Private Sub subChangeBackground(ByVal strFileName As String)
+        bolShowPic = False
+        thrShow.Join()
+        subDrawBackground(strFileName)
         If strDoType = "学习-词语接龙" Then subGetTrap()
+        bolShowPic = True
+        thrShow = New Threading.Thread _
+            (AddressOf thrShowPicture)
+        thrShow.Start()
     End Sub
 
     ''' <summary>

@@ -52,11 +52,15 @@ Public Class GameTests
     End Sub
 
     <Fact>
-    Public Sub ATrapChoiceLetsTheOldDrawingThreadEndBeforeItStartsANewOne()
+    Public Sub ATrapOrBackgroundChoiceLetsTheOldDrawingThreadEndBeforeItStartsANewOne()
         OpenChineseList()
         Play(myQcmd.词语接龙Menu, Function(frm) Value(frm, "thrShow") IsNot Nothing, Sub(frm)
             Dim thrOld As Threading.Thread = Ui(Function() Value(frm, "thrShow"))
             Ui(Sub() frm.障碍数目少MenuItem.PerformClick())
+            Assert.False(thrOld.IsAlive)
+            Assert.True(CType(Ui(Function() Value(frm, "thrShow")), Threading.Thread).IsAlive)
+            thrOld = Ui(Function() Value(frm, "thrShow"))
+            Ui(Sub() frm.南山白云MenuItem.PerformClick())   '界面背景 likewise
             Assert.False(thrOld.IsAlive)
             Assert.True(CType(Ui(Function() Value(frm, "thrShow")), Threading.Thread).IsAlive)
         End Sub)
