@@ -1554,13 +1554,13 @@ Partial Public Class ForBc
     ''' A drawing loop that runs on its own thread. Each pass composes the frame in the shared
     ''' drawBack bitmap, then copies it to the form. It ends when bolShowPic is False. Each draw
     ''' step swallows its exceptions, because the UI thread replaces these arrays while the loop
-    ''' reads them.
+    ''' reads them. It pumps no messages: this thread owns no window, and under Mono DoEvents here
+    ''' read the window's X events off the UI thread and could crash in XFilterEvent.
     ''' </summary>
     Private Sub thrShowPicture()  '显示图片
         Dim myGraphics As Graphics = Me.CreateGraphics
         Dim intR As Short
         While True
-            Application.DoEvents()
             If Not bolShowPic Then Exit Sub
             If strDoType = "学习-单词配对" Then
                 Try
