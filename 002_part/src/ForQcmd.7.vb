@@ -508,6 +508,7 @@ Partial Public Class ForQcmd
             .Location = PictureBoxBj1.Location
             .Enabled = True
             .Visible = True
+            .Focus()   'Mono 中表格若已是 ActiveControl（如编辑-声音之后），单击不再取回键盘焦点
         End With
 
         '

@@ -38,6 +38,7 @@ Partial Public Class ForQcmd
             .Location = PictureBoxBj1.Location   '控件所占的空间位置
             .Enabled = True
             .Visible = True
+            .Focus()   'Mono 中表格若已是 ActiveControl（如编辑-声音之后），单击不再取回键盘焦点
         End With    'DataGridView1
         '添加列头，注意参数都是字符串。
         '依次为列头的键、显示的文本

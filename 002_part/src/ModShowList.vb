@@ -27,12 +27,8 @@ Module ModShowList
         Dim rowPz As DataRow
         Dim strSeg(), strV As String
         Dim i As Integer
-        '1.词目所在行：列表顺序即表的行序（与 funGetListArray 取表相同）
-        If strCQ = "QT" And Not bolChinese Then
-            myRowCm = myTableQt.Rows(intIndex)
-        Else
-            myRowCm = myTableCm.Rows(intIndex)
-        End If
+        '1.词目所在行：列表由 setListBoxData 从 myTableCm 按行序生成（形似等查询另填 myTableQt，不改列表）
+        myRowCm = myTableCm.Rows(intIndex)
         intCmId = Val(myRowCm(0).ToString)
         '2.词目、拼音（音标）、词意
         ReDim arrWordPz(2)

@@ -74,6 +74,8 @@ Public Class EnglishTests
         Assert.True(Ui(Function() myQcmd.TextBox1.Visible AndAlso myQcmd.TextBox1.Size = myQcmd.PictureBoxBj1.Size))
         Handler("TextBox1_DoubleClick")
         Assert.False(Ui(Function() myQcmd.TextBox1.Visible))
+        ClickItem("can")   'the list is still the book's, whatever 形似 queried
+        Assert.Equal({"can", "n. 罐头"}, {arrWordPz(0).word, arrWordPz(2).word})
     End Sub
 
     <Fact>

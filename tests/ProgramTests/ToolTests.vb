@@ -63,6 +63,23 @@ Public Class ToolTests
     End Sub
 
     <Fact>
+    Public Sub 返回DuringACellEditLeavesEitherTableUnsaved()
+        Dim strFiles() As String = {"data/classTable.txt", "data/dataTable.txt"}
+        Dim arrSaved = strFiles.Select(Function(f) File.ReadAllText(f)).ToArray
+        For Each mnuTable As ToolStripMenuItem In {myQcmd.课程表MenuItem, myQcmd.日程表MenuItem}
+            Ui(Sub() mnuTable.PerformClick())
+            Ui(Sub()
+                   myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(1, 1)
+                   myQcmd.DataGridView1.BeginEdit(True)
+                   myQcmd.DataGridView1.EditingControl.Text = "Art"
+               End Sub)
+            Click(myQcmd.labelBack)
+            Assert.False(Ui(Function() myQcmd.DataGridView1.Visible))
+        Next
+        Assert.Equal(arrSaved, strFiles.Select(Function(f) File.ReadAllText(f)).ToArray)
+    End Sub
+
+    <Fact>
     Public Sub TheGridsRightClickMenuCopiesAndPastesCells()
         Ui(Sub() myQcmd.课程表MenuItem.PerformClick())
         Dim grid As DataGridView = myQcmd.DataGridView1
