@@ -114,13 +114,7 @@ subHlZt: '回落状态停止
                     myQcmd.ToolStripProgressBar1.ForeColor = Color.SpringGreen
                 Case "工具-家庭影集"
                     PictureBoxBj1.BackgroundImage = Nothing
-                Case "工具-课程表"
-                    If myQcmd.DataGridView1.RowCount > 0 Then myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(0, 0)
-                    myQcmd.DataGridView1.CurrentCell = Nothing
-                    myQcmd.DataGridView1.Columns.Clear()
-                    myQcmd.DataGridView1.Rows.Clear()
-                    myQcmd.DataGridView1.Visible = False
-                Case "工具-日程表"
+                Case "工具-课程表", "工具-日程表"
                     If myQcmd.DataGridView1.RowCount > 0 Then myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(0, 0)
                     myQcmd.DataGridView1.CurrentCell = Nothing
                     myQcmd.DataGridView1.Columns.Clear()
