@@ -275,7 +275,10 @@ Partial Public Class ForQcmd
             显示课程表Menu.Checked = CBool(strMediaTemp)
             显示日程表Menu.Checked = CBool(strCszm)
             显示单词表Menu.Checked = CBool(strLine2)
+            subWritCszm()
         Else
+            '先存下关闭，显示…各项的勾选留在文件里
+            subWritCszm()
             壁纸识记Menu.Enabled = False
             显示成语树Menu.Visible = False
             显示课程表Menu.Visible = False

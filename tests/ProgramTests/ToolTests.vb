@@ -194,7 +194,7 @@ Public Class ToolTests
     End Sub
 
     <Fact>
-    Public Sub TurningTheWallpaperOnReadsEachShowItemFromItsOwnPair()
+    Public Sub TurningTheWallpaperOnReadsEachShowItemFromItsOwnPairAndLine4KeepsTheTick()
         Restoring(Sub()
                       File.WriteAllLines(CONFIG, File.ReadAllLines(CONFIG).Select(Function(s, i) If(i = 3, "cszm-False,Cys-False,Kcb-True,Rcb-False,Dcb-True,", s)))
                       ' Hidden, as a start with the wallpaper off leaves it; turning it on shows it.
@@ -202,6 +202,10 @@ Public Class ToolTests
                       Ui(Sub() myQcmd.使用壁纸识记Menu.PerformClick())
                       Assert.Equal({True, True, False, True, False, True}, Ui(Function() {myQcmd.壁纸识记Menu.Available, myQcmd.壁纸识记Menu.Enabled, myQcmd.显示成语树Menu.Checked,
                                    myQcmd.显示课程表Menu.Checked, myQcmd.显示日程表Menu.Checked, myQcmd.显示单词表Menu.Checked}))
+                      ' The next start reads the tick back from line 4; turning it off keeps the show pairs.
+                      Assert.Equal("cszm-True,Cys-False,Kcb-True,Rcb-False,Dcb-True,", File.ReadAllLines(CONFIG)(3))
+                      WallpaperOff()
+                      Assert.Equal("cszm-False,Cys-False,Kcb-True,Rcb-False,Dcb-True,", File.ReadAllLines(CONFIG)(3))
                   End Sub, AddressOf WallpaperOff, CONFIG)
     End Sub
 
