@@ -77,6 +77,15 @@ subHlZt: '回落状态停止
         Call subSaveEdit()
     End Sub
 
+    '清空表格的列和行
+    Private Sub subClearGrid()
+        ' Mono 的表格清除列时不复位横向滚动的首列，重画时越界；先回到第一列，再取消当前单元格
+        If myQcmd.DataGridView1.RowCount > 0 Then myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(0, 0)
+        myQcmd.DataGridView1.CurrentCell = Nothing
+        myQcmd.DataGridView1.Columns.Clear()
+        myQcmd.DataGridView1.Rows.Clear()
+    End Sub
+
     '单击返回标签
     Private Sub labelBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelBack.Click
         If labelBack.Cursor = Cursors.No Then Exit Sub
@@ -115,10 +124,7 @@ subHlZt: '回落状态停止
                 Case "工具-家庭影集"
                     PictureBoxBj1.BackgroundImage = Nothing
                 Case "工具-课程表", "工具-日程表"
-                    If myQcmd.DataGridView1.RowCount > 0 Then myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(0, 0)
-                    myQcmd.DataGridView1.CurrentCell = Nothing
-                    myQcmd.DataGridView1.Columns.Clear()
-                    myQcmd.DataGridView1.Rows.Clear()
+                    subClearGrid()
                     myQcmd.DataGridView1.Visible = False
             End Select
             Call subUnData() '无数据窗体单击工具栏返回按钮
@@ -130,11 +136,7 @@ subHlZt: '回落状态停止
         ' These prefix checks are separate Ifs, not ElseIf. strDoType is reassigned inside the
         ' blocks above, so each later check tests the new value.
         If Mid(strDoType, 1, 2) = "编辑" Then  'strDoType是操作类型，比如 学习-汉语词句
-            ' Mono 的表格清除列时不复位横向滚动的首列，重画时越界；先回到第一列，再取消当前单元格
-            If myQcmd.DataGridView1.RowCount > 0 Then myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1(0, 0)
-            myQcmd.DataGridView1.CurrentCell = Nothing
-            myQcmd.DataGridView1.Columns.Clear()
-            myQcmd.DataGridView1.Rows.Clear()
+            subClearGrid()
             myQcmd.Height = 450
             intPageNo = 200
             ' Characters 4 and 5 follow the "编辑-" prefix, so "编辑-歌词-声音" yields "歌词".
