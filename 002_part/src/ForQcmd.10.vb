@@ -136,6 +136,17 @@ subHlZt: '回落状态停止
         ' These prefix checks are separate Ifs, not ElseIf. strDoType is reassigned inside the
         ' blocks above, so each later check tests the new value.
         If Mid(strDoType, 1, 2) = "编辑" Then  'strDoType是操作类型，比如 学习-汉语词句
+            ' 拖动框未经确认就返回：如同取消，收起拖动框和裁切框，它代替的图层照旧显示
+            If picCtrl.Visible And DataGridView1.CurrentCell IsNot Nothing Then
+                If strDoType = "编辑-文字" Then
+                    arrWordPz(DataGridView1.CurrentCell.RowIndex).show = True
+                Else
+                    arrFronPz(DataGridView1.CurrentCell.RowIndex).show = True
+                End If
+            End If
+            drawCtrl.myBitmap = Nothing
+            recDrawRect = Rectangle.Empty
+            picCtrl.Visible = False
             subClearGrid()
             myQcmd.Height = 450
             intPageNo = 200

@@ -250,6 +250,17 @@ Public Class EditTests
     End Sub
 
     <Fact>
+    Public Sub BackLeavesNoDragFrameAndShowsTheLayerItStoodFor()
+        ShowEntry()
+        Ui(Sub() myQcmd.文字Menu.PerformClick())
+        ClickCell(1, "location")
+        Assert.True(Ui(Function() myQcmd.picCtrl.Visible))
+        Click(myQcmd.labelBack)
+        Assert.False(Ui(Function() myQcmd.picCtrl.Visible))
+        Assert.True(arrWordPz(1).show)
+    End Sub
+
+    <Fact>
     Public Sub AddingAndDeletingATextLayerKeepArrayAndGridInStep()
         ShowEntry()
         Ui(Sub() myQcmd.文字Menu.PerformClick())

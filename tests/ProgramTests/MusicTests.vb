@@ -71,7 +71,7 @@ Public Class MusicTests
         Assert.Matches("^00:02\.\d\d$", strStamp)
         Assert.Equal("[" & strStamp & "]太阳出来照四方<|WZ太阳.gif|0|瞬间进出-中速|200,50|0,0,64,64|64,64|没有旋转|不透明|>", strLines(1))
         Assert.Equal("[00:08.00]", Left(strLines(2), 10))
-        Assert.StartsWith("简介", strLines(5))
+        Assert.StartsWith("简介", strLines(6))
         ProgramFixture.Ui(Sub()
                               subClick(myQcmd.labelBack)
                               Assert.Equal("工具-音乐播放", strDoType)
@@ -155,9 +155,9 @@ Public Class MusicTests
     <Fact>
     Public Sub EachLineLastsUntilTheNextLineStarts()
         subPickSong()
-        Assert.Equal(4, UBound(arrSoundPz))
+        Assert.Equal(5, UBound(arrSoundPz))
         Assert.Equal("00:04.00", arrSoundPz(1).startTime)
-        Assert.All(arrSoundPz.Take(4), Sub(s) Assert.Equal("4", s.number))
+        Assert.All(arrSoundPz.Take(5), Sub(s) Assert.Equal("4", s.number))
         Assert.StartsWith("简介", strSql)
         ProgramFixture.Ui(Sub() subClick(myQcmd.labelBack))
     End Sub
