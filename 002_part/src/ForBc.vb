@@ -1181,11 +1181,12 @@ Partial Public Class ForBc
                             arrSnake(intE + 1).x = arrSnake(intE).x - intSL
                             arrSnake(intE + 1).y = arrSnake(intE).y
                     End Select
+                    ' UBound(arrSnake)-1 leaves out the head and the blank tail segment. For example,
+                    ' a head, 5 idioms and the blank give UBound 6, which counts 5. It is added once,
+                    ' with the blank segment.
+                    intBcjf += UBound(arrSnake) - 1
                 End If
                 intOutWay = 3
-                ' UBound(arrSnake)-1 leaves out the head and the blank tail segment. For example,
-                ' a head, 5 idioms and the blank give UBound 6, which counts 5.
-                intBcjf += UBound(arrSnake) - 1
                 Label1.Text = "恭喜！本次接龙完成，接龙总数 = " _
                             & (UBound(arrSnake) - 1).ToString
                 Label1.Left = Int(recWorkArea.Width / 2)
@@ -1367,7 +1368,8 @@ Partial Public Class ForBc
                     Dim sreURLi As String = strDicWeb & "/image/" & strI & "_image/" & strFileName
                     subDownFile(sreURLi, strTmp_File)
                 End If
-            Else
+            ElseIf File.Exists(strDicTemp & "\image\" & strFileName) = False Then
+                ' Offline, a background already in the cache is still used.
                 Exit Sub
             End If
 
@@ -1463,7 +1465,7 @@ Partial Public Class ForBc
                   "如果重新开始，请单击'是'" & vbCrLf & _
                   "如果退出接龙，请单击'否'"
             str1 = "友情提示"
-            x = MessageBox.Show(str, str1, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
+            x = MessageBox.Show(str, str1, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, _
             MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
             If x = 6 Then   '是
                 成语接龙开始MenuItem.PerformClick()

@@ -125,6 +125,7 @@ Public Class ForPic
         Dim gx As Graphics = Me.CreateGraphics()
         gx.Clear(Color.Black)
         gx.DrawImage(imgSlt, 0, 0)
+        gx.Dispose()
     End Sub
     Private Sub labelNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelNext.Click
         Dim picSW As Int16 = Me.Width
@@ -156,6 +157,7 @@ Public Class ForPic
         gx = Me.CreateGraphics()
         gx.Clear(Color.Black)
         gx.DrawImage(imgSlt, 0, 0)
+        gx.Dispose()
 
     End Sub
 
@@ -190,6 +192,7 @@ Public Class ForPic
         gx = Me.CreateGraphics()
         gx.Clear(Color.Black)
         gx.DrawImage(imgSlt, 0, 0)
+        gx.Dispose()
     End Sub
     Private Sub labelEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelEnd.Click
         Dim picSW As Int16 = Me.Width
@@ -214,6 +217,7 @@ Public Class ForPic
         gx = Me.CreateGraphics()
         gx.Clear(Color.Black)
         gx.DrawImage(imgSlt, 0, 0)
+        gx.Dispose()
     End Sub
     Public Function funAllPage() As Byte
         Dim picSW As Int16 = Me.Width

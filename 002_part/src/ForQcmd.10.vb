@@ -273,6 +273,8 @@ subHlZt: '回落状态停止
 
                 End Try
              End If
+            ' The schedule's rows stay; only their data was cleared.
+            Exit Sub
         End If
         ' RowCount is read before the row is removed, so L-1 rows remain afterwards and L-2 is the
         ' new last index. For example, 5 rows with row 1 deleted leaves indexes 0 to 3.

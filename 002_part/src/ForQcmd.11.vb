@@ -65,7 +65,7 @@ Partial Public Class ForQcmd
                         ' The second clause fills columns from the left edge, and the first clause
                         ' fills them from the right edge.
                         Dim strLCharZj As String = Trim(Mid(strZj2, (j - 1) * k + 1, k)) '总幅数----前一个字
-                        If Len(Trim(strLCharZj)) = 0 Then Exit For
+                        If Len(Trim(strLCharZj)) = 0 And Len(Trim(Mid(strZj1, (j - 1) * k + 1, k))) = 0 Then Exit For
                         If j = 1 Then
                             drawCtrl.bitmapGraphics.FillRectangle(mySolidBrushBg, Left1, Left1, Width1, HEIGHT0 - Left1 * 2)  '画背景
                             drawCtrl.bitmapGraphics.DrawString(strLCharZj, myFont, mySolidBrushChar, New Drawing.RectangleF(Left1 * 2, Left1 * 2, mySizeF.Width, HEIGHT0), myFormat) '画字
@@ -220,7 +220,7 @@ Partial Public Class ForQcmd
                     Process.Start("xdg-open", "http://www.baidu.com/s?tn=sitehao123&word=" & ListBoxLb.Items(ListBoxLb.SelectedIndex))
                 End If
             Catch ex As Exception
-                Process.Start("xdg-open", "http://www.baidu.com/s?tn=sitehao123&word=" & ListBoxLb.Items(ListBoxLb.SelectedIndex))
+                Process.Start("xdg-open", "http://www.baidu.com/s?tn=sitehao123&word=" & strCurrentWord)
             End Try
         End If
     End Sub

@@ -408,7 +408,7 @@ End Sub
 					End If
 				End If
 			Else
-				drawBack.bitmapGraphics.DrawImage(arrBackPz(0).image, 0,0, WIDTH0, HEIGHT0)
+				If arrBackPz(0).image IsNot Nothing Then drawBack.bitmapGraphics.DrawImage(arrBackPz(0).image, 0,0, WIDTH0, HEIGHT0)
 			End If
 
 			if arrWordPz Is Nothing  = False Then

@@ -54,6 +54,7 @@ Partial Public Class ForQcmd
 
 
     Private Sub 复制词目Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 复制词目Menu.Click
+        If ListBoxLb.SelectedIndex < 0 Then Exit Sub
         Dim strSimp As String : strSimp = ListBoxLb.Items(ListBoxLb.SelectedIndex)
         ' Comparing a String to Nothing with = treats Nothing as the empty string, so this is true
         ' only when the selected entry has text. An empty entry copies nothing and leaves the
@@ -268,6 +269,7 @@ Partial Public Class ForQcmd
             ReDim myTree(12) : Dim strSrx As String : strSrx = "+六字句，+七字句，+八字句，+九字句，+十字句，+十一字句，+十二字句，+十三字句，+十四字句，+十五字句，+十六字句，+十七字句，+十八字句，+"
             For nR As Integer = 0 To 12 : myTree(nR) = funGetString(strSrx, "+", nR + 1) : Next
         Else
+            Exit Sub
         End If
         arrTreeSave = myTree.Clone : subShowTreeview((myTree)) : myTree = Nothing : 搜索Text.Enabled = False
         提示Status.Text = "在列表中选择即可" : intCdlTime = 0 : subCancelButton(",搜索,")
@@ -319,6 +321,7 @@ Partial Public Class ForQcmd
         提示Status.Text = "在列表中选择即可" : intCdlTime = 0 : subCancelButton(",搜索,")
     End Sub
     Private Sub 近义Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 近义Menu.Click
+        If ListBoxLb.SelectedIndex < 0 Then Exit Sub
         Dim strSimp As String : strSimp = ListBoxLb.Items(ListBoxLb.SelectedIndex)
         If 汉语词句Menu.Image Is Nothing = False Then
             Dim nR As Integer, nSRc As Integer, xqKey As String = funStringJm(1, strSimp)
@@ -326,7 +329,7 @@ Partial Public Class ForQcmd
             ' below do the same for hyccZi.
             strSql = "select * from hyck0  where (CM= '" & Replace(xqKey, "'", "''") & "')" : Dim bolExist = funDataJoin("hyck0.mdb", "hyck0", "<database-password>", 0, "QT") : Dim hyccZi As String = ""
             If bolExist Then
-                nR = myTableQt.Rows.Count : myRowCm = myTableQt.Rows(0) : hyccZi = myRowQt(6)
+                nR = myTableQt.Rows.Count : myRowQt = myTableQt.Rows(0) : hyccZi = myRowQt(6)
                 ' If column 7 is missing or not a number, nSRc stays 0 and no Case below matches.
                 ' setListBoxData then runs with the lookup by CM still in strSql.
                 Try : nSRc = CInt(myRowQt(7)) : Catch ex As Exception : End Try

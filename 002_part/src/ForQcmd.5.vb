@@ -9,8 +9,8 @@ Partial Public Class ForQcmd
     Private Sub 反义Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 反义Menu.Click
         Dim strCi As String
         Dim boolGetGrid As Boolean
-        ' A selected item is required. With SelectedIndex -1, Items throws
-        ' ArgumentOutOfRangeException.
+        ' A selected item is required; with none the click does nothing.
+        If ListBoxLb.SelectedIndex < 0 Then Exit Sub
         strCi = ListBoxLb.Items(ListBoxLb.SelectedIndex)
         strCi = funStringJm(1, strCi)
         ' Single quotes are doubled so the word can sit inside the SQL string literal.
@@ -603,13 +603,12 @@ DownFile:
                 '-----显示进出速度-----
                 strCon = Mid(arrWordPz(i).inway, 6, 2)
                 intNum = speedInComBoxCol.Items.IndexOf(strCon)
-                ' If the speed is not in the list, strEnd keeps whatever value it last had,
-                ' possibly from another column or row.
-                If intNum >= 0 Then strEnd = speedInComBoxCol.Items(intNum)
+                ' A value not in its list leaves its cell empty.
+                If intNum >= 0 Then strEnd = speedInComBoxCol.Items(intNum) Else strEnd = Nothing
                 .Rows(i).Cells("speedIn").Value = strEnd
                 '显示文字样式：
                 intNum = effectComBoxCol.Items.IndexOf(arrWordPz(i).style)
-                If intNum >= 0 Then strEnd = effectComBoxCol.Items(intNum)
+                If intNum >= 0 Then strEnd = effectComBoxCol.Items(intNum) Else strEnd = Nothing
                 .Rows(i).Cells("wordEffect").Value = strEnd
                 ' For texture effects, the colour columns are passed to subGridColumnEditCancel.
                 If Mid(strEnd, 1, 2) = "纹理" Then
@@ -617,7 +616,7 @@ DownFile:
                 End If
                 '显示文字方向：
                 intNum = wzfxComBoxCol.Items.IndexOf(arrWordPz(i).wzfx)
-                If intNum >= 0 Then strEnd = wzfxComBoxCol.Items(intNum)
+                If intNum >= 0 Then strEnd = wzfxComBoxCol.Items(intNum) Else strEnd = Nothing
                 .Rows(i).Cells("wzfx").Value = strEnd
                 '----显示文字区域----
                 .Rows(i).Cells("size").Value = arrWordPz(i).size.Width & "," & arrWordPz(i).size.Height

@@ -164,7 +164,7 @@ Partial Public Class ForQcmd
         If yy >= 0 Then DataGridView1.Rows(0).Cells("speedIn").Value = cSpeedjb.Items(yy)
         yy = cEffect.Items.IndexOf(Mid(arrBackPz(0).Effect, 1, 4))
         If yy >= 0 Then DataGridView1.Rows(0).Cells("effect").Value = cEffect.Items(yy)
-        yy = cSpeedcg.Items.IndexOf(Mid(arrBackPz(0).inWay, 6, 2))
+        yy = cSpeedcg.Items.IndexOf(Mid(arrBackPz(0).Effect, 6, 2))
         If yy >= 0 Then DataGridView1.Rows(0).Cells("speedEff").Value = cSpeedcg.Items(yy)
         DataGridView1.Rows(0).Cells("colorBack").Style.BackColor = arrBackPz(0).color1
         DataGridView1.Rows(0).Cells("colorFron").Style.BackColor = arrBackPz(0).color2
@@ -287,9 +287,7 @@ Partial Public Class ForQcmd
                 End If
                 point1x = arrFronPz(YYtime).location.X
                 st = point1x.ToString & "," & arrFronPz(YYtime).location.Y.ToString
-                If YHiden >= 0 Then
-                    DataGridView1.Rows(YYtime).Cells("location").Value = st
-                End If
+                DataGridView1.Rows(YYtime).Cells("location").Value = st
                 sourceImageWidth = arrFronPz(YYtime).souRect.Left
                 timeStart = arrFronPz(YYtime).souRect.Top
                 timeEnd = arrFronPz(YYtime).souRect.Width
@@ -297,14 +295,10 @@ Partial Public Class ForQcmd
                 ' The crop cell reads as "Left,Top,Width,Height", for example "10,20,100,80". The
                 ' local variable names do not match the fields they hold here.
                 st = (sourceImageWidth.ToString & "," & timeStart.ToString & "," & timeEnd.ToString & "," & sourceImageHeight.ToString)
-                If YHiden >= 0 Then
-                    DataGridView1.Rows(YYtime).Cells("souArea").Value = st
-                End If
+                DataGridView1.Rows(YYtime).Cells("souArea").Value = st
                 point1x = arrFronPz(YYtime).size.Width
                 st = point1x.ToString & "," & arrFronPz(YYtime).size.Height.ToString
-                If YHiden >= 0 Then
-                    DataGridView1.Rows(YYtime).Cells("size").Value = st
-                End If
+                DataGridView1.Rows(YYtime).Cells("size").Value = st
                 YHiden = c2.Items.IndexOf(arrFronPz(YYtime).rotAngle)
                 If YHiden >= 0 Then
                     DataGridView1.Rows(YYtime).Cells("angle").Value = c2.Items(YHiden)
@@ -345,10 +339,11 @@ Partial Public Class ForQcmd
         DataGridView1.Columns.Add("text", "歌词")
         DataGridView1.Columns(1).Width = 400
         DataGridView1.Columns(1).ReadOnly = True
-        ' If arrSoundPz holds no array, UBound throws and lll stays at 0.
+        ' If arrSoundPz holds no array, UBound throws and lll is set to -1: no rows.
         Try
             lll = UBound(arrSoundPz)
         Catch ex As Exception
+            lll = -1
         End Try
         For XXtime As Integer = 0 To lll
             DataGridView1.Rows.Add()
@@ -361,7 +356,7 @@ Partial Public Class ForQcmd
         Next
         ' Setting cell (0,0) scrolls the grid to its top, and clearing it afterwards leaves no
         ' cell selected.
-        DataGridView1.CurrentCell = DataGridView1.Item(0, 0)
+        If DataGridView1.RowCount > 0 Then DataGridView1.CurrentCell = DataGridView1.Item(0, 0)
         DataGridView1.CurrentCell = Nothing
         subShowButton(",保存,返回,")
         提示Status.Text = "当听到某句歌词开唱时就单击左方的行序单元格！"
@@ -396,10 +391,11 @@ Partial Public Class ForQcmd
                 DataGridView1.Columns(XXfanK).Width = 13
             End If
         Next
-        ' SsfanK stays at 0 when UBound throws on a missing arrSoundPz.
+        ' SsfanK is set to -1, no rows, when UBound throws on a missing arrSoundPz.
         Try
             SsfanK = UBound(arrSoundPz)
         Catch ex As Exception
+            SsfanK = -1
         End Try
         For XXtime As Integer = 0 To SsfanK
             DataGridView1.Rows.Add()
@@ -420,9 +416,9 @@ Partial Public Class ForQcmd
                 fullLenth = False
             End If
             For justWord = 1 To lll
-                ' A line of more than 40 items stops the whole load with a message asking for it
-                ' to be split into two lines.
-                If justWord > 40 Then
+                ' A line of more than 20 items (40 columns) stops the whole load with a message
+                ' asking for it to be split into two lines.
+                If justWord > 20 Then
                     MsgBox("一句太长，请缩成二句", MsgBoxStyle.OkOnly, "友情提示")
                     Exit Sub
                 End If
@@ -433,7 +429,7 @@ Partial Public Class ForQcmd
                 Else
                     DataGridView1.Rows(XXtime).Cells((justWord - 1) * 2 + 1).Value = Mid(word, justWord, 1)
                 End If
-                DataGridView1.Rows(XXtime).Cells(justWord).Style.BackColor = colorReadCan
+                DataGridView1.Rows(XXtime).Cells((justWord - 1) * 2 + 1).Style.BackColor = colorReadCan
                 DataGridView1.Rows(XXtime).Cells((justWord - 1) * 2 + 2).Style.ForeColor = Color.Aqua
             Next justWord
             ' WordTime keeps one digit per item before its first comma. For example, "3212," gives
@@ -450,7 +446,7 @@ Partial Public Class ForQcmd
         Next
         ' Setting cell (0,0) scrolls the grid back to the top, and clearing it then leaves no cell
         ' current.
-        DataGridView1.CurrentCell = DataGridView1.Item(0, 0)
+        If DataGridView1.RowCount > 0 Then DataGridView1.CurrentCell = DataGridView1.Item(0, 0)
         DataGridView1.CurrentCell = Nothing
         subShowButton(",保存,返回,")
         提示Status.Text = "在每个字后的空格中输入0－9之间表示发音长短的数字"

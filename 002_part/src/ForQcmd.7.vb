@@ -84,22 +84,22 @@ Partial Public Class ForQcmd
         '
         '4.循环加入行，设置：行高、行标题、各列的值。
         Try
-            ' If arrSoundPz is Nothing, UBound throws. The error is ignored and nMax stays 0, so
-            ' this loop adds no rows.
+            ' If arrSoundPz is Nothing, UBound throws and nMax is set to -1, so this loop adds
+            ' no rows.
             nMax = UBound(arrSoundPz, 1)
         Catch ex As Exception
-
+            nMax = -1
         End Try
-        ' This loop covers indices 0 to nMax - 1. An upper bound of 5, for example, fills rows
-        ' 0–4.
-        For i = 0 To nMax - 1
+        ' This loop covers indices 0 to nMax. An upper bound of 5, for example, fills rows
+        ' 0–5.
+        For i = 0 To nMax
             DataGridView1.Rows.Add()
             DataGridView1.Rows(i).Height = 18
             DataGridView1.Rows(i).HeaderCell.Value = i.ToString
             DataGridView1.Rows(i).Cells(0).Value = arrSoundPz(i).name
             DataGridView1.Rows(i).Cells(0).Style.BackColor = colorReadOnly
             For iCells = 1 To 9
-                DataGridView1.Rows(0).Cells(iCells).Style.BackColor = colorReadOnly
+                DataGridView1.Rows(i).Cells(iCells).Style.BackColor = colorReadOnly
             Next
             '5.fill in 背、色、键、度、与预图。
             Dim rowAdjust, curAdjust As Short
@@ -141,14 +141,14 @@ Partial Public Class ForQcmd
                     ' jbWay is looked up whole, not cut with Mid, so it must equal one of the 渐变方式
                     ' items exactly for Items(curAdjust) to return a value.
                     curAdjust = jbfsCbc.Items.IndexOf(arrBackPz(i).jbWay)
-                    DataGridView1.Rows(i).Cells("jbfs").Value = jbfsCbc.Items(curAdjust)
+                    If curAdjust >= 0 Then DataGridView1.Rows(i).Cells("jbfs").Value = jbfsCbc.Items(curAdjust)
                 End If
                 '
                 If arrBackPz(i).tcWay <> Nothing Then
                     ' tcWay must equal one of the 平铺方式 items exactly, for the same reason as jbWay
                     ' above.
                     curAdjust = wlfsCbc.Items.IndexOf(arrBackPz(i).tcWay)
-                    DataGridView1.Rows(i).Cells("wlfs").Value = wlfsCbc.Items(curAdjust)
+                    If curAdjust >= 0 Then DataGridView1.Rows(i).Cells("wlfs").Value = wlfsCbc.Items(curAdjust)
                 End If
             Else
                 '设置背景图片为黑色---左上角是透明色，要全画黑色
@@ -245,10 +245,10 @@ Partial Public Class ForQcmd
         Try
             nMax = UBound(arrSoundPz, 1)
         Catch ex As Exception
-
+            nMax = -1
         End Try
         ' This loop includes index nMax. With an upper bound of 5 it fills rows 0–5, and when
-        ' UBound failed it still runs once for index 0.
+        ' UBound failed it adds no rows.
         For i = 0 To nMax
             DataGridView1.Rows.Add()
             DataGridView1.Rows(i).Height = 18
@@ -307,7 +307,7 @@ Partial Public Class ForQcmd
         Next i
         '
         '6.设置当前单元格，显示背景图片。
-        DataGridView1.CurrentCell = DataGridView1(1, 0)
+        If DataGridView1.RowCount > 0 Then DataGridView1.CurrentCell = DataGridView1(1, 0)
         subShowNearImage("B", 0)
         myQcmd.ListBoxLb.Enabled = False
         '

@@ -162,9 +162,10 @@ Partial Public Class ForQcmd
                     adoCommand.ExecuteNonQuery()
                     adoConnec.Close()
                 Catch expLjInst
+                    adoConnec.Close()
                     MessageBox.Show(expLjInst.Message, "友情提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
-                strSql = ModSm.strSql & " into  yyck1 from  yyck1 "
+                strSql = "insert into yyck1 " & ModSm.strSql
                 adoAdapter = New OleDbDataAdapter(strSql, adoConnec)
                 adoConnec.Open()
                 adoCommand = New OleDbCommand(strSql, adoConnec)
@@ -173,6 +174,7 @@ Partial Public Class ForQcmd
                     adoCommand.ExecuteNonQuery()
                     adoConnec.Close()
                 Catch expLjInst
+                    adoConnec.Close()
                     MessageBox.Show(expLjInst.Message, "友情提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
         End Select
@@ -336,12 +338,19 @@ Partial Public Class ForQcmd
         Dim sngResult As Short
         Dim sngBbhLocal As Single
         webClient = New System.Net.WebClient()
-        streamFile = webClient.OpenRead(strDicWeb & "/data/bbh.txt")
+        Try
+            streamFile = webClient.OpenRead(strDicWeb & "/data/bbh.txt")
+        Catch ex As Exception
+            webClient.Dispose()
+            MessageBox.Show(ex.Message, "友情提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End Try
         streamReader = New StreamReader(streamFile)
         strBbhLocal = streamReader.ReadLine
         sngBbhLocal = CSng(Val(strBbhLocal))
         streamFile.Close()
         streamReader.Close()
+        webClient.Dispose()
         If Val(sngBbhLocal) > Val(sngBbh) Then
             sngResult = MsgBox("发现新版本，是否马上下载新版本？", MsgBoxStyle.YesNo, "友情提示")
             If sngResult = 6 Then
@@ -356,7 +365,9 @@ Partial Public Class ForQcmd
     End Sub
 
     Private Sub 复制ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 复制ToolStripMenuItem.Click
-        Clipboard.SetDataObject(DataGridView1.GetClipboardContent())
+        ' With no cell selected there is no content, and the clipboard is left as it is.
+        Dim objContent As DataObject = DataGridView1.GetClipboardContent()
+        If objContent IsNot Nothing Then Clipboard.SetDataObject(objContent)
     End Sub
 
     Private Sub 粘贴ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 粘贴ToolStripMenuItem.Click
@@ -372,9 +383,11 @@ Partial Public Class ForQcmd
         Dim lines As String() = txt.Split(CChar(vbLf))
         Dim row As Short = myQcmd.DataGridView1.CurrentCell.RowIndex
         Dim col As Short = myQcmd.DataGridView1.CurrentCell.ColumnIndex
+        ' Values past the grid's last row or column are left out.
         For Each line As String In lines
+            If row >= myQcmd.DataGridView1.RowCount Then Exit For
             Dim vals As String() = line.Split(CChar(vbTab))
-            For i As Integer = col To col + UBound(vals)
+            For i As Integer = col To Math.Min(col + UBound(vals), myQcmd.DataGridView1.ColumnCount - 1)
                 myQcmd.DataGridView1.Rows(row).Cells(i).Value = vals(i - col)
             Next
             row = row + 1
@@ -588,6 +601,7 @@ Partial Public Class ForQcmd
                 strItem = DataGridView1.Columns(DataGridView1.CurrentCell.ColumnIndex).Name
                 strValue = CStr(myQcmd.DataGridView1.CurrentCell.Value)
                 intNo = InStr(strValue, ",")
+                If intNo = 0 Then Exit Sub
                 arrWordPz(intRow).size = New Size(CInt(Val(Mid(strValue, 1, intNo - 1))), CInt(Val(Mid(strValue, intNo + 1))))
                 myQcmd.picCtrl.Size = New Size(CInt(arrWordPz(intRow).size.Width), CInt(arrWordPz(intRow).size.Height))
                 subDrawWord(intRow)

@@ -8,20 +8,20 @@ Partial Public Class ForQcmd
     ''' example, red 255, green 128 and blue 0 pack to &amp;H0080FF, which is 33023. The returned
     ''' brush is a GDI object that stays allocated until DeleteObject is called on it.
     ''' </summary>
-    Declare Function CreateSolidBrush Lib "gdi32" (ByVal crColor As Long) As Long
+    Declare Function CreateSolidBrush Lib "gdi32" (ByVal crColor As Integer) As IntPtr
     ''' <summary>
     ''' This Declare names the ANSI entry point and has no Unicode modifier, so every string
     ''' argument is converted to the system ANSI code page before the call. A return value greater
     ''' than 32 means success. A value of 32 or less is an error code, and no exception is raised.
     ''' </summary>
-    Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Long, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Long) As Long
+    Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As IntPtr, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As IntPtr
     ''' <summary>
     ''' This uses the ANSI entry point, so the font file path is converted to the system code page.
     ''' It returns the number of fonts added, or zero when none were added. A font added this way
     ''' stays available only for the current Windows session unless RemoveFontResource drops it
     ''' sooner.
     ''' </summary>
-    Private Declare Function AddFontResource Lib "gdi32" Alias "AddFontResourceA" (ByVal lpFileName As String) As Long
+    Private Declare Function AddFontResource Lib "gdi32" Alias "AddFontResourceA" (ByVal lpFileName As String) As Integer
     ''' <summary>
     ''' This is an HTTP base address ending in a slash, so a relative file name can be appended to
     ''' it with no separator.

@@ -673,7 +673,7 @@ Module ModDataCl
         For ia = 2 To intTemp - 1
             bolFinded = False
             For ib = 0 To intCycd - 1
-                If ia >= strCg(ib, 0) And ib <= strCg(ib, 1) Then
+                If ia >= strCg(ib, 0) And ia <= strCg(ib, 1) Then
                     strText = Mid(strTemp3, ia, 1)
                     bytKsl = CByte(ia)
                     bytWzcdp = CByte(ia)

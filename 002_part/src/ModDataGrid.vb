@@ -233,7 +233,7 @@ Module ModDataGrid
                     myQcmd.DataGridView1.Rows(intLayerNo).Cells("effect").Style.BackColor = colorReadCan
 
                 Case "speedEff"
-                    myQcmd.DataGridView1.Columns("speedEff").ReadOnly = False
+                    myQcmd.DataGridView1.Rows(intLayerNo).Cells("speedEff").ReadOnly = False
                     myQcmd.DataGridView1.Rows(intLayerNo).Cells("speedEff").Style.BackColor = colorReadCan
 
                 Case "colorBack"
@@ -303,7 +303,7 @@ Module ModDataGrid
             If arrFronPz(intPoint).name <> Nothing Then
                 strPzName = arrFronPz(intPoint).name
                 If InStrRev(strPzName, "\") = Nothing Then
-                    strPzName = strDicTemp & "\image" & strPzName
+                    strPzName = strDicTemp & "\image\" & Mid(strPzName, 1, 1) & "_image\" & strPzName
                 End If
                 arrFronPz(intPoint).show = True
                 ' Only layers whose image is not yet loaded and whose file exists are drawn.

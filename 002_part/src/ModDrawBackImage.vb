@@ -33,8 +33,8 @@ Module ModDrawBackImage
             '从指定文件中构造一个矩形 
             '==================================================================================================================
             Dim extBmp As Bitmap = Nothing, ckw As Boolean, nameHead As String
-            ' cc is the position of the last "/" in the name; 0 means a bare file name.
-            cc = InStrRev(arrBackPz(intLayerNo).name, "/")
+            ' cc is the position of the last "/" or "\" in the name; 0 means a bare file name.
+            cc = InStrRev(Replace(arrBackPz(intLayerNo).name, "\", "/"), "/")
             Select Case arrBackPz(intLayerNo).name
                 Case Is = "color"  '纯色
                     extBmp = funDrawJbImage(arrBackPz(intLayerNo).color1, _
@@ -56,7 +56,10 @@ Module ModDrawBackImage
                             imagePathFileName = strDicAppl & "/image/" & intCmId & ".jpg"
                             ckw = File.Exists(imagePathFileName)
                             If ckw Then
-                                .bitmapGraphics.DrawImage(New Bitmap(imagePathFileName), 0, 0, WIDTH0, HEIGHT0)
+                                ' Disposed at once, so that the file stays free for the next save.
+                                Using savedBmp As New Bitmap(imagePathFileName)
+                                    .bitmapGraphics.DrawImage(savedBmp, 0, 0, WIDTH0, HEIGHT0)
+                                End Using
                             Else
                                 Dim conWay As String, tSize As Size
                                 conWay = Mid(arrBackPz(intLayerNo).tcWay, 1, 4)
@@ -1044,7 +1047,7 @@ Module ModDrawBackImage
                     Case Is = "effect"
                         arrBackPz(RowNo).Effect = layerNo & "-" & myQcmd.DataGridView1.Rows(RowNo).Cells("speedEff").Value
                     Case Is = "speedEff"
-                        intBjLayer = 0
+                        intBjLayer = RowNo
                         arrBackPz(RowNo).Effect = myQcmd.DataGridView1.Rows(RowNo).Cells("effect").Value & "-" & layerNo
                     ' The current drawBack canvas is shown in the grid and saved as intCmId.jpg.
                     ' That is the file subBackShow draws in preference to rebuilding a "<"-marked
@@ -1065,6 +1068,11 @@ Module ModDrawBackImage
                         Dim bjThread As New Threading.Thread(AddressOf subBackMove)
                         bjThread.Start()
                     Case Is = "effect", "speedEff"
+                        ' A running effect is told to stop, and given time to, before the new one starts.
+                        If bolCjthreCancel = False Then
+                            bolCjthreCancel = True
+                            Threading.Thread.Sleep(200)
+                        End If
                         bolCjthreCancel = False
                         Dim cjThread As New Threading.Thread(AddressOf subBackEffect)
                         cjThread.Start()

@@ -49,7 +49,8 @@ Module ModDrawFronImage
             rectFrame = arrFronPz(ModSm.intQjLayer).souRect
             bitmapWork.bitmapGraphics.DrawImage(bmpOriginal, rectPage, rectFrame, GraphicsUnit.Pixel)
             ' Keeps a copy because the work bitmap is disposed below, and the layer must keep its
-            ' image after that.
+            ' image after that. The picture read from the file is released first.
+            bmpOriginal.Dispose()
             bmpOriginal = CType(bitmapWork.myBitmap.Clone, bitmap)
             strRot = arrFronPz(ModSm.intQjLayer).rotAngle
             If strRot <> Nothing Then
@@ -261,7 +262,7 @@ Module ModDrawFronImage
         If Int(sngPictrueRow) = sngPictrueRow Then
             bytPageNumber = sngPictrueRow
         Else
-            bytPageNumber = sngPictrueRow + 1
+            bytPageNumber = Int(sngPictrueRow) + 1
         End If
         ' Page numbers start at 1, so page 2 at 15 per page covers indices 15 to 29.
         intPicStart = (intPage - 1) * bytPageSize
@@ -288,6 +289,8 @@ Module ModDrawFronImage
             sltRectangle.X = (SLTDX - sltSize2.Width) / 2
             sltRectangle.Y = (SLTDX - sltSize2.Height) / 2
             bitmapWork.bitmapGraphics.DrawImage(imgPic, sltPoint.X + sltRectangle.X, sltPoint.Y + sltRectangle.Y, sltSize2.Width, sltSize2.Height)
+            ' Released at once, so that the picture's file is not held open.
+            imgPic.Dispose()
             ' Each row holds the cell position and its picture entry, indexed from the page start.
             arrSLT(intLayer - intPicStart, 0) = sltPoint.X
             arrSLT(intLayer - intPicStart, 1) = sltPoint.Y

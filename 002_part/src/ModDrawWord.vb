@@ -20,8 +20,8 @@ Module ModDrawWord
             bytExShu = funIndexString(strWord, "，", 2)
             ' This branch expects the order comma, semicolon, second comma. For "ab，cd；ef，gh":
             ' comma 3, semicolon 6, second comma 9, giving "ab", "cd" (Mid 4, length 2), "ef" (Mid
-            ' 7, length 2) and "gh" on four lines.
-            If bytFiPosi > 0 Then
+            ' 7, length 2) and "gh" on four lines. Marks in another order take the branches below.
+            If bytDouH > 0 And bytFiPosi > bytDouH And bytExShu > bytFiPosi Then
                 Dim strLeft, strMid1, strMid2, strRight As String
                 Dim lenLeft, lenMid1, lenMid2, lenRight As Byte
                 '有三个分号
@@ -385,7 +385,7 @@ Module ModDrawWord
             arrWordSize(1) = forFontSize.Width + 1
             arrWordSize(2) = forFontSize.Height
         End If
-        If Char.IsLower(strWord(0)) = True Then
+        If strWord <> "" AndAlso Char.IsLower(strWord(0)) = True Then
             ' Text starting with a lowercase letter gets 8 extra pixels of height, using the last
             ' size measured.
             arrWordSize(2) = forFontSize.Height + 8

@@ -81,7 +81,7 @@ Module ModHs
             Dim bytform1(CInt(inStream.Length) - 1) As Byte
             inStream.Read(bytform1, 0, bytform1.Length)
 
-            outStream = New FileStream(cFileOut, FileMode.OpenOrCreate, FileAccess.Write)
+            outStream = New FileStream(cFileOut, FileMode.Create, FileAccess.Write)
             gzipStream = New GZipStream(outStream, CompressionMode.Compress, True)
 
             gzipStream.Write(bytform1, 0, bytform1.Length)
@@ -101,7 +101,7 @@ Module ModHs
     Public Function funGzipUnCompress(ByVal strFile As String, ByVal strDir As String) As Boolean
 
         Dim cFileIn As String = strFile
-        Dim cFileOut As String = strDir & strFile
+        Dim cFileOut As String = strDir & Mid(strFile, funRat(strFile, "\") + 1)
 
         If Not File.Exists(cFileIn) Then
             Return False
@@ -565,12 +565,15 @@ Module ModHs
     Function funHaxTest() As String
 
         Dim strfileName As String = strDicAppl & "\u轻轻松松学词句.exe"
-        Dim fs As FileStream = New FileStream(strfileName, FileMode.Open)
+        Dim fs As FileStream = New FileStream(strfileName, FileMode.Open, FileAccess.Read, FileShare.Read)
         Dim strAlgName As String = "SHA1"
         Dim byteHash() As Byte = Nothing
         Dim HA As HashAlgorithm = HashAlgorithm.Create(strAlgName)
-        byteHash = HA.ComputeHash(fs)
-        fs.Close()
+        Try
+            byteHash = HA.ComputeHash(fs)
+        Finally
+            fs.Close()
+        End Try
 
         Dim num As Integer = byteHash.Length
         Dim strHash As String = Nothing
@@ -612,7 +615,7 @@ Module ModHs
                     strSql = "select CM from hyck0 " & _
                         " where ( len(trim(CM)) = " & intZs & _
                             " and instr(CM,'" & strNumber & "') = 0" & _
-                            " and JG=成语)"
+                            " and JG='" & strData & "')"
                 End If
             Case 2  '############     选择所有的俗语
             Case 3     '######   已超过字数
@@ -646,7 +649,7 @@ Module ModHs
                 Dim intQ As Integer
                 intQ = UBound(arrFourCm)
                 '###   开始循环，逐个把其中的每一个记录的第一个字放入集合中
-                For i2 = 0 To intQ - 1
+                For i2 = 0 To intQ
                     Try
                         strWord = Mid(arrFourCm(i2), 1, 1)   '###   取出第一个汉字
                         If InStr(strKey, strWord) = 0 Then   '#####   如果集合中不存在该字(strKey字符串是成语中的所有不同的第一个字的汇总)

@@ -75,8 +75,8 @@ Module ModSave
         ElseIf strDoType = "学习-调整壁纸布局" Then
             strT = myQcmd.TextBox1.Text
             ' Val reads only the leading number, so the layout is saved only when the x part is
-            ' positive.
-            If Val(strT) > 0 Then
+            ' positive and a comma follows it.
+            If Val(strT) > 0 And InStr(strT, ",") > 0 Then
                 j = InStr(strT, ",")
                 Dim xx As Double = Val(Mid(strT, 1, j - 1))
                 Dim yy As Double = Val(Mid(strT, j + 1))
@@ -194,7 +194,7 @@ Module ModSave
                         strC = strC & strStr.ToString
                         j = j + strStr
                     End If
-                    If myQcmd.DataGridView1.Rows(i).Cells(k + 1).Value = Nothing Then Exit For
+                    If k + 1 >= z OrElse myQcmd.DataGridView1.Rows(i).Cells(k + 1).Value = Nothing Then Exit For
                 Next
                 ' strStr still holds the last cell read, so WordTime is left unchanged when that
                 ' cell is empty.

@@ -1227,7 +1227,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                                     End Select
                                 Case "物品"
                                     Select Case strSoundWz
-                                        Case "生活物品"
+                                        Case "生活用品"
                                             strFindTf = "WS"
                                         Case "餐饮物品"
                                             strFindTf = "WC"
@@ -1237,11 +1237,11 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                                             strFindTf = "WJ"
                                         Case "行旅物品"
                                             strFindTf = "WX"
-                                        Case "文体物品"
+                                        Case "文体用品"
                                             strFindTf = "WW"
-                                        Case "五金物品"
+                                        Case "五金工具"
                                             strFindTf = "WG"
-                                        Case "交通物品"
+                                        Case "交通工具"
                                             strFindTf = "WT"
                                         Case "自然物品"
                                             strFindTf = "WZ"

@@ -169,10 +169,9 @@ Partial Public Class ForQcmd
 
             str1 = arrString(6)
             str2 = vbDayDate.Date  '取出相干变量值
-            ' Both operands are String, so this compares text, not dates. The stored seventh line
-            ' must be written in the same format that DateTime.Date produces when converted to
-            ' String.
-            If str2 > str1 Then
+            ' The stored seventh line is read back as a date, so that the days compare in order;
+            ' a line that is no date counts as earlier.
+            If Not IsDate(str1) OrElse vbDayDate.Date > CDate(str1) Then
                 '更换壁纸
                 壁纸识记预览Menu_Click(sender, e)
             End If
@@ -446,7 +445,7 @@ checkCopySer1:
                 bolJoin0 = funDataJoin(strDictBook + ".mdb", strDictBook, "DB_PASSWORD_PLACEHOLDER" + strDictBook, 0, strCQ)
                 If bolJoin0 = True Then
                     Dim I1 As Int32
-                    Dim I2 As Int16
+                    Dim I2 As Int32
                     Dim S1, S2 As String
                     I2 = myTableQt.Rows.Count
                     For I1 = 0 To I2 - 1

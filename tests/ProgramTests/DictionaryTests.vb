@@ -94,6 +94,9 @@ Public Class DictionaryTests
                 ClickItem(0)
                 Ui(Sub() myQcmd.反义Menu.PerformClick())
                 Assert.Equal("悲痛欲绝,痛不欲生", String.Join(",", Items()))
+                ClickItem(1)   'the group of the entry now found, not of an earlier row
+                Ui(Sub() myQcmd.近义Menu.PerformClick())
+                Assert.Equal("难过,忧愁,悲痛欲绝,痛不欲生", String.Join(",", Items()))
             Finally
                 Ui(Sub() myQcmd.原始词库Menu.PerformClick())
             End Try
@@ -116,6 +119,26 @@ Public Class DictionaryTests
         Assert.Equal("造句：一马当先；战士们一马当先冲在最前面", Ui(Function() Clipboard.GetText()))
         Handler("labelShowZj_Click", EventArgs.Empty)
         Assert.True(Ui(Function() myQcmd.ListBoxLb.Enabled AndAlso Not myQcmd.复制例句Menu.Enabled))
+        ' A sentence that ends at its semicolon still shows its first clause on the right scroll
+        Dim intLine As Integer = Array.FindIndex(arrHyzj, Function(s) InStr(s, funStringJm(1, "一马当先")) > 0)
+        Dim strLine As String = arrHyzj(intLine)
+        arrHyzj(intLine) = funStringJm(1, "一马当先；")
+        Try
+            Handler("labelShowZj_Click", EventArgs.Empty)
+            Assert.True(Ui(Function() Enumerable.Range(10, HEIGHT0 - 20).Any(Function(y) Enumerable.Range(WIDTH0 - 40, 30).Any(Function(x) drawCtrl.myBitmap.GetPixel(x, y).A = 255 AndAlso drawCtrl.myBitmap.GetPixel(x, y).R < 100))))
+            Handler("labelShowZj_Click", EventArgs.Empty)
+        Finally
+            arrHyzj(intLine) = strLine
+        End Try
+        ' With no entry chosen, copying the entry, 近义 and 反义 do nothing
+        ClickItem(0)
+        Ui(Sub()
+               myQcmd.ListBoxLb.SelectedIndex = -1
+               myQcmd.复制词目Menu.PerformClick()
+               myQcmd.近义Menu.PerformClick()
+               myQcmd.反义Menu.PerformClick()
+           End Sub)
+        Assert.Equal("造句：一马当先；战士们一马当先冲在最前面", Ui(Function() Clipboard.GetText()))
     End Sub
 
     <Fact>
@@ -124,6 +147,9 @@ Public Class DictionaryTests
         ClickItem(0)
         Handler("labelShowPx_Click", EventArgs.Empty)
         ProgramFixture.WaitFor(Function() StubLog().Contains("xdg-open http://www.baidu.com/s?tn=sitehao123&word=一马当先"))
+        Ui(Sub() myQcmd.ListBoxLb.SelectedIndex = -1)   'no entry chosen: a search for nothing
+        Handler("labelShowPx_Click", EventArgs.Empty)
+        ProgramFixture.WaitFor(Function() StubLog().Contains("xdg-open http://www.baidu.com/s?tn=sitehao123&word=" & vbLf))
     End Sub
 
     <Fact>

@@ -186,6 +186,17 @@ Public Class EditTests
     End Sub
 
     <Fact>
+    Public Sub TheBackgroundGridShowsTheStoredSpeedsInTheirOwnCells()
+        ShowEntry()
+        Ui(Sub()
+               arrBackPz(0).inWay = "瞬间进出-特快"
+               arrBackPz(0).Effect = "正常显示-特慢"
+               myQcmd.背景Menu.PerformClick()
+           End Sub)
+        Assert.Equal({"特快", "特慢"}, Ui(Function() {CStr(myQcmd.DataGridView1.Rows(0).Cells("speedIn").Value), CStr(myQcmd.DataGridView1.Rows(0).Cells("speedEff").Value)}))
+    End Sub
+
+    <Fact>
     Public Sub EditForegroundIsSaved()
         ShowEntry()
         Ui(Sub() myQcmd.前景Menu.PerformClick())
@@ -220,6 +231,10 @@ Public Class EditTests
             Click(myQcmd.labelSave)
             Dim sz As Size = Screen.PrimaryScreen.Bounds.Size
             Assert.Equal(Int((pt.X + 30) * sz.Width / WIDTH0) & "," & Int((pt.Y + 40) * sz.Height / HEIGHT0), File.ReadAllLines("data/config.ini")(4))
+            ' A position typed without its comma saves nothing
+            Ui(Sub() myQcmd.TextBox1.Text = "300")
+            Click(myQcmd.labelSave)
+            Assert.Equal(Int((pt.X + 30) * sz.Width / WIDTH0) & "," & Int((pt.Y + 40) * sz.Height / HEIGHT0), File.ReadAllLines("data/config.ini")(4))
         Finally
             File.WriteAllLines("data/config.ini", strConfig)
         End Try
@@ -247,6 +262,24 @@ Public Class EditTests
         Click(myQcmd.labelOk)
         ClickCell(2, "inWay")
         Assert.Equal("," & 2 & "," & intCol & ",", Ui(Function() myQcmd.TextBox1.Text))
+    End Sub
+
+    <Fact>
+    Public Sub TextWithoutItsMarksIsDrawnAndSizedWhole()
+        ShowEntry()
+        Ui(Sub()
+               arrWordPz(0).word = "一二；三四"   'a semicolon without the commas around it
+               subDrawWord(0)
+           End Sub)
+        Assert.Equal("一二；三四", arrWordPz(0).word)
+        Dim arrSize(3) As Integer
+        Ui(Sub() subGetWordSize(arrWordPz(0).font, "", arrSize))
+        Ui(Sub() myQcmd.文字Menu.PerformClick())
+        Dim szWas As SizeF = arrWordPz(0).size
+        Ui(Sub() myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1.Rows(0).Cells("size"))
+        Ui(Sub() myQcmd.DataGridView1.CurrentCell.Value = "100")   'a size typed without its comma
+        Raise(myQcmd.DataGridView1, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+        Assert.Equal(szWas, arrWordPz(0).size)
     End Sub
 
     <Fact>

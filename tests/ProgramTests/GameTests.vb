@@ -95,6 +95,17 @@ Public Class GameTests
         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ACompletedChainCountsItsIdiomsOnce()
+        PlayChain(Sub(frm)
+            Dim intScore As Integer = Ui(Function() CInt(Value(frm, "intBcjf")))
+            GetNextTiles(frm, "接龙完毕")
+            WaitUntil(Function() Val(Value(frm, "intOutWay")) = 3)
+            Threading.Thread.Sleep(500)   'ten passes of the game loop
+            Assert.Equal(intScore + UBound(Ui(Function() Value(frm, "arrSnake"))) - 1, Ui(Function() CInt(Value(frm, "intBcjf"))))
+        End Sub)
+    End Sub
+
     ' ---- 操作 ----
 
     Private Shared Sub WaitUntil(ByVal condition As Func(Of Boolean))

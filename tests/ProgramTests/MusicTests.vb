@@ -144,10 +144,71 @@ Public Class MusicTests
         subPickSong()
         ProgramFixture.Ui(Sub() myQcmd.音乐背景Menu.PerformClick())
         Assert.Equal("左右对半", ProgramFixture.Ui(Function() myQcmd.DataGridView1.Rows(0).Cells("jbfs").Value))
+        Assert.Equal(UBound(arrSoundPz) + 1, ProgramFixture.Ui(Function() myQcmd.DataGridView1.RowCount))   'the last line's row too
+        ' A scene speed chosen on line 1 runs line 1's effect.
+        ProgramFixture.Ui(Sub()
+                              myQcmd.DataGridView1.CurrentCell = myQcmd.DataGridView1.Rows(1).Cells("speedEff")
+                              myQcmd.DataGridView1.CurrentCell.Value = "快速"
+                              subEffectView()
+                          End Sub)
+        Assert.Equal(1, CInt(intBjLayer))
+        Assert.EndsWith("-快速", arrBackPz(1).Effect)
+        ' Opening line 1's scene speed leaves line 0's locked cell locked.
+        ProgramFixture.Ui(Sub()
+                              subGridColumnEditCancel(0, ",speedEff,")
+                              subGridColumnEditOk(1, ",speedEff,")
+                          End Sub)
+        Assert.True(ProgramFixture.Ui(Function() myQcmd.DataGridView1.Rows(0).Cells("speedEff").ReadOnly))
         ProgramFixture.Ui(Sub()
                               subClick(myQcmd.labelBack)
                               subClick(myQcmd.labelBack)
                           End Sub)
+    End Sub
+
+    ' 字序 takes a line of up to 20 items (40 columns) and saves the lengths of a full line.
+    <Fact>
+    Public Sub TheCharacterGridTakesAndSavesTwentyItemsALine()
+        subPickSong()
+        Dim bytLrc() As Byte = File.ReadAllBytes(strLrc), strLine As String = arrSoundPz(0).name
+        Try
+            arrSoundPz(0).name = New String("一"c, 21)
+            Assert.Equal("一句太长，请缩成二句", ProgramFixture.BoxDuring(Sub() ProgramFixture.Ui(Sub() myQcmd.字序Menu.PerformClick())))
+            ProgramFixture.Ui(Sub() subClick(myQcmd.labelBack))
+            arrSoundPz(0).name = New String("一"c, 20)
+            ProgramFixture.Ui(Sub()
+                                  myQcmd.字序Menu.PerformClick()
+                                  For k As Integer = 2 To 40 Step 2
+                                      myQcmd.DataGridView1(k, 0).Value = "1"
+                                  Next
+                                  subClick(myQcmd.labelSave)
+                              End Sub)
+            Assert.Equal(New String("1"c, 20) & ",20", arrSoundPz(0).WordTime)
+        Finally
+            arrSoundPz(0).name = strLine
+            File.WriteAllBytes(strLrc, bytLrc)
+        End Try
+        ProgramFixture.Ui(Sub()
+                              subClick(myQcmd.labelBack)
+                              subClick(myQcmd.labelBack)
+                          End Sub)
+    End Sub
+
+    ' With no lyric lines read, the lyric grids open empty.
+    <Fact>
+    Public Sub WithNoLyricLinesTheLyricGridsOpenEmpty()
+        subPickSong()
+        Dim arrWas() As soundNtn = arrSoundPz
+        Try
+            arrSoundPz = Nothing
+            For Each mnu As ToolStripMenuItem In {myQcmd.行序Menu, myQcmd.字序Menu, myQcmd.音乐背景Menu, myQcmd.音乐前景Menu}
+                ProgramFixture.Ui(Sub() mnu.PerformClick())
+                Assert.Equal(0, ProgramFixture.Ui(Function() myQcmd.DataGridView1.RowCount))
+                ProgramFixture.Ui(Sub() subClick(myQcmd.labelBack))
+            Next
+        Finally
+            arrSoundPz = arrWas
+        End Try
+        ProgramFixture.Ui(Sub() subClick(myQcmd.labelBack))
     End Sub
 
     ' [mm:ss.xx] is a line's start; a line lasts until the next line starts, and the last line

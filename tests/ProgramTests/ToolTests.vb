@@ -96,6 +96,15 @@ Public Class ToolTests
         Assert.Equal({"数学", "英语"}, Ui(Function() {grid(0, 3).Value, grid(1, 3).Value}))
         Click(myQcmd.labelCancel)
         Assert.Equal("语文", Ui(Function() grid(0, 3).Value))
+        ' With nothing selected 复制 copies nothing; a paste at the last cell keeps what fits
+        Ui(Sub()
+               grid.ClearSelection()
+               myQcmd.复制ToolStripMenuItem.PerformClick()
+               Clipboard.SetText("甲" & vbTab & "乙" & vbLf & "丙")
+               grid.CurrentCell = grid(grid.ColumnCount - 1, grid.RowCount - 1)
+               myQcmd.粘贴ToolStripMenuItem.PerformClick()
+           End Sub)
+        Assert.Equal("甲", Ui(Function() grid(grid.ColumnCount - 1, grid.RowCount - 1).Value))
         Click(myQcmd.labelBack)
     End Sub
 
@@ -149,6 +158,14 @@ Public Class ToolTests
             Ui(Sub() myQcmd.Text = strTitle)
         End Try
         Assert.Equal("发现新版本，是否马上下载新版本？", strText)
+        ' With the server out of reach, the failure is told in a box
+        Dim proxyWas As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Try
+            Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:1")
+            Assert.NotNull(ProgramFixture.BoxDuring(Sub() Ui(Sub() myQcmd.升级Menu.PerformClick())))
+        Finally
+            Net.WebRequest.DefaultWebProxy = proxyWas
+        End Try
     End Sub
 
     <Fact>
@@ -219,5 +236,22 @@ Public Class ToolTests
         Assert.False(File.Exists(strDir & "/a.tmp"))
         Assert.True(File.Exists(strDir & "/data/b.txt"))
         Directory.Delete(strDir, True)
+    End Sub
+
+    <Fact>
+    Public Sub AFileZippedOverALongerOneUnzipsWholeUnderItsName()
+        Dim strDir As String = Path.Combine(Path.GetTempPath(), "ToolTests-gzip")
+        Directory.CreateDirectory(strDir & "/out")
+        Directory.CreateDirectory(strDir & "/back")
+        File.WriteAllText(strDir & "/a.txt", "一心一意")
+        File.WriteAllBytes(strDir & "/out/a.txt", New Byte(999) {})
+        Try
+            Assert.True(funGzipCompress(strDir & "\a.txt", strDir & "/out/"))
+            Assert.True(New FileInfo(strDir & "/out/a.txt").Length < 1000)
+            Assert.True(funGzipUnCompress(strDir & "/out\a.txt", strDir & "/back/"))
+            Assert.Equal("一心一意", File.ReadAllText(strDir & "/back/a.txt"))
+        Finally
+            Directory.Delete(strDir, True)
+        End Try
     End Sub
 End Class
