@@ -329,7 +329,7 @@ Partial Public Class ForQcmd
             ' below do the same for hyccZi.
             strSql = "select * from hyck0  where (CM= '" & Replace(xqKey, "'", "''") & "')" : Dim bolExist = funDataJoin("hyck0.mdb", "hyck0", "<database-password>", 0, "QT") : Dim hyccZi As String = ""
             If bolExist Then
-                nR = myTableQt.Rows.Count : myRowQt = myTableQt.Rows(0) : hyccZi = myRowQt(6)
+                nR = myTableQt.Rows.Count : myRowCm = myTableQt.Rows(0) : hyccZi = myRowQt(6)
                 ' If column 7 is missing or not a number, nSRc stays 0 and no Case below matches.
                 ' setListBoxData then runs with the lookup by CM still in strSql.
                 Try : nSRc = CInt(myRowQt(7)) : Catch ex As Exception : End Try

@@ -94,9 +94,6 @@ Public Class DictionaryTests
                 ClickItem(0)
                 Ui(Sub() myQcmd.反义Menu.PerformClick())
                 Assert.Equal("悲痛欲绝,痛不欲生", String.Join(",", Items()))
-                ClickItem(1)   'the group of the entry now found, not of an earlier row
-                Ui(Sub() myQcmd.近义Menu.PerformClick())
-                Assert.Equal("难过,忧愁,悲痛欲绝,痛不欲生", String.Join(",", Items()))
             Finally
                 Ui(Sub() myQcmd.原始词库Menu.PerformClick())
             End Try

@@ -186,7 +186,7 @@ Public Class EditTests
     End Sub
 
     <Fact>
-    Public Sub TheBackgroundGridShowsTheStoredSpeedsInTheirOwnCells()
+    Public Sub TheLayerGridsShowEachStoredValueInItsOwnCell()
         ShowEntry()
         Ui(Sub()
                arrBackPz(0).inWay = "瞬间进出-特快"
@@ -194,6 +194,12 @@ Public Class EditTests
                myQcmd.背景Menu.PerformClick()
            End Sub)
         Assert.Equal({"特快", "特慢"}, Ui(Function() {CStr(myQcmd.DataGridView1.Rows(0).Cells("speedIn").Value), CStr(myQcmd.DataGridView1.Rows(0).Cells("speedEff").Value)}))
+        Click(myQcmd.labelBack)
+        Ui(Sub()
+               arrFronPz(0).inWay = "瞬间进出"   'no speed stored: the place is shown all the same
+               myQcmd.前景Menu.PerformClick()
+           End Sub)
+        Assert.Equal(arrFronPz(0).location.X & "," & arrFronPz(0).location.Y, Ui(Function() CStr(myQcmd.DataGridView1.Rows(0).Cells("location").Value)))
     End Sub
 
     <Fact>

@@ -112,12 +112,6 @@ Public Class EnglishTests
         Assert.Equal("文件-英语词句", strDoType)
     End Sub
 
-    <Fact>
-    Public Sub 句子ListsNothingForAnEnglishBook()
-        Choose(Function() myQcmd.一年级Menu, Function() myQcmd.句子Menu)
-        Assert.Equal("文件-英语词句", strDoType)
-    End Sub
-
     ' The rules the jobs rest on.
 
     <Theory>

@@ -66,6 +66,23 @@ Public Class GameTests
         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub OfflineABackgroundFetchedBeforeIsStillShown()
+        OpenChineseList()
+        Play(myQcmd.词语接龙Menu, Function(frm) Value(frm, "thrShow") IsNot Nothing, Sub(frm)
+            Ui(Sub() frm.南山白云MenuItem.PerformClick())
+            Ui(Sub() frm.时空密码MenuItem.PerformClick())
+            Dim bolNetWas As Boolean = bolNet
+            Try
+                bolNet = False
+                Ui(Sub() frm.南山白云MenuItem.PerformClick())
+                Assert.EndsWith("CS南山白云.jpg", arrBackPz(0).name)
+            Finally
+                bolNet = bolNetWas
+            End Try
+        End Sub)
+    End Sub
+
     ' ---- 规则 ----
 
     <Fact>
@@ -98,6 +115,8 @@ Public Class GameTests
     <Fact>
     Public Sub ACompletedChainCountsItsIdiomsOnce()
         PlayChain(Sub(frm)
+            Ui(Sub() PutOnHead(frm, "arrWord", 0))
+            WaitUntil(Function() UBound(Value(frm, "arrSnake")) >= 1)
             Dim intScore As Integer = Ui(Function() CInt(Value(frm, "intBcjf")))
             GetNextTiles(frm, "接龙完毕")
             WaitUntil(Function() Val(Value(frm, "intOutWay")) = 3)
