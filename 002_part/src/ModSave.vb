@@ -76,8 +76,8 @@ Module ModSave
             strT = myQcmd.TextBox1.Text
             ' Val reads only the leading number, so the layout is saved only when the x part is
             ' positive and a comma follows it.
-            If Val(strT) > 0 And InStr(strT, ",") > 0 Then
-                j = InStr(strT, ",")
+            j = InStr(strT, ",")
+            If Val(strT) > 0 And j > 0 Then
                 Dim xx As Double = Val(Mid(strT, 1, j - 1))
                 Dim yy As Double = Val(Mid(strT, j + 1))
                 Dim intW, intH As Integer

@@ -149,7 +149,7 @@ Partial Public Class ForQcmd
         Call subThreCancel()
         Dim vbDayDate As DateTime
         vbDayDate = DateTime.Now
-        Dim str1, str2, s3 As String
+        Dim str1, s3 As String
         Dim r1 As System.IO.StreamReader
         Dim I, J, intLine As Int32
         Dim arrString() As String
@@ -168,7 +168,6 @@ Partial Public Class ForQcmd
             r1 = Nothing
 
             str1 = arrString(6)
-            str2 = vbDayDate.Date  '取出相干变量值
             ' The stored seventh line is read back as a date, so that the days compare in order;
             ' a line that is no date counts as earlier.
             If Not IsDate(str1) OrElse vbDayDate.Date > CDate(str1) Then
