@@ -34,11 +34,15 @@ Module ModDrawFronImage
         If lngIndexColor = 0 Then
             strMyBheadLetter = Mid(arrFronPz(ModSm.intQjLayer).name, 1, 1)
             If Not System.IO.File.Exists(strDicTemp & "\image\" & strMyBheadLetter & "_image\" & arrFronPz(ModSm.intQjLayer).name) Then
+                bitmapWork.bitmapGraphics.Dispose()
+                bitmapWork.myBitmap.Dispose()
                 Exit Sub
             End If
             bmpOriginal = Image.FromFile(strDicTemp & "/image/" & strMyBheadLetter & "_image/" & arrFronPz(ModSm.intQjLayer).name)
         Else
             If Not System.IO.File.Exists(arrFronPz(ModSm.intQjLayer).name) Then
+                bitmapWork.bitmapGraphics.Dispose()
+                bitmapWork.myBitmap.Dispose()
                 Exit Sub
             End If
             bmpOriginal = Image.FromFile(arrFronPz(ModSm.intQjLayer).name)

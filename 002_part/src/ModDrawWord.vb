@@ -107,6 +107,8 @@ Module ModDrawWord
         Dim rect As Rectangle = New Rectangle(1, 1, arrWordPz(intLayerNo).size.Width, arrWordPz(intLayerNo).size.Height)
         Dim drawimageW As Int32 = arrWordPz(intLayerNo).size.Width
         Dim drawimageH As Int32 = arrWordPz(intLayerNo).size.Height
+        bitmapWork.bitmapGraphics.Dispose()
+        bitmapWork.myBitmap.Dispose()
         Try
             ' A zero or negative layer size makes the bitmap constructor throw; the layer then
             ' keeps its previous image and nothing is drawn.
@@ -200,6 +202,7 @@ Module ModDrawWord
         End If
         bitmapWork.myBitmap.Dispose()
         bitmapWork.bitmapGraphics.Dispose()
+        graBox.Dispose()
         Exit Sub
 
 

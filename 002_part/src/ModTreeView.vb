@@ -670,6 +670,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                                                 FtpStream.Close()
                                                 FtpStreamReader.Close()
                                             Catch ex As Exception
+                                                If FtpStream IsNot Nothing Then FtpStream.Close()
                                                 myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                                                 subSoundPlay("SZ咚的一声.wav")
                                                 myQcmd.提示Status.Text = "错误031，网络联接故障!"
@@ -1064,6 +1065,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                                         FtpStream.Close()
                                         FtpStreamReader.Close()
                                     Catch ex As Exception
+                                        If FtpStream IsNot Nothing Then FtpStream.Close()
                                         myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
                                         subSoundPlay("SZ咚的一声.wav")
                                         myQcmd.提示Status.Text = "错误036，网络联接故障!"

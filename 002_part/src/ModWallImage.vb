@@ -406,6 +406,7 @@ Friend Module ModWallImage
                 strFX = StrDup(intMaxLen, "中")
                 myGraphics = myQcmd.CreateGraphics
                 sz = myGraphics.MeasureString(strFX, myFont)
+                myGraphics.Dispose()
                 myPoint = New Point(intWindowsWidth - sz.Width, 160)
                 myBitmapWork.bitmapGraphics.DrawString("近期日程安排：", myFont, myBrush, myPoint)
                 myBrush = New SolidBrush(Color.Blue)
