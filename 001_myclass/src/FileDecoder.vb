@@ -14,15 +14,15 @@ Public Class FileDecoder
 
         Dim nNum As Byte '参与计算的加密码
         Dim cSource() As Byte '加密的二进制 文件
-        Dim cMz As String, [cstr] As String
+        Dim cMz As String, cMode As String
         Dim cFileName As String '生成的文件名
 
         cMz = Mid(inString, 2, 1)
-        [cstr] = Mid(inString, 1, 1)
+        cMode = Mid(inString, 1, 1)
         inString = Mid(inString, 3)
 
         If Not File.Exists(inString) Then Exit Function
-        Dim fileR As Object = New FileStream(inString, FileMode.Open, FileAccess.Read)
+        Dim fileR As New FileStream(inString, FileMode.Open, FileAccess.Read)
         Dim myReader As New BinaryReader(fileR)
 
         Dim myfile As New FileInfo(inString)
@@ -30,12 +30,12 @@ Public Class FileDecoder
 
         myReader.Read(cSource, 0, myfile.Length)
         myReader.Close()
-        fileR.close()
+        fileR.Close()
 
         Select Case cMz
             Case "S"    '公司加密文件
                 nNum = 60
-                If [cstr] = "1" Then   '解密 以数据库为准
+                If cMode = "1" Then   '解密 以数据库为准
                     cFileName = cFileMbwz & Mid(Microsoft.VisualBasic.Right(inString, 9), 1, 5) & ".db"
                 Else
                     cFileName = cFileMbwz & Mid(Microsoft.VisualBasic.Right(inString, 8), 1, 5) & ".mdb"
@@ -61,7 +61,7 @@ Public Class FileDecoder
         fileO = New FileStream(cFileName, FileMode.CreateNew)
         myWriter = New BinaryWriter(fileO)
 
-        Select Case [cstr]  '加密解密文件
+        Select Case cMode  '加密解密文件
             Case "1"
                 For j = 0 To myfile.Length - 1
                     I = cSource(j)

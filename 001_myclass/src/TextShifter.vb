@@ -6,7 +6,7 @@ Public Class TextShifter
     Public Function GetStringJm() As String
 
         Dim cString As String '处理过的字符串
-        Dim [cstr] As String '传递的单字节字符
+        Dim cLetter As String '传递的单字节字符
         Dim I As Integer '累加器
         Dim num As Integer = 20
         Dim lens As Integer
@@ -15,20 +15,20 @@ Public Class TextShifter
         Select Case nNum
             Case 1
                 For I = 1 To lens
-                    [cstr] = Mid(inString, I, 1)
-                    If [cstr] = "o" Then
-                        cString = cString & [cstr]
+                    cLetter = Mid(inString, I, 1)
+                    If cLetter = "o" Then
+                        cString = cString & cLetter
                     Else
-                        cString = cString & Chr(Asc([cstr]) - num)
+                        cString = cString & Chr(Asc(cLetter) - num)
                     End If
                 Next
             Case 2
                 For I = 1 To lens
-                    [cstr] = Mid(inString, I, 1)
-                    If [cstr] = "o" Then
-                        cString = cString & [cstr]
+                    cLetter = Mid(inString, I, 1)
+                    If cLetter = "o" Then
+                        cString = cString & cLetter
                     Else
-                        cString = cString & Chr(Asc([cstr]) + num)
+                        cString = cString & Chr(Asc(cLetter) + num)
                     End If
                 Next
             Case Else
