@@ -443,7 +443,7 @@ Partial Public Class ForBc
         imgSlt = Nothing
         Me.Close()
     End Sub
-    Private Sub 单词觅图开始Menu_Click(ByVal sender As Object, _
+    Private Sub 单词配对开始Menu_Click(ByVal sender As Object, _
                      ByVal e As System.EventArgs) _
             Handles 单词配对开始Menu.Click
         '中断gif背景线程
@@ -460,7 +460,7 @@ Partial Public Class ForBc
         If intStart >= 5 Then intStart = 0
     End Sub
 
-    Private Sub 红色ToolStripMenuItem_Click_1(ByVal sender As Object, _
+    Private Sub 红色ToolStripMenuItem_Click(ByVal sender As Object, _
                   ByVal e As System.EventArgs) _
                   Handles 红色ToolStripMenuItem.Click
         myBrush = New SolidBrush(Color.Red)
@@ -755,7 +755,7 @@ Partial Public Class ForBc
         myQcmd.AWMP.Ctlcontrols.stop()
         ForQcmd.Itself.AWMP.URL = Nothing
     End Sub
-    Private Sub 时空密码ToolStripMenuItem_Click(ByVal sender As Object, _
+    Private Sub 时空密码MenuItem_Click(ByVal sender As Object, _
                   ByVal e As System.EventArgs) _
                   Handles 时空密码MenuItem.Click
         subChangeBackground("CY时空密码.jpg")
