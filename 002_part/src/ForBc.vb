@@ -254,7 +254,7 @@ Partial Public Class ForBc
                     myTableQt.Dispose()
                     myRowQt.Delete()
                     ' There must be more than DCMTS (24) usable rows; otherwise the window closes.
-                    If intJ <= 24 Then
+                    If intJ <= DCMTS Then
                         MsgBox("数据不足，退出！", MsgBoxStyle.Information, "友情提示")
                         Me.Close()
                         Exit Sub
