@@ -1451,8 +1451,7 @@ Partial Public Class ForBc
                   "如果要中止，请单击'否'"
             str1 = "友情提示"
             x = MessageBox.Show(str, str1, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-            ' 6 is the value of DialogResult.Yes.
-            If x = 6 Then   '是
+            If x = DialogResult.Yes Then   '是
                 成语接龙开始MenuItem.PerformClick()
             Else
                 成语接龙终止MenuItem.PerformClick()
@@ -1467,7 +1466,7 @@ Partial Public Class ForBc
             str1 = "友情提示"
             x = MessageBox.Show(str, str1, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, _
             MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            If x = 6 Then   '是
+            If x = DialogResult.Yes Then   '是
                 成语接龙开始MenuItem.PerformClick()
             Else
                 Me.退出本窗口MenuItem.PerformClick()
