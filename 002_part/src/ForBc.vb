@@ -1479,8 +1479,7 @@ Partial Public Class ForBc
     ''' Moves the head one step in strKey's direction. Any change of direction resets the step to 1.
     ''' </summary>
     Private Sub subGetWay()
-        Dim intI As Byte = 1
-        If strKeyOld <> strKey Then intMoveStep = intI
+        If strKeyOld <> strKey Then intMoveStep = 1
         Select Case strKey
             Case "UpArrow"   '原来向上前进时向下转
                 ' A direct reversal does not move the head on this pass. strKeyOld takes the new
