@@ -1340,8 +1340,8 @@ Partial Public Class ForBc
         ModSm.drawBack.bitmapGraphics = Graphics.FromImage(ModSm.drawBack.myBitmap)
 
         If strFileName = "一团漆黑" Then
-            Dim bushBlack As SolidBrush = New SolidBrush(Color.Black)
-            drawBack.bitmapGraphics.FillRectangle(bushBlack, 0, 0, recWorkArea.Width, recWorkArea.Height)
+            Dim brushBlack As SolidBrush = New SolidBrush(Color.Black)
+            drawBack.bitmapGraphics.FillRectangle(brushBlack, 0, 0, recWorkArea.Width, recWorkArea.Height)
             arrBackPz(0).image = drawBack.myBitmap.Clone()
         ElseIf strFileName = "用户图片" Then
             Dim strFile As String
@@ -1365,8 +1365,8 @@ Partial Public Class ForBc
                 Dim strTmp_File As String = strDicTemp & "\image\" & strFileName
                 If File.Exists(strTmp_File) = False Then
                     Dim strI As String = Mid(strFileName, 1, 1)
-                    Dim sreURLi As String = strDicWeb & "/image/" & strI & "_image/" & strFileName
-                    subDownFile(sreURLi, strTmp_File)
+                    Dim strURLi As String = strDicWeb & "/image/" & strI & "_image/" & strFileName
+                    subDownFile(strURLi, strTmp_File)
                 End If
             ElseIf File.Exists(strDicTemp & "\image\" & strFileName) = False Then
                 ' Offline, a background already in the cache is still used.
