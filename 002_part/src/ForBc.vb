@@ -1375,28 +1375,28 @@ Partial Public Class ForBc
 
             If strFileName = "CJ黄土高坡.jpg" Then
                 img = New Bitmap(strDicAppl & "/image/TH地面图案.gif")
-                Dim intAx_2, intAy_2 As Integer
-                intAx_2 = Int(recWorkArea.Width / img.Width) + 1
-                intAy_2 = Int(recWorkArea.Height / img.Height) + 1
+                Dim intAx, intAy As Integer
+                intAx = Int(recWorkArea.Width / img.Width) + 1
+                intAy = Int(recWorkArea.Height / img.Height) + 1
 
-                Dim intPz_2 As Integer = img.Width
-                Dim intPh_2 As Integer = img.Height
-                Dim intPicture As Integer = Int(intPz_2 + intPz_2 * Math.Sqrt(2))
+                Dim intPz As Integer = img.Width
+                Dim intPh As Integer = img.Height
+                Dim intPicture As Integer = Int(intPz + intPz * Math.Sqrt(2))
 
-                drawBack.myBitmap = New Bitmap(intPicture, intPh_2)
+                drawBack.myBitmap = New Bitmap(intPicture, intPh)
                 drawBack.bitmapGraphics = Graphics.FromImage(drawBack.myBitmap)
                 Dim destPoint(2) As Point
-                destPoint(0) = New Point(0 + Int(Math.Sqrt(2) * intPz_2), 0)
-                destPoint(1) = New Point(0 + intPz_2 + Int(Math.Sqrt(2) * intPz_2), 0)
-                destPoint(2) = New Point(0, intPh_2)
+                destPoint(0) = New Point(0 + Int(Math.Sqrt(2) * intPz), 0)
+                destPoint(1) = New Point(0 + intPz + Int(Math.Sqrt(2) * intPz), 0)
+                destPoint(2) = New Point(0, intPh)
                 drawBack.bitmapGraphics.DrawImage(img, destPoint)
 
-                Dim rec As Rectangle = New Rectangle(0, 0, intPicture, intPh_2)
+                Dim rec As Rectangle = New Rectangle(0, 0, intPicture, intPh)
                 Dim rec1 As Rectangle
-                Dim intAj_2, intAi_2 As Integer
-                For intAj_2 = 1 To intAy_2
-                    For intAi_2 = -1 To intAx_2
-                        rec1 = New Rectangle((intAi_2 - 1) * intPz_2, (intAj_2 - 1) * intPh_2, intPicture + 1, intPh_2)
+                Dim intAj, intAi As Integer
+                For intAj = 1 To intAy
+                    For intAi = -1 To intAx
+                        rec1 = New Rectangle((intAi - 1) * intPz, (intAj - 1) * intPh, intPicture + 1, intPh)
                         ModSm.drawBack.bitmapGraphics.DrawImage(drawBack.myBitmap, rec1, rec, GraphicsUnit.Pixel)
                     Next
                 Next
