@@ -99,18 +99,18 @@ Public Class ForPic
         ' capacity follows the current window.
         Dim picSW As Int16 = Me.Width
         Dim picSH As Int16 = (Me.Height - StatusStrip1.Height)    '除去状态栏的高度
-        Dim iX As Byte, iY As Byte, lastPage As Int16
+        Dim iX As Byte, iY As Byte, pagePicture As Int16
         Dim wdSize As Size = New Size(picSW, picSH)
         intPageNo = 1
         subDrawPageSlt(intPageNo, wdSize)
         ' Only whole thumbnails count: with SLTDX at 100, a width of 299 gives 2 per row.
         iX = Int(picSW / SLTDX)    '横向放的张数
         iY = Int(picSH / SLTDX)    '纵向放的张数
-        lastPage = iX * iY
+        pagePicture = iX * iY
         Dim totalPicture As Int16 = collPicture.Count
         ' Next is enabled once the pictures fill a page; if nothing lies beyond, labelNext_Click
         ' undoes the step.
-        If totalPicture >= lastPage Then
+        If totalPicture >= pagePicture Then
             labelHome.Enabled = True
             labelNext.Enabled = True
             labelFront.Enabled = False
