@@ -254,7 +254,7 @@ Partial Public Class ForBc
                     myTableQt.Dispose()
                     myRowQt.Delete()
                     ' There must be more than DCMTS (24) usable rows; otherwise the window closes.
-                    If intJ <= 24 Then
+                    If intJ <= DCMTS Then
                         MsgBox("数据不足，退出！", MsgBoxStyle.Information, "友情提示")
                         Me.Close()
                         Exit Sub
@@ -443,7 +443,7 @@ Partial Public Class ForBc
         imgSlt = Nothing
         Me.Close()
     End Sub
-    Private Sub 单词觅图开始Menu_Click(ByVal sender As Object, _
+    Private Sub 单词配对开始Menu_Click(ByVal sender As Object, _
                      ByVal e As System.EventArgs) _
             Handles 单词配对开始Menu.Click
         '中断gif背景线程
@@ -460,7 +460,7 @@ Partial Public Class ForBc
         If intStart >= 5 Then intStart = 0
     End Sub
 
-    Private Sub 红色ToolStripMenuItem_Click_1(ByVal sender As Object, _
+    Private Sub 红色ToolStripMenuItem_Click(ByVal sender As Object, _
                   ByVal e As System.EventArgs) _
                   Handles 红色ToolStripMenuItem.Click
         myBrush = New SolidBrush(Color.Red)
@@ -755,7 +755,7 @@ Partial Public Class ForBc
         myQcmd.AWMP.Ctlcontrols.stop()
         ForQcmd.Itself.AWMP.URL = Nothing
     End Sub
-    Private Sub 时空密码ToolStripMenuItem_Click(ByVal sender As Object, _
+    Private Sub 时空密码MenuItem_Click(ByVal sender As Object, _
                   ByVal e As System.EventArgs) _
                   Handles 时空密码MenuItem.Click
         subChangeBackground("CY时空密码.jpg")
@@ -1340,8 +1340,8 @@ Partial Public Class ForBc
         ModSm.drawBack.bitmapGraphics = Graphics.FromImage(ModSm.drawBack.myBitmap)
 
         If strFileName = "一团漆黑" Then
-            Dim bushBlack As SolidBrush = New SolidBrush(Color.Black)
-            drawBack.bitmapGraphics.FillRectangle(bushBlack, 0, 0, recWorkArea.Width, recWorkArea.Height)
+            Dim brushBlack As SolidBrush = New SolidBrush(Color.Black)
+            drawBack.bitmapGraphics.FillRectangle(brushBlack, 0, 0, recWorkArea.Width, recWorkArea.Height)
             arrBackPz(0).image = drawBack.myBitmap.Clone()
         ElseIf strFileName = "用户图片" Then
             Dim strFile As String
@@ -1365,8 +1365,8 @@ Partial Public Class ForBc
                 Dim strTmp_File As String = strDicTemp & "\image\" & strFileName
                 If File.Exists(strTmp_File) = False Then
                     Dim strI As String = Mid(strFileName, 1, 1)
-                    Dim sreURLi As String = strDicWeb & "/image/" & strI & "_image/" & strFileName
-                    subDownFile(sreURLi, strTmp_File)
+                    Dim strURLi As String = strDicWeb & "/image/" & strI & "_image/" & strFileName
+                    subDownFile(strURLi, strTmp_File)
                 End If
             ElseIf File.Exists(strDicTemp & "\image\" & strFileName) = False Then
                 ' Offline, a background already in the cache is still used.
@@ -1375,28 +1375,28 @@ Partial Public Class ForBc
 
             If strFileName = "CJ黄土高坡.jpg" Then
                 img = New Bitmap(strDicAppl & "/image/TH地面图案.gif")
-                Dim intAx_2, intAy_2 As Integer
-                intAx_2 = Int(recWorkArea.Width / img.Width) + 1
-                intAy_2 = Int(recWorkArea.Height / img.Height) + 1
+                Dim intAx, intAy As Integer
+                intAx = Int(recWorkArea.Width / img.Width) + 1
+                intAy = Int(recWorkArea.Height / img.Height) + 1
 
-                Dim intPz_2 As Integer = img.Width
-                Dim intPh_2 As Integer = img.Height
-                Dim intPicture As Integer = Int(intPz_2 + intPz_2 * Math.Sqrt(2))
+                Dim intPz As Integer = img.Width
+                Dim intPh As Integer = img.Height
+                Dim intPicture As Integer = Int(intPz + intPz * Math.Sqrt(2))
 
-                drawBack.myBitmap = New Bitmap(intPicture, intPh_2)
+                drawBack.myBitmap = New Bitmap(intPicture, intPh)
                 drawBack.bitmapGraphics = Graphics.FromImage(drawBack.myBitmap)
                 Dim destPoint(2) As Point
-                destPoint(0) = New Point(0 + Int(Math.Sqrt(2) * intPz_2), 0)
-                destPoint(1) = New Point(0 + intPz_2 + Int(Math.Sqrt(2) * intPz_2), 0)
-                destPoint(2) = New Point(0, intPh_2)
+                destPoint(0) = New Point(0 + Int(Math.Sqrt(2) * intPz), 0)
+                destPoint(1) = New Point(0 + intPz + Int(Math.Sqrt(2) * intPz), 0)
+                destPoint(2) = New Point(0, intPh)
                 drawBack.bitmapGraphics.DrawImage(img, destPoint)
 
-                Dim rec As Rectangle = New Rectangle(0, 0, intPicture, intPh_2)
+                Dim rec As Rectangle = New Rectangle(0, 0, intPicture, intPh)
                 Dim rec1 As Rectangle
-                Dim intAj_2, intAi_2 As Integer
-                For intAj_2 = 1 To intAy_2
-                    For intAi_2 = -1 To intAx_2
-                        rec1 = New Rectangle((intAi_2 - 1) * intPz_2, (intAj_2 - 1) * intPh_2, intPicture + 1, intPh_2)
+                Dim intAj, intAi As Integer
+                For intAj = 1 To intAy
+                    For intAi = -1 To intAx
+                        rec1 = New Rectangle((intAi - 1) * intPz, (intAj - 1) * intPh, intPicture + 1, intPh)
                         ModSm.drawBack.bitmapGraphics.DrawImage(drawBack.myBitmap, rec1, rec, GraphicsUnit.Pixel)
                     Next
                 Next
@@ -1451,8 +1451,7 @@ Partial Public Class ForBc
                   "如果要中止，请单击'否'"
             str1 = "友情提示"
             x = MessageBox.Show(str, str1, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-            ' 6 is the value of DialogResult.Yes.
-            If x = 6 Then   '是
+            If x = DialogResult.Yes Then   '是
                 成语接龙开始MenuItem.PerformClick()
             Else
                 成语接龙终止MenuItem.PerformClick()
@@ -1467,7 +1466,7 @@ Partial Public Class ForBc
             str1 = "友情提示"
             x = MessageBox.Show(str, str1, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, _
             MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            If x = 6 Then   '是
+            If x = DialogResult.Yes Then   '是
                 成语接龙开始MenuItem.PerformClick()
             Else
                 Me.退出本窗口MenuItem.PerformClick()
@@ -1480,8 +1479,7 @@ Partial Public Class ForBc
     ''' Moves the head one step in strKey's direction. Any change of direction resets the step to 1.
     ''' </summary>
     Private Sub subGetWay()
-        Dim intI As Byte = 1
-        If strKeyOld <> strKey Then intMoveStep = intI
+        If strKeyOld <> strKey Then intMoveStep = 1
         Select Case strKey
             Case "UpArrow"   '原来向上前进时向下转
                 ' A direct reversal does not move the head on this pass. strKeyOld takes the new
