@@ -228,10 +228,9 @@ lp0:            '起始位置，首先设置参数
                         strSql = "select * from " & strDictBook & " where (JG= '" & Replace(nodeChildren.Text, "'", "''") & "')"
                     Case "方式-字数"
                         If strDoType = "文件-汉语词句" Then
-                            Dim strTable(,) As String = {{"三个字", "3"}, {"四个字", "4"}, {"五个字", "5"}, _
+                            Dim arrTable(,) As String = {{"三个字", "3"}, {"四个字", "4"}, {"五个字", "5"}, _
                                 {"六个字", "6"}, {"七个字", "7"}, {"八个字", "8"}, {"九个字", "9"}, {"十个字", "10"}, _
                                 {"十一个字", "11"}, {"十二个字", "12"}}
-                            Dim arrTable(,) As String = strTable
                             ' The loop bound must equal the table's last row index: ten rows, so 0
                             ' To 9. A text not in the table leaves bytZs at 0, and the query then
                             ' asks for len(CM) = 0.
@@ -243,10 +242,9 @@ lp0:            '起始位置，首先设置参数
                             Next
                             strSql = "select * from " & strDictBook & " where (len(CM)= " & bytZs & " and instr(CM,'" & strFind0 & "' ) = 0 )"
                         Else
-                            Dim strTable(,) As String = {{"2个字母", "2"}, {"3个字母", "3"}, {"4个字母", "4"}, {"5个字母", "5"}, {"6个字母", "6"}, _
+                            Dim arrTable(,) As String = {{"2个字母", "2"}, {"3个字母", "3"}, {"4个字母", "4"}, {"5个字母", "5"}, {"6个字母", "6"}, _
                                 {"7个字母", "7"}, {"8个字母", "8"}, {"9个字母", "9"}, {"10个字母", "10"}, {"11个字母", "11"}, {"12个字母", "12"}, _
                                 {"13个字母", "13"}, {"14个字母", "14"}}
-                            Dim arrTable(,) As String = strTable
                             ' Thirteen rows, so 0 To 12. The same zero-length fallback applies.
                             For bytYs = 0 To 12
                                 If nodeChildren.Text = arrTable(bytYs, 0) Then
@@ -261,9 +259,8 @@ lp0:            '起始位置，首先设置参数
                         End If
                     Case "方式-句子"
                         If strDoType = "文件-汉语词句" Then
-                            Dim strTable(,) As String = {{"六字句", "6"}, {"七字句", "7"}, {"八字句", "8"}, {"九字句", "9"}, {"十字句", "10"}, {"十一字句", "11"}, _
+                            Dim arrTable(,) As String = {{"六字句", "6"}, {"七字句", "7"}, {"八字句", "8"}, {"九字句", "9"}, {"十字句", "10"}, {"十一字句", "11"}, _
                                 {"十二字句", "12"}, {"十三字句", "13"}, {"十四字句", "14"}, {"十五字句", "15"}, {"十六字句", "16"}, {"十七字句", "17"}, {"十八字句", "18"}}
-                            Dim arrTable(,) As String = strTable
                             ' Thirteen rows, so 0 To 12. An unmatched text leaves bytZs at 0, and
                             ' the +1 is not applied.
                             For bytYs = 0 To 12
@@ -281,9 +278,8 @@ lp0:            '起始位置，首先设置参数
                         ' The columns are pattern, first position, second position and kind. Kind
                         ' 1 compares the two characters at those positions; ABAC compares
                         ' positions 1 and 3. Kind 2 is AABB, which needs two pairs.
-                        Dim strTable(,) As String = {{"AABC", "1", "2", "1"}, {"ABAC", "1", "3", "1"}, {"ABCA", "1", "4", "1"}, _
+                        Dim arrTable(,) As String = {{"AABC", "1", "2", "1"}, {"ABAC", "1", "3", "1"}, {"ABCA", "1", "4", "1"}, _
                             {"ABBC", "2", "3", "1"}, {"ABCB", "2", "4", "1"}, {"ABCC", "3", "4", "1"}, {"AABB", "1", "3", "2"}}
-                        Dim arrTable(,) As String = strTable
                         Dim byt0 As Short
                         For bytYs = 0 To 6
                             If nodeChildren.Text = arrTable(bytYs, 0) Then '位置型查找
