@@ -1309,7 +1309,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                 myQcmd.ListBoxLb.Items.Clear() '清除列表
                 Dim strBz As String '文件后缀
                 strBz = "JPG-BMP" '主要找这里面的
-                Dim strDir As Object, strWele As String
+                Dim strDir As String, strWele As String
                 Select Case nodeChildren.Text
                     Case "预设墙纸"
                         ' Fixed Windows wallpaper folder. If it does not exist the user is told
@@ -1317,8 +1317,8 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                         strDir = "C:\WINDOWS\Web\Wallpaper"
                         Dim Filecll() As FileInfo '列表文件
                         Filecll = Nothing
-                        If Directory.Exists(CStr(strDir)) Then
-                            Dim Foldcls = New DirectoryInfo(CStr(strDir))
+                        If Directory.Exists(strDir) Then
+                            Dim Foldcls = New DirectoryInfo(strDir)
                             Filecll = Foldcls.GetFiles() '获取文件列表到FILE类中
                         Else
                             MsgBox("找不到预设墙纸!", MsgBoxStyle.Exclamation, "友情提示")
@@ -1387,7 +1387,7 @@ lp2:            myQcmd.ListBoxLb.Enabled = True
                         ' constructor raises on that. The Catch reports it as no folder chosen.
                         Try
                             Dim Foldcls As DirectoryInfo
-                            Foldcls = New DirectoryInfo(CStr(strDir))
+                            Foldcls = New DirectoryInfo(strDir)
                             Dim Filecls As FileInfo
                             Dim Filecll() As FileInfo
                             Filecll = Foldcls.GetFiles() '获取文件列表到FILE类中
