@@ -989,7 +989,7 @@ Module ModDrawBackImage
         '数据说明：
         '变量名     ：用途
         '----------------------------------------------------------------------------------------------------------------------
-        Dim ColNum, RowNo As Integer, colName, layerNo As String
+        Dim ColNum, RowNo As Integer, colName, cellValue As String
         Try
             ' With no current cell a lookup fails and the sub ends without change.
             RowNo = myQcmd.DataGridView1.CurrentCell.RowIndex
@@ -1000,8 +1000,8 @@ Module ModDrawBackImage
             Exit Sub
         End Try
         Try
-            ' layerNo holds the clicked cell's value, such as an entry name or a speed word.
-            layerNo = myQcmd.DataGridView1.Rows(RowNo).Cells(ColNum).Value
+            ' cellValue holds the clicked cell's value, such as an entry name or a speed word.
+            cellValue = myQcmd.DataGridView1.Rows(RowNo).Cells(ColNum).Value
         Catch exErr As Exception
             Exit Sub
         End Try
@@ -1017,10 +1017,10 @@ Module ModDrawBackImage
                         ' Characters 5 to 7, the separator and speed, are kept, and the
                         ' four-character entry is replaced. For example, "平面扫描-中速" with "由远到近"
                         ' becomes "由远到近-中速".
-                        arrWordPz(RowNo).inway = layerNo & Mid(arrWordPz(RowNo).inway, 5, 3)
+                        arrWordPz(RowNo).inway = cellValue & Mid(arrWordPz(RowNo).inway, 5, 3)
                     Case Is = "speedIn"
                         ' The first five characters are kept and the new speed word is appended.
-                        arrWordPz(RowNo).inway = Mid(arrWordPz(RowNo).inway, 1, 5) & layerNo
+                        arrWordPz(RowNo).inway = Mid(arrWordPz(RowNo).inway, 1, 5) & cellValue
                     Case Else
                         Exit Sub
                 End Select
@@ -1038,22 +1038,22 @@ Module ModDrawBackImage
                 '背景
                 Select Case colName
                     Case Is = "inWay"
-                        If layerNo = "图片淡入" Then arrBackPz(0).image = New Bitmap(WIDTH0, HEIGHT0)
+                        If cellValue = "图片淡入" Then arrBackPz(0).image = New Bitmap(WIDTH0, HEIGHT0)
                         ' Builds "entry-speed" from the clicked entry and the row's speedIn cell,
                         ' the layout subBackMove reads by character position.
-                        arrBackPz(RowNo).inWay = layerNo & "-" & myQcmd.DataGridView1.Rows(RowNo).Cells("speedIn").Value
+                        arrBackPz(RowNo).inWay = cellValue & "-" & myQcmd.DataGridView1.Rows(RowNo).Cells("speedIn").Value
                     Case Is = "speedIn"
-                        arrBackPz(RowNo).inWay = myQcmd.DataGridView1.Rows(RowNo).Cells("inWay").Value & "-" & layerNo
+                        arrBackPz(RowNo).inWay = myQcmd.DataGridView1.Rows(RowNo).Cells("inWay").Value & "-" & cellValue
                     Case Is = "effect"
-                        arrBackPz(RowNo).Effect = layerNo & "-" & myQcmd.DataGridView1.Rows(RowNo).Cells("speedEff").Value
+                        arrBackPz(RowNo).Effect = cellValue & "-" & myQcmd.DataGridView1.Rows(RowNo).Cells("speedEff").Value
                     Case Is = "speedEff"
                         intBjLayer = RowNo
-                        arrBackPz(RowNo).Effect = myQcmd.DataGridView1.Rows(RowNo).Cells("effect").Value & "-" & layerNo
+                        arrBackPz(RowNo).Effect = myQcmd.DataGridView1.Rows(RowNo).Cells("effect").Value & "-" & cellValue
                     ' The current drawBack canvas is shown in the grid and saved as intCmId.jpg.
                     ' That is the file subBackShow draws in preference to rebuilding a "<"-marked
                     ' picture.
                     Case Is = "wlfs"
-                        arrBackPz(RowNo).tcWay = layerNo
+                        arrBackPz(RowNo).tcWay = cellValue
                         Dim myNext As Image
                         myNext = New Bitmap(arrBackPz(RowNo).name)
                         myNext = drawBack.myBitmap.Clone
@@ -1081,9 +1081,9 @@ Module ModDrawBackImage
                 '前景
                 Select Case colName
                     Case Is = "inWay"
-                        arrFronPz(RowNo).inWay = layerNo & "-" & myQcmd.DataGridView1.Rows(RowNo).Cells("speedIn").Value
+                        arrFronPz(RowNo).inWay = cellValue & "-" & myQcmd.DataGridView1.Rows(RowNo).Cells("speedIn").Value
                     Case Is = "speedIn"
-                        arrFronPz(RowNo).inWay = myQcmd.DataGridView1.Rows(RowNo).Cells("inWay").Value & "-" & layerNo
+                        arrFronPz(RowNo).inWay = myQcmd.DataGridView1.Rows(RowNo).Cells("inWay").Value & "-" & cellValue
                     Case Else
                         Exit Sub
                 End Select
