@@ -581,7 +581,7 @@ Module ModDrawBackImage
                 Case Is = "倾盆大雨"
                     ' 30 drops sit in slots WIDTH0/30 apart, each starting 50 px left of its slot
                     ' plus 0 to 9 px, and begin in the top HEIGHT0-300 px.
-                    Dim rnum As Byte, rItem As Short, rSpeed As Short, rainPen As Pen, rainDrops() As rainLine
+                    Dim rnum As Byte, rItem As Short, rHeight As Short, rainPen As Pen, rainDrops() As rainLine
                     rnum = 30
                     ReDim rainDrops(rnum - 1)
                     Randomize()
@@ -592,12 +592,12 @@ Module ModDrawBackImage
                         rainDrops(cc).life = True
                     Next
                     rainPen = New Pen(Color.Azure, 1)
-                    rSpeed = 15
+                    rHeight = 15
                     ' The streak sprite is drawn once into a 5 by 15 bitmap. The canvas is then
                     ' replaced by a full-size one, cleared to transparent each frame.
-                    .myBitmap = New Bitmap(5, rSpeed)
+                    .myBitmap = New Bitmap(5, rHeight)
                     .bitmapGraphics = Graphics.FromImage(.myBitmap)
-                    .bitmapGraphics.DrawLine(rainPen, 0, 0, 5, rSpeed)
+                    .bitmapGraphics.DrawLine(rainPen, 0, 0, 5, rHeight)
                     .bitmapGraphics.DrawLine(rainPen, 3, 8, 5, 16)
                     extBmp = CType(.myBitmap.Clone(), Bitmap)
                     .myBitmap = New Bitmap(WIDTH0, HEIGHT0)
@@ -609,7 +609,7 @@ Module ModDrawBackImage
                         .bitmapGraphics.Clear(Color.FromArgb(0, 0, 0, 0))
                         For cc = 0 To rnum - 1
                             If rainDrops(cc).life = True Then
-                                .bitmapGraphics.DrawImage(extBmp, rainDrops(cc).x, rainDrops(cc).y, 5, rSpeed)
+                                .bitmapGraphics.DrawImage(extBmp, rainDrops(cc).x, rainDrops(cc).y, 5, rHeight)
                                 ' A drop moves 5 px right and 10 px down per frame. Once it passes
                                 ' the bottom or right edge, it respawns in its own slot at a new
                                 ' height within the top HEIGHT0-150 px.
