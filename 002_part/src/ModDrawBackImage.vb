@@ -1145,7 +1145,7 @@ Module ModDrawBackImage
     Friend Sub subGetBackPz()
         Try
             Dim vsv As String, ckw As Boolean
-            Dim cc As Short, jbPzZw As String, webPatch As String, newName As String
+            Dim cc As Short, jbPzZw As String, webPath As String, newName As String
             vsv = myRowQt(3).ToString
             ' An empty record, or any exception while parsing, falls back to subDefaulBack, which
             ' overwrites every field set so far.
@@ -1165,13 +1165,13 @@ Module ModDrawBackImage
                             newName = Mid(jbPzZw, 1, 1)
                             ' Web and local paths share the letter-folder layout, e.g.
                             ' "CW光影之三.jpg" lives under image/C_image on both.
-                            webPatch = strDicWeb & "/image/" & newName & "_image/" & jbPzZw
+                            webPath = strDicWeb & "/image/" & newName & "_image/" & jbPzZw
                             jbPzZw = strDicTemp & "\image\" & newName & "_image\" & jbPzZw
                             ckw = File.Exists(jbPzZw)
                             If Not ckw Then
                                 myQcmd.提示Status.Text = "正在搜索资源，请稍候！"
                                 intCdlTime = 0
-                                subDownFile(webPatch, jbPzZw)
+                                subDownFile(webPath, jbPzZw)
                             End If
                         End If
                     End If
