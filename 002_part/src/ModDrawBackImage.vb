@@ -883,36 +883,36 @@ Module ModDrawBackImage
                                 ' to 10 on both axes. A negative vy moves the spark upward.
                                 Select Case (CK Mod 8)
                                     Case 0
-                                        yanhua(CK).vx = (CType(Int(Rnd() * 10 + 1), Single))
+                                        yanhua(CK).vx = Int(Rnd() * 10 + 1)
                                         yanhua(CK).vy = -0
                                         Exit Select
                                     Case 1
-                                        yanhua(CK).vx = (CType(Int(Rnd() * 10 + 1), Single))
-                                        yanhua(CK).vy = -(CType(Int(Rnd() * 10 + 1), Single))
+                                        yanhua(CK).vx = Int(Rnd() * 10 + 1)
+                                        yanhua(CK).vy = -Int(Rnd() * 10 + 1)
                                         Exit Select
                                     Case 2
                                         yanhua(CK).vx = -0
-                                        yanhua(CK).vy = -(CType(Int(Rnd() * 10 + 1), Single))
+                                        yanhua(CK).vy = -Int(Rnd() * 10 + 1)
                                         Exit Select
                                     Case 3
-                                        yanhua(CK).vx = -(CType(Int(Rnd() * 10 + 1), Single))
-                                        yanhua(CK).vy = -(CType(Int(Rnd() * 10 + 1), Single))
+                                        yanhua(CK).vx = -Int(Rnd() * 10 + 1)
+                                        yanhua(CK).vy = -Int(Rnd() * 10 + 1)
                                         Exit Select
                                     Case 4
-                                        yanhua(CK).vx = -(CType(Int(Rnd() * 10 + 1), Single))
+                                        yanhua(CK).vx = -Int(Rnd() * 10 + 1)
                                         yanhua(CK).vy = -0
                                         Exit Select
                                     Case 5
-                                        yanhua(CK).vx = -(CType(Int(Rnd() * 10 + 1), Single))
-                                        yanhua(CK).vy = CType(Int(Rnd() * 10 + 1), Single)
+                                        yanhua(CK).vx = -Int(Rnd() * 10 + 1)
+                                        yanhua(CK).vy = Int(Rnd() * 10 + 1)
                                         Exit Select
                                     Case 6
                                         yanhua(CK).vx = -0
-                                        yanhua(CK).vy = CType(Int(Rnd() * 10 + 1), Single)
+                                        yanhua(CK).vy = Int(Rnd() * 10 + 1)
                                         Exit Select
                                     Case 7
-                                        yanhua(CK).vx = (CType(Int(Rnd() * 10 + 1), Single))
-                                        yanhua(CK).vy = CType(Int(Rnd() * 10 + 1), Single)
+                                        yanhua(CK).vx = Int(Rnd() * 10 + 1)
+                                        yanhua(CK).vy = Int(Rnd() * 10 + 1)
                                         Exit Select
                                 End Select
                                 yanhua(CK).exist = True
