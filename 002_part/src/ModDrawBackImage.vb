@@ -581,7 +581,7 @@ Module ModDrawBackImage
                 Case Is = "倾盆大雨"
                     ' 30 drops sit in slots WIDTH0/30 apart, each starting 50 px left of its slot
                     ' plus 0 to 9 px, and begin in the top HEIGHT0-300 px.
-                    Dim rnum As Byte, rItem As Short, rSpeed As Short, rainPen As Pen, rainDrops() As rainLine
+                    Dim rnum As Byte, rItem As Short, rHeight As Short, rainPen As Pen, rainDrops() As rainLine
                     rnum = 30
                     ReDim rainDrops(rnum - 1)
                     Randomize()
@@ -592,12 +592,12 @@ Module ModDrawBackImage
                         rainDrops(cc).life = True
                     Next
                     rainPen = New Pen(Color.Azure, 1)
-                    rSpeed = 15
+                    rHeight = 15
                     ' The streak sprite is drawn once into a 5 by 15 bitmap. The canvas is then
                     ' replaced by a full-size one, cleared to transparent each frame.
-                    .myBitmap = New Bitmap(5, rSpeed)
+                    .myBitmap = New Bitmap(5, rHeight)
                     .bitmapGraphics = Graphics.FromImage(.myBitmap)
-                    .bitmapGraphics.DrawLine(rainPen, 0, 0, 5, rSpeed)
+                    .bitmapGraphics.DrawLine(rainPen, 0, 0, 5, rHeight)
                     .bitmapGraphics.DrawLine(rainPen, 3, 8, 5, 16)
                     extBmp = CType(.myBitmap.Clone(), Bitmap)
                     .myBitmap = New Bitmap(WIDTH0, HEIGHT0)
@@ -609,7 +609,7 @@ Module ModDrawBackImage
                         .bitmapGraphics.Clear(Color.FromArgb(0, 0, 0, 0))
                         For cc = 0 To rnum - 1
                             If rainDrops(cc).life = True Then
-                                .bitmapGraphics.DrawImage(extBmp, rainDrops(cc).x, rainDrops(cc).y, 5, rSpeed)
+                                .bitmapGraphics.DrawImage(extBmp, rainDrops(cc).x, rainDrops(cc).y, 5, rHeight)
                                 ' A drop moves 5 px right and 10 px down per frame. Once it passes
                                 ' the bottom or right edge, it respawns in its own slot at a new
                                 ' height within the top HEIGHT0-150 px.
@@ -883,36 +883,36 @@ Module ModDrawBackImage
                                 ' to 10 on both axes. A negative vy moves the spark upward.
                                 Select Case (CK Mod 8)
                                     Case 0
-                                        yanhua(CK).vx = (CType(Int(Rnd() * 10 + 1), Single))
+                                        yanhua(CK).vx = Int(Rnd() * 10 + 1)
                                         yanhua(CK).vy = -0
                                         Exit Select
                                     Case 1
-                                        yanhua(CK).vx = (CType(Int(Rnd() * 10 + 1), Single))
-                                        yanhua(CK).vy = -(CType(Int(Rnd() * 10 + 1), Single))
+                                        yanhua(CK).vx = Int(Rnd() * 10 + 1)
+                                        yanhua(CK).vy = -Int(Rnd() * 10 + 1)
                                         Exit Select
                                     Case 2
                                         yanhua(CK).vx = -0
-                                        yanhua(CK).vy = -(CType(Int(Rnd() * 10 + 1), Single))
+                                        yanhua(CK).vy = -Int(Rnd() * 10 + 1)
                                         Exit Select
                                     Case 3
-                                        yanhua(CK).vx = -(CType(Int(Rnd() * 10 + 1), Single))
-                                        yanhua(CK).vy = -(CType(Int(Rnd() * 10 + 1), Single))
+                                        yanhua(CK).vx = -Int(Rnd() * 10 + 1)
+                                        yanhua(CK).vy = -Int(Rnd() * 10 + 1)
                                         Exit Select
                                     Case 4
-                                        yanhua(CK).vx = -(CType(Int(Rnd() * 10 + 1), Single))
+                                        yanhua(CK).vx = -Int(Rnd() * 10 + 1)
                                         yanhua(CK).vy = -0
                                         Exit Select
                                     Case 5
-                                        yanhua(CK).vx = -(CType(Int(Rnd() * 10 + 1), Single))
-                                        yanhua(CK).vy = CType(Int(Rnd() * 10 + 1), Single)
+                                        yanhua(CK).vx = -Int(Rnd() * 10 + 1)
+                                        yanhua(CK).vy = Int(Rnd() * 10 + 1)
                                         Exit Select
                                     Case 6
                                         yanhua(CK).vx = -0
-                                        yanhua(CK).vy = CType(Int(Rnd() * 10 + 1), Single)
+                                        yanhua(CK).vy = Int(Rnd() * 10 + 1)
                                         Exit Select
                                     Case 7
-                                        yanhua(CK).vx = (CType(Int(Rnd() * 10 + 1), Single))
-                                        yanhua(CK).vy = CType(Int(Rnd() * 10 + 1), Single)
+                                        yanhua(CK).vx = Int(Rnd() * 10 + 1)
+                                        yanhua(CK).vy = Int(Rnd() * 10 + 1)
                                         Exit Select
                                 End Select
                                 yanhua(CK).exist = True
@@ -989,7 +989,7 @@ Module ModDrawBackImage
         '数据说明：
         '变量名     ：用途
         '----------------------------------------------------------------------------------------------------------------------
-        Dim ColNum, RowNo As Integer, colName, layerNo As String
+        Dim ColNum, RowNo As Integer, colName, cellValue As String
         Try
             ' With no current cell a lookup fails and the sub ends without change.
             RowNo = myQcmd.DataGridView1.CurrentCell.RowIndex
@@ -1000,8 +1000,8 @@ Module ModDrawBackImage
             Exit Sub
         End Try
         Try
-            ' layerNo holds the clicked cell's value, such as an entry name or a speed word.
-            layerNo = myQcmd.DataGridView1.Rows(RowNo).Cells(ColNum).Value
+            ' cellValue holds the clicked cell's value, such as an entry name or a speed word.
+            cellValue = myQcmd.DataGridView1.Rows(RowNo).Cells(ColNum).Value
         Catch exErr As Exception
             Exit Sub
         End Try
@@ -1017,10 +1017,10 @@ Module ModDrawBackImage
                         ' Characters 5 to 7, the separator and speed, are kept, and the
                         ' four-character entry is replaced. For example, "平面扫描-中速" with "由远到近"
                         ' becomes "由远到近-中速".
-                        arrWordPz(RowNo).inway = layerNo & Mid(arrWordPz(RowNo).inway, 5, 3)
+                        arrWordPz(RowNo).inway = cellValue & Mid(arrWordPz(RowNo).inway, 5, 3)
                     Case Is = "speedIn"
                         ' The first five characters are kept and the new speed word is appended.
-                        arrWordPz(RowNo).inway = Mid(arrWordPz(RowNo).inway, 1, 5) & layerNo
+                        arrWordPz(RowNo).inway = Mid(arrWordPz(RowNo).inway, 1, 5) & cellValue
                     Case Else
                         Exit Sub
                 End Select
@@ -1038,22 +1038,22 @@ Module ModDrawBackImage
                 '背景
                 Select Case colName
                     Case Is = "inWay"
-                        If layerNo = "图片淡入" Then arrBackPz(0).image = New Bitmap(WIDTH0, HEIGHT0)
+                        If cellValue = "图片淡入" Then arrBackPz(0).image = New Bitmap(WIDTH0, HEIGHT0)
                         ' Builds "entry-speed" from the clicked entry and the row's speedIn cell,
                         ' the layout subBackMove reads by character position.
-                        arrBackPz(RowNo).inWay = layerNo & "-" & myQcmd.DataGridView1.Rows(RowNo).Cells("speedIn").Value
+                        arrBackPz(RowNo).inWay = cellValue & "-" & myQcmd.DataGridView1.Rows(RowNo).Cells("speedIn").Value
                     Case Is = "speedIn"
-                        arrBackPz(RowNo).inWay = myQcmd.DataGridView1.Rows(RowNo).Cells("inWay").Value & "-" & layerNo
+                        arrBackPz(RowNo).inWay = myQcmd.DataGridView1.Rows(RowNo).Cells("inWay").Value & "-" & cellValue
                     Case Is = "effect"
-                        arrBackPz(RowNo).Effect = layerNo & "-" & myQcmd.DataGridView1.Rows(RowNo).Cells("speedEff").Value
+                        arrBackPz(RowNo).Effect = cellValue & "-" & myQcmd.DataGridView1.Rows(RowNo).Cells("speedEff").Value
                     Case Is = "speedEff"
                         intBjLayer = RowNo
-                        arrBackPz(RowNo).Effect = myQcmd.DataGridView1.Rows(RowNo).Cells("effect").Value & "-" & layerNo
+                        arrBackPz(RowNo).Effect = myQcmd.DataGridView1.Rows(RowNo).Cells("effect").Value & "-" & cellValue
                     ' The current drawBack canvas is shown in the grid and saved as intCmId.jpg.
                     ' That is the file subBackShow draws in preference to rebuilding a "<"-marked
                     ' picture.
                     Case Is = "wlfs"
-                        arrBackPz(RowNo).tcWay = layerNo
+                        arrBackPz(RowNo).tcWay = cellValue
                         Dim myNext As Image
                         myNext = New Bitmap(arrBackPz(RowNo).name)
                         myNext = drawBack.myBitmap.Clone
@@ -1081,9 +1081,9 @@ Module ModDrawBackImage
                 '前景
                 Select Case colName
                     Case Is = "inWay"
-                        arrFronPz(RowNo).inWay = layerNo & "-" & myQcmd.DataGridView1.Rows(RowNo).Cells("speedIn").Value
+                        arrFronPz(RowNo).inWay = cellValue & "-" & myQcmd.DataGridView1.Rows(RowNo).Cells("speedIn").Value
                     Case Is = "speedIn"
-                        arrFronPz(RowNo).inWay = myQcmd.DataGridView1.Rows(RowNo).Cells("inWay").Value & "-" & layerNo
+                        arrFronPz(RowNo).inWay = myQcmd.DataGridView1.Rows(RowNo).Cells("inWay").Value & "-" & cellValue
                     Case Else
                         Exit Sub
                 End Select
@@ -1145,7 +1145,7 @@ Module ModDrawBackImage
     Friend Sub subGetBackPz()
         Try
             Dim vsv As String, ckw As Boolean
-            Dim cc As Short, jbPzZw As String, webPatch As String, newName As String
+            Dim cc As Short, jbPzZw As String, webPath As String, newName As String
             vsv = myRowQt(3).ToString
             ' An empty record, or any exception while parsing, falls back to subDefaulBack, which
             ' overwrites every field set so far.
@@ -1165,13 +1165,13 @@ Module ModDrawBackImage
                             newName = Mid(jbPzZw, 1, 1)
                             ' Web and local paths share the letter-folder layout, e.g.
                             ' "CW光影之三.jpg" lives under image/C_image on both.
-                            webPatch = strDicWeb & "/image/" & newName & "_image/" & jbPzZw
+                            webPath = strDicWeb & "/image/" & newName & "_image/" & jbPzZw
                             jbPzZw = strDicTemp & "\image\" & newName & "_image\" & jbPzZw
                             ckw = File.Exists(jbPzZw)
                             If Not ckw Then
                                 myQcmd.提示Status.Text = "正在搜索资源，请稍候！"
                                 intCdlTime = 0
-                                subDownFile(webPatch, jbPzZw)
+                                subDownFile(webPath, jbPzZw)
                             End If
                         End If
                     End If
