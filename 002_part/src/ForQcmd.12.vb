@@ -307,7 +307,7 @@ End Sub
 	''' This loop runs on the UI thread. DoEvents keeps the form responsive, and only
 	''' bolShowPictureStop ends the loop. Each pass adds 0.05 s to intAllTime.
 	''' </summary>
-	Private Sub backgroundWorker1_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerShow.RunWorkerCompleted
+	Private Sub BackgroundWorkerShow_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerShow.RunWorkerCompleted
 		Dim my_Graphics As Graphics
 		my_Graphics = myQcmd.PictureBoxBj1.CreateGraphics
 		
@@ -434,7 +434,7 @@ End Sub
 		Loop 
 	End Sub
 
-	Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorkerShow.ProgressChanged
+	Private Sub BackgroundWorkerShow_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorkerShow.ProgressChanged
 	End Sub
 
 	Private Sub UploadImage(ByVal Str_Path As String, ByVal Str_Filename As String)
