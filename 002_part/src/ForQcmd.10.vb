@@ -538,7 +538,7 @@ subHlZt: '回落状态停止
             Case "工具-课程表"
                 ' 放弃未保存的修改，按课程表文件重建表格
                 DataGridView1.CancelEdit()
-                课程表ToolStripMenuItem_Click(sender, e)
+                课程表MenuItem_Click(sender, e)
             Case "工具-日程表"
                 DataGridView1.CancelEdit()
                 日程表ToolStripMenuItem_Click(sender, e)

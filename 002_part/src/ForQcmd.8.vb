@@ -5,7 +5,7 @@ Imports System.Object
 Partial Public Class ForQcmd
     Inherits System.Windows.Forms.Form
 
-    Private Sub 课程表ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 课程表MenuItem.Click
+    Private Sub 课程表MenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 课程表MenuItem.Click
         Dim i, j As Integer
         Dim arrColoms(6, 1) As String
         Dim arrClass(,) As String = Nothing
@@ -84,7 +84,7 @@ Partial Public Class ForQcmd
     End Sub
 
     '----------------------------------------------------------------程序背景菜单-搜索选项--------------------------------------------------开始
-    Private Sub 原始词库MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 原始词库Menu.Click
+    Private Sub 原始词库Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 原始词库Menu.Click
         原始词库Menu.Checked = True
         结果词库Menu.Checked = False
         结果词库Menu.Text = "结果词库"
@@ -92,7 +92,7 @@ Partial Public Class ForQcmd
         intCdlTime = 0
     End Sub
 
-    Private Sub 结果词库MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 结果词库Menu.Click
+    Private Sub 结果词库Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 结果词库Menu.Click
         '结果词库功能：搜索的结果词目数量较多（20个以上）时，为了提高搜索速度，
         '将搜索结果存放到另一个表中，此后在其中继续搜索
         Dim intNoCount As Integer
