@@ -242,8 +242,8 @@ Partial Public Class ForQcmd
 
     Private Sub 使用壁纸识记Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 使用壁纸识记Menu.Click
         Dim intLOL1, intLOL2 As Short
-        Dim strLine, strLine2, strBakImage, strMediaTemp As String
-        Dim strCszm, strShowCidXss As String
+        Dim strLine, strShowDcb, strBakImage, strShowKcb As String
+        Dim strShowRcb, strShowCidXss As String
         Dim objReader As StreamReader = New StreamReader(strDicAppl + "\data\config.ini")
         strLine = objReader.ReadLine
         strLine = objReader.ReadLine
@@ -257,13 +257,13 @@ Partial Public Class ForQcmd
         strShowCidXss = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
         intLOL1 = funIndexString(strLine, "-", 3)
         intLOL2 = funIndexString(strLine, ",", 3)
-        strMediaTemp = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
+        strShowKcb = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
         intLOL1 = funIndexString(strLine, "-", 4)
         intLOL2 = funIndexString(strLine, ",", 4)
-        strCszm = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
+        strShowRcb = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
         intLOL1 = funIndexString(strLine, "-", 5)
         intLOL2 = funIndexString(strLine, ",", 5)
-        strLine2 = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
+        strShowDcb = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
         objReader.Close()
         objReader = Nothing
         If Me.使用壁纸识记Menu.Checked Then
@@ -274,9 +274,9 @@ Partial Public Class ForQcmd
             显示日程表Menu.Visible = True
             显示单词表Menu.Visible = True
             显示成语树Menu.Checked = CBool(strShowCidXss)
-            显示课程表Menu.Checked = CBool(strMediaTemp)
-            显示日程表Menu.Checked = CBool(strCszm)
-            显示单词表Menu.Checked = CBool(strLine2)
+            显示课程表Menu.Checked = CBool(strShowKcb)
+            显示日程表Menu.Checked = CBool(strShowRcb)
+            显示单词表Menu.Checked = CBool(strShowDcb)
             subWritCszm()
         Else
             '先存下关闭，显示…各项的勾选留在文件里
