@@ -335,7 +335,7 @@ Partial Public Class ForQcmd
         Dim streamReader As System.IO.StreamReader
         Dim sngBbh As Single = CSng(Val(Mid(Me.Text, 10)))
         Dim strBbhLocal As String
-        Dim sngResult As Short
+        Dim intResult As Short
         Dim sngBbhLocal As Single
         webClient = New System.Net.WebClient()
         Try
@@ -352,8 +352,8 @@ Partial Public Class ForQcmd
         streamReader.Close()
         webClient.Dispose()
         If Val(sngBbhLocal) > Val(sngBbh) Then
-            sngResult = MsgBox("发现新版本，是否马上下载新版本？", MsgBoxStyle.YesNo, "友情提示")
-            If sngResult = 6 Then
+            intResult = MsgBox("发现新版本，是否马上下载新版本？", MsgBoxStyle.YesNo, "友情提示")
+            If intResult = MsgBoxResult.Yes Then
                 Call System.Diagnostics.Process.Start("xdg-open", "http://www.onlinedown.net/soft/69601.htm")
             End If
         Else
