@@ -11,9 +11,7 @@ Partial Public Class ForQcmd
         ' This handler tests the label's own cursor, while Save and Back test the form's cursor. A
         ' No cursor means the button is disabled.
         If labelStop.Cursor = Cursors.No Then Exit Sub
-        Dim objButIg As Object
-        objButIg = myQcmd.labelStop
-        Call subAnDtxg(objButIg)
+        Call subAnDtxg(myQcmd.labelStop)
         ' Both playing and paused media must be stopped. Any other state only cancels the current
         ' edit and skips the redraw.
         If AWMP.playState = WMPLib.WMPPlayState.wmppsPlaying Then
@@ -70,10 +68,8 @@ subHlZt: '回落状态停止
     '单击保存标签
     Private Sub labelSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelSave.Click
         If labelSave.Cursor = Cursors.No Then Exit Sub
-        Dim objButIg As Object
-        objButIg = myQcmd.labelSave
         ' Every toolbar handler passes its own label to subAnDtxg before doing its work.
-        Call subAnDtxg(objButIg)
+        Call subAnDtxg(myQcmd.labelSave)
         Call subSaveEdit()
     End Sub
 
@@ -89,9 +85,7 @@ subHlZt: '回落状态停止
     '单击返回标签
     Private Sub labelBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelBack.Click
         If labelBack.Cursor = Cursors.No Then Exit Sub
-        Dim objButIg As Object
-        objButIg = myQcmd.labelBack
-        Call subAnDtxg(objButIg)
+        Call subAnDtxg(myQcmd.labelBack)
         subThreCancel() '线程无效化
         subDoTypeImageNo()  '操作类型图形否
         subCancelButton("All") '按钮无效化
@@ -239,10 +233,8 @@ subHlZt: '回落状态停止
     Private Sub labelDelLayer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelDelLayer.Click
         If labelDelLayer.Cursor = Cursors.No Then Exit Sub
         Dim i%, j%, IntRow%, intCol%, K%, L%
-        Dim objButIg As Object
         Dim Qls$
-        objButIg = myQcmd.labelDelLayer
-        Call subAnDtxg(objButIg)
+        Call subAnDtxg(myQcmd.labelDelLayer)
         Qls = funGetDoTypeName()
         ' A clickable confirm label means an earlier step is still unconfirmed, so deleting is
         ' refused until it is confirmed.
@@ -351,9 +343,7 @@ subHlZt: '回落状态停止
     Private Sub labelAddLayer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelAddLayer.Click
         If labelAddLayer.Cursor = Cursors.No Then Exit Sub
         Dim i%, IntRow%, L%
-        Dim objButIg As Object
-        objButIg = myQcmd.labelAddLayer
-        Call subAnDtxg(objButIg)
+        Call subAnDtxg(myQcmd.labelAddLayer)
         If myQcmd.labelOk.Cursor = Cursors.Arrow Then MsgBox("必须先确认此前的操作才能做下一步！", 64, "友情提示") : Exit Sub
         Try
             IntRow = DataGridView1.CurrentCell.RowIndex
@@ -421,9 +411,7 @@ subHlZt: '回落状态停止
         Dim intRow As Integer = -1
         Dim strColName As String = Nothing
         Dim strValue As String = Nothing
-        Dim objButIg As Object
-        objButIg = myQcmd.labelOk
-        Call subAnDtxg(objButIg)
+        Call subAnDtxg(myQcmd.labelOk)
         ' 结束单元格编辑，使下拉列表中选定或输入的内容写入单元格
         DataGridView1.EndEdit()
         Try
@@ -531,9 +519,7 @@ subHlZt: '回落状态停止
     '单击取消标签
     Private Sub labelCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelCancel.Click
         If labelCancel.Cursor = Cursors.No Then Exit Sub
-        Dim objButIg As Object
-        objButIg = myQcmd.labelCancel
-        Call subAnDtxg(objButIg)
+        Call subAnDtxg(myQcmd.labelCancel)
         Select Case strDoType
             Case "工具-课程表"
                 ' 放弃未保存的修改，按课程表文件重建表格

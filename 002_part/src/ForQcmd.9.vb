@@ -231,8 +231,7 @@ Partial Public Class ForQcmd
     Private Sub labelSeek_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelSeek.Click
         ' A No cursor marks the button as disabled.
         If labelSeek.Cursor = Cursors.No Then Exit Sub
-        Dim objLabel As Object = myQcmd.labelSeek
-        subAnDtxg(objLabel)
+        subAnDtxg(myQcmd.labelSeek)
         ' In edit modes with searching enabled, this button shows effects instead of querying.
         If Mid(strDoType, 1, 2) = "编辑" And 搜索Text.Enabled Then
             ' RunWorkerAsync throws while the worker is busy; the flag is cleared first so a
@@ -362,8 +361,7 @@ Partial Public Class ForQcmd
     Private Sub labelPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelPlay.Click
         ' A No cursor marks the button as disabled.
         If labelPlay.Cursor = Cursors.No Then Exit Sub
-        Dim objLabel As Object = myQcmd.labelPlay
-        subAnDtxg(objLabel)
+        subAnDtxg(myQcmd.labelPlay)
         If strDoType = "文件-英语词句" Then
             If myQcmd.音效效果Menu.Checked Then
                 strSpeachText = myQcmd.ListBoxLb.Items(myQcmd.ListBoxLb.SelectedIndex)
