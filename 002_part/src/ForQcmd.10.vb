@@ -92,10 +92,7 @@ subHlZt: '回落状态停止
         AWMP.Ctlcontrols.stop()
         If Mid(strDoType, 1, 2) = "工具" Then  'strDoType是操作类型，比如 学习-汉语词句
             Call subEnabledMenu(True, strDoType) '子菜单项有效化
-            Dim strLeftTwo As String
-            strLeftTwo = strDoType 'strDoType是操作类型，比如 学习-汉语词句
-            ' strLeftTwo holds the whole operation type, not just two characters.
-            Select Case strLeftTwo
+            Select Case strDoType
                 Case "工具-音乐播放"
                     subThreCancel()
                     Timer状态栏.Enabled = False
