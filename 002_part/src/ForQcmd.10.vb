@@ -46,10 +46,10 @@ subZxplayStop:   '结束在播放的音乐，比如中文歌词播放和英文�
                 drawBack.bitmapGraphics.Clear(Color.FromArgb(0, 0, 0, 0))
             Catch ex As Exception
             End Try
-            Dim Buyao1 As Image 'Buyao1是不要的1
-            Buyao1 = New Bitmap(strDicAppl & "/image/CJ红幕舞台.jpg") 'strDicAppl是程序安装路径
+            Dim imgStage As Image
+            imgStage = New Bitmap(strDicAppl & "/image/CJ红幕舞台.jpg") 'strDicAppl是程序安装路径
             ' The picture is scaled to WIDTH0 by HEIGHT0.
-            drawBack.bitmapGraphics.DrawImage(Buyao1, 0, 0, WIDTH0, HEIGHT0)
+            drawBack.bitmapGraphics.DrawImage(imgStage, 0, 0, WIDTH0, HEIGHT0)
         Else
             Exit Sub
         End If
