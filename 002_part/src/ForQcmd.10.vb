@@ -235,7 +235,7 @@ subHlZt: '回落状态停止
         Qls = funGetDoTypeName()
         ' A clickable confirm label means an earlier step is still unconfirmed, so deleting is
         ' refused until it is confirmed.
-        If myQcmd.labelOk.Cursor = Cursors.Arrow Then MsgBox("必须先确认此前的操作才能做下一步！", 64, "友情提示") : Exit Sub
+        If myQcmd.labelOk.Cursor = Cursors.Arrow Then MsgBox("必须先确认此前的操作才能做下一步！", vbInformation, "友情提示") : Exit Sub
         Try
             ' With no current cell, CurrentCell is Nothing and reading RowIndex throws. The Catch
             ' turns that into the "select a row" message.
@@ -269,9 +269,9 @@ subHlZt: '回落状态停止
         ' new last index. For example, 5 rows with row 1 deleted leaves indexes 0 to 3.
         L% = DataGridView1.RowCount
         ' The last remaining layer can never be deleted.
-        If L% = 1 Then MsgBox("只有一层了，不能删除！", 48 + 0, "友情提示") : Exit Sub
+        If L% = 1 Then MsgBox("只有一层了，不能删除！", vbOKOnly + vbExclamation, "友情提示") : Exit Sub
         ' In text editing, the grid must have more than 3 rows before any row can be deleted.
-        If L% <= 3 And strDoType = "编辑-文字" Then MsgBox("基本文字层不能删除！", 48 + 0, "友情提示") : Exit Sub
+        If L% <= 3 And strDoType = "编辑-文字" Then MsgBox("基本文字层不能删除！", vbOKOnly + vbExclamation, "友情提示") : Exit Sub
         ' The header cell is cleared before the row is removed.
         DataGridView1.Rows(IntRow%).HeaderCell.Value = Nothing
         DataGridView1.Rows.RemoveAt(IntRow%)
@@ -341,7 +341,7 @@ subHlZt: '回落状态停止
         If labelAddLayer.Cursor = Cursors.No Then Exit Sub
         Dim i%, IntRow%, L%
         Call subAnDtxg(myQcmd.labelAddLayer)
-        If myQcmd.labelOk.Cursor = Cursors.Arrow Then MsgBox("必须先确认此前的操作才能做下一步！", 64, "友情提示") : Exit Sub
+        If myQcmd.labelOk.Cursor = Cursors.Arrow Then MsgBox("必须先确认此前的操作才能做下一步！", vbInformation, "友情提示") : Exit Sub
         Try
             IntRow = DataGridView1.CurrentCell.RowIndex
         Catch ex As Exception
