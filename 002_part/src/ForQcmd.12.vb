@@ -28,12 +28,12 @@ Partial Public Class ForQcmd
 		Dim rectSm As RectangleF, rectDd As RectangleF 
 		Dim strYy As String, strPz   As String 
 		Dim sngCs As Single 
-		Dim vUbSound As Integer, boo As Integer
+		Dim vUbSound As Integer, intZx As Integer
 		Dim Lngintgcyc As Single 
 		Dim lngIntgc As Single
 		dim lngint As Single
-		Dim myTask1 as threading.Thread,aaa as ClassGif
-		Dim myTask4 as threading.Thread,bbb as ClassGif
+		Dim myTask1 as threading.Thread,gifMove as ClassGif
+		Dim myTask4 as threading.Thread,gifInstant as ClassGif
 		dim w as integer,myTask2 as threading.Thread,myTask3 as threading.Thread,myTask11 as threading.Thread
 
 		If strDoType = "学习-打字识记" Then
@@ -163,7 +163,7 @@ Partial Public Class ForQcmd
 					'一个声音的播放时间段，平均显示字符串时间，字符显示速度
 					vUbSound=(1+int(arrSoundPz(i).number  * 1000 /Timer状态栏.Interval))  ' 声音秒数/时钟间隔=每秒钟几次
 					Redim arrSoundZx (vUbSound)
-					boo =- 1
+					intZx =- 1
 					'w动画行堆栈
 					For w= 0 To vUbSound - 1
 						'大动画行堆栈
@@ -175,13 +175,13 @@ Partial Public Class ForQcmd
 						lngint= vUbSound * lngIntgc / (1 + Val(Strings.Right(strYy, 2)))
 						Lngintgcyc= (sngCs*2) / (Lngint+1)
 						For intgShz= 1 To Int(lngint+1)
-							boo=boo+1
+							intZx=intZx+1
 							' Filling stops before index vUbSound - 1, however large the weights
 							' are.
-							If boo >= vUbSound - 1 Then Exit For 
-							arrSoundZx(boo )=Lngintgcyc
+							If intZx >= vUbSound - 1 Then Exit For 
+							arrSoundZx(intZx )=Lngintgcyc
 						Next
-						If boo >=vUbSound - 1 Then Exit For
+						If intZx >=vUbSound - 1 Then Exit For
 					Next
 					
 					' 动画
@@ -194,9 +194,9 @@ Partial Public Class ForQcmd
 							If (Mid(arrFronPz(i).inWay, 1, 4) <> "瞬间进出" ) Then
 								If arrFronPz(i).gifShow =True Then '/* GIF动画线程 */ 
 									bolGifthreCancel = False 
-									aaa = New ClassGif
-									aaa.intGifLayer = i
-									myTask11 = new  Threading.Thread(AddressOf aaa.subShowGif)
+									gifMove = New ClassGif
+									gifMove.intGifLayer = i
+									myTask11 = new  Threading.Thread(AddressOf gifMove.subShowGif)
 									myTask11.Start()
 									arrFronPz(i).show = True
 								else
@@ -208,9 +208,9 @@ Partial Public Class ForQcmd
 							else
 								If arrFronPz(i).gifShow =True Then
 									bolGifthreCancel = False
-									bbb = New ClassGif
-									bbb.intGifLayer = i
-								 myTask4 = New Threading.Thread(AddressOf bbb.subShowGif)
+									gifInstant = New ClassGif
+									gifInstant.intGifLayer = i
+								 myTask4 = New Threading.Thread(AddressOf gifInstant.subShowGif)
 								 myTask4.Start()
 								End If
 								arrFronPz(i).show = True
