@@ -270,8 +270,7 @@ Partial Public Class ForQcmd
 					intGclong = intGclong + arrSoundZx(intStart)	'相加赋值
 					intStart = intStart + 1 		'当前走的字符数
 
-					Dim rect_m As New Rectangle(0,0,intGclong,fontGdi.Height + 2)
-					rtStr = rect_m  
+					rtStr = New Rectangle(0,0,intGclong,fontGdi.Height + 2)
 
 					my_Bitmap.myBitmap = New Bitmap(CInt(arrWordPz(0).size.Width), CInt(arrWordPz(0).size.Height))
 					my_Bitmap.bitmapGraphics = Graphics.FromImage(my_Bitmap.myBitmap)
@@ -418,7 +417,7 @@ End Sub
 				For intxx= intLayerMax To 0 Step -1  '正反最先最后一层
 					If arrWordPz(intxx).show = True And arrWordPz(intxx).image Isnot nothing Then
 						Try
-							drawBack.bitmapGraphics.DrawImage(arrWordPz(intxx).image, CInt(arrWordPz(intxx).location.X), CInt (arrWordPz(intxx).location.Y))
+							drawBack.bitmapGraphics.DrawImage(arrWordPz(intxx).image, arrWordPz(intxx).location.X, arrWordPz(intxx).location.Y)
 						Catch ex As Exception
 						End Try 
 					End If
