@@ -221,7 +221,7 @@ Partial Public Class ForQcmd
     '原码输入框input的Click事件（过程）2008年08月26日
     Private Sub TextBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Click
     End Sub
-    '卷滚条（音量大小调节Scroll事件（过程）增加Handles TrackBar1.Scroll
+    '卷滚条（音量大小调节Scroll事件（过程）
     Private Sub TrackBar1_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
         ' Windows Media Player takes volume from 0 to 100, so the track bar's range must stay
         ' inside that.
