@@ -11,9 +11,7 @@ Partial Public Class ForQcmd
         ' This handler tests the label's own cursor, while Save and Back test the form's cursor. A
         ' No cursor means the button is disabled.
         If labelStop.Cursor = Cursors.No Then Exit Sub
-        Dim objButIg As Object
-        objButIg = myQcmd.labelStop
-        Call subAnDtxg(objButIg)
+        Call subAnDtxg(myQcmd.labelStop)
         ' Both playing and paused media must be stopped. Any other state only cancels the current
         ' edit and skips the redraw.
         If AWMP.playState = WMPLib.WMPPlayState.wmppsPlaying Then
@@ -48,10 +46,10 @@ subZxplayStop:   '结束在播放的音乐，比如中文歌词播放和英文�
                 drawBack.bitmapGraphics.Clear(Color.FromArgb(0, 0, 0, 0))
             Catch ex As Exception
             End Try
-            Dim Buyao1 As Image 'Buyao1是不要的1
-            Buyao1 = New Bitmap(strDicAppl & "/image/CJ红幕舞台.jpg") 'strDicAppl是程序安装路径
+            Dim imgStage As Image
+            imgStage = New Bitmap(strDicAppl & "/image/CJ红幕舞台.jpg") 'strDicAppl是程序安装路径
             ' The picture is scaled to WIDTH0 by HEIGHT0.
-            drawBack.bitmapGraphics.DrawImage(Buyao1, 0, 0, WIDTH0, HEIGHT0)
+            drawBack.bitmapGraphics.DrawImage(imgStage, 0, 0, WIDTH0, HEIGHT0)
         Else
             Exit Sub
         End If
@@ -70,10 +68,8 @@ subHlZt: '回落状态停止
     '单击保存标签
     Private Sub labelSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelSave.Click
         If labelSave.Cursor = Cursors.No Then Exit Sub
-        Dim objButIg As Object
-        objButIg = myQcmd.labelSave
         ' Every toolbar handler passes its own label to subAnDtxg before doing its work.
-        Call subAnDtxg(objButIg)
+        Call subAnDtxg(myQcmd.labelSave)
         Call subSaveEdit()
     End Sub
 
@@ -89,19 +85,14 @@ subHlZt: '回落状态停止
     '单击返回标签
     Private Sub labelBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelBack.Click
         If labelBack.Cursor = Cursors.No Then Exit Sub
-        Dim objButIg As Object
-        objButIg = myQcmd.labelBack
-        Call subAnDtxg(objButIg)
+        Call subAnDtxg(myQcmd.labelBack)
         subThreCancel() '线程无效化
         subDoTypeImageNo()  '操作类型图形否
         subCancelButton("All") '按钮无效化
         AWMP.Ctlcontrols.stop()
         If Mid(strDoType, 1, 2) = "工具" Then  'strDoType是操作类型，比如 学习-汉语词句
             Call subEnabledMenu(True, strDoType) '子菜单项有效化
-            Dim strLeftTwo As String
-            strLeftTwo = strDoType 'strDoType是操作类型，比如 学习-汉语词句
-            ' strLeftTwo holds the whole operation type, not just two characters.
-            Select Case strLeftTwo
+            Select Case strDoType
                 Case "工具-音乐播放"
                     subThreCancel()
                     Timer状态栏.Enabled = False
@@ -239,14 +230,12 @@ subHlZt: '回落状态停止
     Private Sub labelDelLayer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelDelLayer.Click
         If labelDelLayer.Cursor = Cursors.No Then Exit Sub
         Dim i%, j%, IntRow%, intCol%, K%, L%
-        Dim objButIg As Object
         Dim Qls$
-        objButIg = myQcmd.labelDelLayer
-        Call subAnDtxg(objButIg)
+        Call subAnDtxg(myQcmd.labelDelLayer)
         Qls = funGetDoTypeName()
         ' A clickable confirm label means an earlier step is still unconfirmed, so deleting is
         ' refused until it is confirmed.
-        If myQcmd.labelOk.Cursor = Cursors.Arrow Then MsgBox("必须先确认此前的操作才能做下一步！", 64, "友情提示") : Exit Sub
+        If myQcmd.labelOk.Cursor = Cursors.Arrow Then MsgBox("必须先确认此前的操作才能做下一步！", vbInformation, "友情提示") : Exit Sub
         Try
             ' With no current cell, CurrentCell is Nothing and reading RowIndex throws. The Catch
             ' turns that into the "select a row" message.
@@ -280,9 +269,9 @@ subHlZt: '回落状态停止
         ' new last index. For example, 5 rows with row 1 deleted leaves indexes 0 to 3.
         L% = DataGridView1.RowCount
         ' The last remaining layer can never be deleted.
-        If L% = 1 Then MsgBox("只有一层了，不能删除！", 48 + 0, "友情提示") : Exit Sub
+        If L% = 1 Then MsgBox("只有一层了，不能删除！", vbOKOnly + vbExclamation, "友情提示") : Exit Sub
         ' In text editing, the grid must have more than 3 rows before any row can be deleted.
-        If L% <= 3 And strDoType = "编辑-文字" Then MsgBox("基本文字层不能删除！", 48 + 0, "友情提示") : Exit Sub
+        If L% <= 3 And strDoType = "编辑-文字" Then MsgBox("基本文字层不能删除！", vbOKOnly + vbExclamation, "友情提示") : Exit Sub
         ' The header cell is cleared before the row is removed.
         DataGridView1.Rows(IntRow%).HeaderCell.Value = Nothing
         DataGridView1.Rows.RemoveAt(IntRow%)
@@ -351,10 +340,8 @@ subHlZt: '回落状态停止
     Private Sub labelAddLayer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelAddLayer.Click
         If labelAddLayer.Cursor = Cursors.No Then Exit Sub
         Dim i%, IntRow%, L%
-        Dim objButIg As Object
-        objButIg = myQcmd.labelAddLayer
-        Call subAnDtxg(objButIg)
-        If myQcmd.labelOk.Cursor = Cursors.Arrow Then MsgBox("必须先确认此前的操作才能做下一步！", 64, "友情提示") : Exit Sub
+        Call subAnDtxg(myQcmd.labelAddLayer)
+        If myQcmd.labelOk.Cursor = Cursors.Arrow Then MsgBox("必须先确认此前的操作才能做下一步！", vbInformation, "友情提示") : Exit Sub
         Try
             IntRow = DataGridView1.CurrentCell.RowIndex
         Catch ex As Exception
@@ -421,9 +408,7 @@ subHlZt: '回落状态停止
         Dim intRow As Integer = -1
         Dim strColName As String = Nothing
         Dim strValue As String = Nothing
-        Dim objButIg As Object
-        objButIg = myQcmd.labelOk
-        Call subAnDtxg(objButIg)
+        Call subAnDtxg(myQcmd.labelOk)
         ' 结束单元格编辑，使下拉列表中选定或输入的内容写入单元格
         DataGridView1.EndEdit()
         Try
@@ -531,14 +516,12 @@ subHlZt: '回落状态停止
     '单击取消标签
     Private Sub labelCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelCancel.Click
         If labelCancel.Cursor = Cursors.No Then Exit Sub
-        Dim objButIg As Object
-        objButIg = myQcmd.labelCancel
-        Call subAnDtxg(objButIg)
+        Call subAnDtxg(myQcmd.labelCancel)
         Select Case strDoType
             Case "工具-课程表"
                 ' 放弃未保存的修改，按课程表文件重建表格
                 DataGridView1.CancelEdit()
-                课程表ToolStripMenuItem_Click(sender, e)
+                课程表MenuItem_Click(sender, e)
             Case "工具-日程表"
                 DataGridView1.CancelEdit()
                 日程表ToolStripMenuItem_Click(sender, e)

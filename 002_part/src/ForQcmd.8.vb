@@ -5,7 +5,7 @@ Imports System.Object
 Partial Public Class ForQcmd
     Inherits System.Windows.Forms.Form
 
-    Private Sub 课程表ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 课程表MenuItem.Click
+    Private Sub 课程表MenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 课程表MenuItem.Click
         Dim i, j As Integer
         Dim arrColoms(6, 1) As String
         Dim arrClass(,) As String = Nothing
@@ -84,7 +84,7 @@ Partial Public Class ForQcmd
     End Sub
 
     '----------------------------------------------------------------程序背景菜单-搜索选项--------------------------------------------------开始
-    Private Sub 原始词库MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 原始词库Menu.Click
+    Private Sub 原始词库Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 原始词库Menu.Click
         原始词库Menu.Checked = True
         结果词库Menu.Checked = False
         结果词库Menu.Text = "结果词库"
@@ -92,7 +92,7 @@ Partial Public Class ForQcmd
         intCdlTime = 0
     End Sub
 
-    Private Sub 结果词库MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 结果词库Menu.Click
+    Private Sub 结果词库Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 结果词库Menu.Click
         '结果词库功能：搜索的结果词目数量较多（20个以上）时，为了提高搜索速度，
         '将搜索结果存放到另一个表中，此后在其中继续搜索
         Dim intNoCount As Integer
@@ -242,8 +242,8 @@ Partial Public Class ForQcmd
 
     Private Sub 使用壁纸识记Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 使用壁纸识记Menu.Click
         Dim intLOL1, intLOL2 As Short
-        Dim strLine, strLine2, strBakImage, strMediaTemp As String
-        Dim strCszm, strShowCidXss As String
+        Dim strLine, strShowDcb, strBakImage, strShowKcb As String
+        Dim strShowRcb, strShowCidXss As String
         Dim objReader As StreamReader = New StreamReader(strDicAppl + "\data\config.ini")
         strLine = objReader.ReadLine
         strLine = objReader.ReadLine
@@ -257,13 +257,13 @@ Partial Public Class ForQcmd
         strShowCidXss = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
         intLOL1 = funIndexString(strLine, "-", 3)
         intLOL2 = funIndexString(strLine, ",", 3)
-        strMediaTemp = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
+        strShowKcb = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
         intLOL1 = funIndexString(strLine, "-", 4)
         intLOL2 = funIndexString(strLine, ",", 4)
-        strCszm = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
+        strShowRcb = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
         intLOL1 = funIndexString(strLine, "-", 5)
         intLOL2 = funIndexString(strLine, ",", 5)
-        strLine2 = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
+        strShowDcb = Mid(strLine, intLOL1 + 1, intLOL2 - intLOL1 - 1)
         objReader.Close()
         objReader = Nothing
         If Me.使用壁纸识记Menu.Checked Then
@@ -274,9 +274,9 @@ Partial Public Class ForQcmd
             显示日程表Menu.Visible = True
             显示单词表Menu.Visible = True
             显示成语树Menu.Checked = CBool(strShowCidXss)
-            显示课程表Menu.Checked = CBool(strMediaTemp)
-            显示日程表Menu.Checked = CBool(strCszm)
-            显示单词表Menu.Checked = CBool(strLine2)
+            显示课程表Menu.Checked = CBool(strShowKcb)
+            显示日程表Menu.Checked = CBool(strShowRcb)
+            显示单词表Menu.Checked = CBool(strShowDcb)
             subWritCszm()
         Else
             '先存下关闭，显示…各项的勾选留在文件里
@@ -335,7 +335,7 @@ Partial Public Class ForQcmd
         Dim streamReader As System.IO.StreamReader
         Dim sngBbh As Single = CSng(Val(Mid(Me.Text, 10)))
         Dim strBbhLocal As String
-        Dim sngResult As Short
+        Dim intResult As Short
         Dim sngBbhLocal As Single
         webClient = New System.Net.WebClient()
         Try
@@ -352,8 +352,8 @@ Partial Public Class ForQcmd
         streamReader.Close()
         webClient.Dispose()
         If Val(sngBbhLocal) > Val(sngBbh) Then
-            sngResult = MsgBox("发现新版本，是否马上下载新版本？", MsgBoxStyle.YesNo, "友情提示")
-            If sngResult = 6 Then
+            intResult = MsgBox("发现新版本，是否马上下载新版本？", MsgBoxStyle.YesNo, "友情提示")
+            If intResult = MsgBoxResult.Yes Then
                 Call System.Diagnostics.Process.Start("xdg-open", "http://www.onlinedown.net/soft/69601.htm")
             End If
         Else
