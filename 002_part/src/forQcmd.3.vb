@@ -659,7 +659,7 @@ checkCopySer7:
         Call subSetBookMark(myQcmd.七年级上Menu)
         Call subSetEngBook("初中一年级上英语")
     End Sub
-    Private Sub 七年级M下enu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 七年级下Menu.Click
+    Private Sub 七年级下Menu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 七年级下Menu.Click
         strDictBook = "czyy2"
         Call subSetBookMark(myQcmd.七年级下Menu)
         Call subSetEngBook("初中一年级下英语")
