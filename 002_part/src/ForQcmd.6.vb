@@ -76,7 +76,7 @@ Partial Public Class ForQcmd
         Dim cWaytm As DataGridViewComboBoxColumn, cEffect As DataGridViewComboBoxColumn
         Dim cSpeedjb As DataGridViewComboBoxColumn, cSpeedcg As DataGridViewComboBoxColumn
         Dim cTcWay As DataGridViewComboBoxColumn, cJbWay As DataGridViewComboBoxColumn
-        Dim posNumber As Byte, coll As Integer
+        Dim posNumber As Byte
         Label1.Text = strDoType
         strDoType = "编辑-背景"
         intBjLayer = 0
@@ -184,11 +184,11 @@ Partial Public Class ForQcmd
     End Sub
 
     Private Sub 前景MenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 前景Menu.Click
-        Dim strChalei() As String, PathFlqj As String, KcwjFlqj As String
+        Dim PathFlqj As String, KcwjFlqj As String
         Dim st As String, px As Integer, YYtime As Short, YHiden As Short
         Dim c0 As DataGridViewComboBoxColumn, c1 As DataGridViewComboBoxColumn
         Dim c2 As DataGridViewComboBoxColumn, c3 As DataGridViewComboBoxColumn
-        Dim c4 As DataGridViewComboBoxColumn, point1x As Integer, point1y As Integer
+        Dim c4 As DataGridViewComboBoxColumn, point1x As Integer
         Dim timeStart As Single, timeEnd As Single, sourceImageWidth As Single, sourceImageHeight As Single
         Dim columnImage As DataGridViewImageColumn
         Dim lll As String()

@@ -102,7 +102,7 @@ Partial Public Class ForQcmd
                 DataGridView1.Rows(i).Cells(iCells).Style.BackColor = colorReadOnly
             Next
             '5.fill in 背、色、键、度、与预图。
-            Dim rowAdjust, curAdjust As Short
+            Dim curAdjust As Short
             ' A string compared with Nothing in VB is treated as "", so an empty name also takes
             ' the no-picture branch.
             If arrBackPz(i).name <> Nothing Then

@@ -56,7 +56,7 @@ Partial Public Class ForQcmd
 
         '读取配置文件
         Dim reader1 As StreamReader = New StreamReader(strDicAppl & "\data\config.ini")
-        Dim s1, s2, s3, s4, s5, s6, s7, s8, s9, s10, s11, s12, s13, s14, s15, s16 As String
+        Dim s1, s2, s3, s4, s5, s6 As String
         Dim I As Int16
         Dim J As Int16
         ' The first line is the text placed in the window title.
@@ -151,7 +151,7 @@ Partial Public Class ForQcmd
         vbDayDate = DateTime.Now
         Dim str1, s3 As String
         Dim r1 As System.IO.StreamReader
-        Dim I, J, intLine As Int32
+        Dim I, intLine As Int32
         Dim arrString() As String
         If 使用壁纸识记Menu.Checked Then
             提示Status.Text = "正在生成新的壁纸效果……"
