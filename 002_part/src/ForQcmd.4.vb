@@ -74,7 +74,6 @@ Partial Public Class ForQcmd
         End If
     End Sub
     Private Sub 导出图片Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导出图片Menu.Click
-        Dim strSaveas As String
         SaveFileDialog1.DefaultExt = "jpg"                    '设置默认文件类型显示
         SaveFileDialog1.FileName = "*.jpg"                   '保存对话框中默认文件名
         SaveFileDialog1.Filter = "jpg文件|*.jpg|bmp文件|*.bmp|gif文件|*.gif"  '文件过滤器
@@ -82,9 +81,8 @@ Partial Public Class ForQcmd
         SaveFileDialog1.Title = "当前场景另存为.jpg文件"           '对话框的标题名称
         SaveFileDialog1.InitialDirectory = "D:\"              '设置初始路径
         SaveFileDialog1.RestoreDirectory = True               '对话框关闭前回复目录
-        strSaveas = SaveFileDialog1.FileName
         If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
-            If Trim(SaveFileDialog1.FileName <> "") Then
+            If SaveFileDialog1.FileName <> "" Then
                 drawBack.myBitmap.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
             End If
         End If
