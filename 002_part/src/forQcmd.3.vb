@@ -149,7 +149,7 @@ Partial Public Class ForQcmd
         Call subThreCancel()
         Dim vbDayDate As DateTime
         vbDayDate = DateTime.Now
-        Dim str1, s3 As String
+        Dim str1 As String
         Dim r1 As System.IO.StreamReader
         Dim I, intLine As Int32
         Dim arrString() As String
@@ -175,11 +175,9 @@ Partial Public Class ForQcmd
                 壁纸识记预览Menu_Click(sender, e)
             End If
         End If
-        I = vbDayDate.Day
-        s3 = I.ToString
         ' Temporary files are removed only on days 5, 10, 15, 20, 25 and 30 of the month, and only
         ' when the form closes on such a day. A failure is ignored so that closing is not blocked.
-        If Val(s3) Mod 5 = 0 Then
+        If vbDayDate.Day Mod 5 = 0 Then
             Try
                 Call funDeleteFile(strDicTemp)
             Catch ex As Exception
