@@ -189,7 +189,7 @@ Partial Public Class ForQcmd
         Dim c0 As DataGridViewComboBoxColumn, c1 As DataGridViewComboBoxColumn
         Dim c2 As DataGridViewComboBoxColumn, c3 As DataGridViewComboBoxColumn
         Dim c4 As DataGridViewComboBoxColumn, point1x As Integer
-        Dim timeStart As Single, timeEnd As Single, sourceImageWidth As Single, sourceImageHeight As Single
+        Dim souTop As Single, souWidth As Single, souLeft As Single, souHeight As Single
         Dim columnImage As DataGridViewImageColumn
         Dim lll As String()
         Label1.Text = strDoType
@@ -288,13 +288,12 @@ Partial Public Class ForQcmd
                 point1x = arrFronPz(YYtime).location.X
                 st = point1x.ToString & "," & arrFronPz(YYtime).location.Y.ToString
                 DataGridView1.Rows(YYtime).Cells("location").Value = st
-                sourceImageWidth = arrFronPz(YYtime).souRect.Left
-                timeStart = arrFronPz(YYtime).souRect.Top
-                timeEnd = arrFronPz(YYtime).souRect.Width
-                sourceImageHeight = arrFronPz(YYtime).souRect.Height
-                ' The crop cell reads as "Left,Top,Width,Height", for example "10,20,100,80". The
-                ' local variable names do not match the fields they hold here.
-                st = (sourceImageWidth.ToString & "," & timeStart.ToString & "," & timeEnd.ToString & "," & sourceImageHeight.ToString)
+                souLeft = arrFronPz(YYtime).souRect.Left
+                souTop = arrFronPz(YYtime).souRect.Top
+                souWidth = arrFronPz(YYtime).souRect.Width
+                souHeight = arrFronPz(YYtime).souRect.Height
+                ' The crop cell reads as "Left,Top,Width,Height", for example "10,20,100,80".
+                st = (souLeft.ToString & "," & souTop.ToString & "," & souWidth.ToString & "," & souHeight.ToString)
                 DataGridView1.Rows(YYtime).Cells("souArea").Value = st
                 point1x = arrFronPz(YYtime).size.Width
                 st = point1x.ToString & "," & arrFronPz(YYtime).size.Height.ToString
