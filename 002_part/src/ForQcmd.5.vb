@@ -257,10 +257,8 @@ DownFile:
         bitmapCg.DrawImage(drawBack.myBitmap, 0, 0)
         PictureBoxBj1.BackgroundImage = New Bitmap(strDicAppl & "/image/Icon/常用图片/CD蓝色云团.jpg")
         arrBackPz(0).image = New Bitmap(strDicAppl & "/image/Icon/常用图片/CD蓝色云团.jpg")
-        Dim FronPic As PictureBox
         pictureBm = New Bitmap(strDicAppl & "/image/Icon/常用图片/XD游戏高手.gif")
-        FronPic = picCtrl
-        With FronPic
+        With picCtrl
             .Location = New Point(200, 250)
             .Size = New Size(pictureBm.Width, pictureBm.Height)
             .Image = New Bitmap(strDicAppl & "/image/Icon/常用图片/XD游戏高手.gif")
@@ -268,9 +266,7 @@ DownFile:
             .Visible = True
         End With
 
-        Dim textBoxCg As TextBox
-        textBoxCg = TextBox1
-        With textBoxCg
+        With TextBox1
             .Size = New Size(WIDTH0 - 10, 50)
             .Location = New Point(5, 200)
             .TextAlign = HorizontalAlignment.Center
