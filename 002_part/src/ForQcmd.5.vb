@@ -300,7 +300,7 @@ DownFile:
         intItemsCount = ListBoxLb.Items.Count
         ' With eight items or fewer, nothing is saved or stopped before the exit.
         If intItemsCount <= 8 Then
-            MsgBox("词目列表数目太少，联播无多大意义！", 64, "友情提示")
+            MsgBox("词目列表数目太少，联播无多大意义！", MsgBoxStyle.Information, "友情提示")
             Exit Sub
         End If
 

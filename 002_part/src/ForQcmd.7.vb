@@ -336,7 +336,7 @@ Partial Public Class ForQcmd
 
         i = MsgBox("真的要使用原来的歌词文件吗？", MsgBoxStyle.YesNo, "友情提示")
         ' A return value of 7 is the No button; only Yes goes on to restore the file.
-        If i = 7 Then Exit Sub
+        If i = MsgBoxResult.No Then Exit Sub
         word = myQcmd.Label1.Text
         ' Only a path ending in TXT, in any letter case, is restored. Other values of Label1 are
         ' ignored.
