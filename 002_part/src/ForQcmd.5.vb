@@ -315,10 +315,10 @@ DownFile:
         arrBackPz(0).image = Nothing
         ReDim arrWordPz(2)
         '打开窗体
-        Dim intFg As ForBc
-        intFg = New ForBc
+        Dim myForBc As ForBc
+        myForBc = New ForBc
         ' ShowDialog blocks, so the cleanup and restart below run only after ForBc closes.
-        intFg.ShowDialog()
+        myForBc.ShowDialog()
         '强行清理内存
         GC.Collect()
         ' A fresh WIDTH0 by HEIGHT0 bitmap replaces the old one. bitmapGraphics is rebuilt from it
@@ -347,9 +347,9 @@ DownFile:
         bolShowPictureStop = True   '停止开关
         ReDim arrSoundPz(0)
         '打开窗体
-        Dim intFg As ForBc
-        intFg = New ForBc
-        intFg.ShowDialog()
+        Dim myForBc As ForBc
+        myForBc = New ForBc
+        myForBc.ShowDialog()
         '强行清理内存
         GC.Collect()
         drawBack.myBitmap = New Bitmap(WIDTH0, HEIGHT0)
@@ -374,9 +374,9 @@ DownFile:
         bolShowPictureStop = True   '停止开关
         ReDim arrSoundPz(0)
         '打开窗体
-        Dim intFg As ForBc
-        intFg = New ForBc
-        intFg.ShowDialog()
+        Dim myForBc As ForBc
+        myForBc = New ForBc
+        myForBc.ShowDialog()
         '强行清理内存
         GC.Collect()
         drawBack.myBitmap = New Bitmap(WIDTH0, HEIGHT0)
