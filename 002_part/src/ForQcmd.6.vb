@@ -84,7 +84,7 @@ Partial Public Class ForQcmd
         subSetDoTypeStatus(strDoType)
         subEnabledMenu(False, strDoType)
         Dim imageNumber As Byte, yy As Integer, st As String
-        Dim bugImageCloumn As DataGridViewImageColumn
+        Dim columnImage As DataGridViewImageColumn
         ReDim strChalei(0 To 2)
         strChalei(0) = "场景，山地，湖海，原野，建筑，太空，纹理，"
         strChalei(1) = "用户图片，"
@@ -93,8 +93,8 @@ Partial Public Class ForQcmd
         ' The category array is released once the tree has been built.
         strChalei = Nothing
         subGridInitialization(20)
-        bugImageCloumn = New DataGridViewImageColumn
-        bugImageCloumn = createImageColumn("image", "背景图")
+        columnImage = New DataGridViewImageColumn
+        columnImage = createImageColumn("image", "背景图")
         cWaytm = New DataGridViewComboBoxColumn
         cEffect = New DataGridViewComboBoxColumn
         cSpeedcg = New DataGridViewComboBoxColumn
@@ -112,7 +112,7 @@ Partial Public Class ForQcmd
         st = ",特快,快速,中速,慢速,特慢,"
         cSpeedjb = CreateComboBoxColumn("speedIn", "进出速度", st)
         cSpeedcg = CreateComboBoxColumn("speedEff", "场景速度", st)
-        DataGridView1.Columns.Insert(0, bugImageCloumn)
+        DataGridView1.Columns.Insert(0, columnImage)
         DataGridView1.Columns(0).Width = 50
         DataGridView1.Columns.Insert(1, cWaytm)
         DataGridView1.Columns(1).Width = 75
