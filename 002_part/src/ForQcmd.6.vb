@@ -27,7 +27,7 @@ Partial Public Class ForQcmd
         strChalei(4) = "本机歌曲，"
         strChalei(5) = "无声音，"
         subShowTreeview(strChalei)
-        Dim rrr As Integer, st As String, timeStart As Integer, numberPlay As Integer
+        Dim i As Integer, st As String, timeStart As Integer, numberPlay As Integer
         subGridInitialization(60)
         Dim c0 As New DataGridViewComboBoxColumn
         Dim c1 As New DataGridViewComboBoxColumn
@@ -42,27 +42,27 @@ Partial Public Class ForQcmd
         DataGridView1.Columns.Insert(2, c1)
         DataGridView1.Columns(2).Width = 100
         ' One grid row is added for each entry of arrSoundPz, and each row header reads "声音 n".
-        For rrr = 0 To UBound(arrSoundPz)
+        For i = 0 To UBound(arrSoundPz)
             DataGridView1.Rows.Add()
             DataGridView1.RowHeadersWidth = 90
-            DataGridView1.Rows(rrr).HeaderCell.Value = "声音 " & rrr.ToString
-            DataGridView1.Rows(rrr).Height = 18
-            DataGridView1.Rows(rrr).Cells("soundName").Value = arrSoundPz(rrr).name
-            DataGridView1.Rows(rrr).Cells("soundName").Style.BackColor = colorReadCan
-            timeStart = CInt(arrSoundPz(rrr).startTime)
+            DataGridView1.Rows(i).HeaderCell.Value = "声音 " & i.ToString
+            DataGridView1.Rows(i).Height = 18
+            DataGridView1.Rows(i).Cells("soundName").Value = arrSoundPz(i).name
+            DataGridView1.Rows(i).Cells("soundName").Style.BackColor = colorReadCan
+            timeStart = CInt(arrSoundPz(i).startTime)
             ' A negative start time leaves the cell empty. Times 0 to 9 read the item at the same
             ' index, so "3 秒后" is read for 3.
             If timeStart >= 0 Then
-                DataGridView1.Rows(rrr).Cells("timeStart").Value = c0.Items(timeStart)
+                DataGridView1.Rows(i).Cells("timeStart").Value = c0.Items(timeStart)
             End If
-            DataGridView1.Rows(rrr).Cells("timeStart").Style.BackColor = colorReadCan
-            numberPlay = CInt(arrSoundPz(rrr).number)
+            DataGridView1.Rows(i).Cells("timeStart").Style.BackColor = colorReadCan
+            numberPlay = CInt(arrSoundPz(i).number)
             ' The play counts 1 to 5 and 100 are the six choices in list order, so 100 takes slot
             ' 6 before the shift to a zero-based index. For example, 3 reads item 2 and 100 reads
             ' item 5.
             If numberPlay = 100 Then numberPlay = 6
-            DataGridView1.Rows(rrr).Cells("playNum").Value = c1.Items(numberPlay - 1)
-            DataGridView1.Rows(rrr).Cells("playNum").Style.BackColor = colorReadCan
+            DataGridView1.Rows(i).Cells("playNum").Value = c1.Items(numberPlay - 1)
+            DataGridView1.Rows(i).Cells("playNum").Style.BackColor = colorReadCan
         Next
         ' Clearing the current cell leaves nothing selected until the user clicks.
         DataGridView1.CurrentCell = Nothing
@@ -185,13 +185,13 @@ Partial Public Class ForQcmd
 
     Private Sub 前景MenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 前景Menu.Click
         Dim PathFlqj As String, KcwjFlqj As String
-        Dim st As String, px As Integer, YYtime As Short, YHiden As Short
+        Dim st As String, px As Integer, i As Short, intNum As Short
         Dim c0 As DataGridViewComboBoxColumn, c1 As DataGridViewComboBoxColumn
         Dim c2 As DataGridViewComboBoxColumn, c3 As DataGridViewComboBoxColumn
         Dim c4 As DataGridViewComboBoxColumn, point1x As Integer
         Dim souTop As Single, souWidth As Single, souLeft As Single, souHeight As Single
         Dim columnImage As DataGridViewImageColumn
-        Dim lll As String()
+        Dim strChalei As String()
         Label1.Text = strDoType
         strDoType = "编辑-前景"
         myQcmd.AWMP.Ctlcontrols.stop()
@@ -223,11 +223,11 @@ Partial Public Class ForQcmd
             intCdlTime = 0
             Exit Sub
         End If
-        lll = Nothing
-        lll = funReadFileToArray(PathFlqj, lll)
-        subShowTreeview(lll)
+        strChalei = Nothing
+        strChalei = funReadFileToArray(PathFlqj, strChalei)
+        subShowTreeview(strChalei)
         ' The file contents are released once the tree has been built.
-        lll = Nothing
+        strChalei = Nothing
         subGridInitialization(75)
         columnImage = New DataGridViewImageColumn
         columnImage = createImageColumn("image", "前景图")
@@ -264,51 +264,51 @@ Partial Public Class ForQcmd
         DataGridView1.Columns(7).Width = 70
         DataGridView1.Columns.Insert(8, c4)
         DataGridView1.Columns(8).Width = 70
-        For YYtime = 0 To UBound(arrFronPz)
+        For i = 0 To UBound(arrFronPz)
             ' Each row has its own Try block. A row that fails shows a message, stays as far as it
             ' was filled, and the loop moves on to the next row.
             Try
                 DataGridView1.Rows.Add()
-                DataGridView1.Rows(YYtime).HeaderCell.Value = "前景 " & YYtime.ToString
-                DataGridView1.Rows(YYtime).Cells("image").Value = arrFronPz(YYtime).image
+                DataGridView1.Rows(i).HeaderCell.Value = "前景 " & i.ToString
+                DataGridView1.Rows(i).Cells("image").Value = arrFronPz(i).image
                 ' The stored start second must equal a list entry once " 秒后" is added. Entries run
                 ' from 0 to 10 here, while the sound list stops at 9.
-                YHiden = c0.Items.IndexOf(arrFronPz(YYtime).inTime.ToString & " 秒后")
-                If YHiden >= 0 Then
-                    DataGridView1.Rows(YYtime).Cells("inTime").Value = c0.Items(YHiden)
+                intNum = c0.Items.IndexOf(arrFronPz(i).inTime.ToString & " 秒后")
+                If intNum >= 0 Then
+                    DataGridView1.Rows(i).Cells("inTime").Value = c0.Items(intNum)
                 End If
-                YHiden = c1.Items.IndexOf(Mid(arrFronPz(YYtime).inWay, 1, 4))
-                If YHiden >= 0 Then
-                    DataGridView1.Rows(YYtime).Cells("inWay").Value = c1.Items(YHiden)
+                intNum = c1.Items.IndexOf(Mid(arrFronPz(i).inWay, 1, 4))
+                If intNum >= 0 Then
+                    DataGridView1.Rows(i).Cells("inWay").Value = c1.Items(intNum)
                 End If
-                YHiden = c3.Items.IndexOf(Mid(arrFronPz(YYtime).inWay, 6, 2))
-                If YHiden >= 0 Then
-                    DataGridView1.Rows(YYtime).Cells("speedIn").Value = c3.Items(YHiden)
+                intNum = c3.Items.IndexOf(Mid(arrFronPz(i).inWay, 6, 2))
+                If intNum >= 0 Then
+                    DataGridView1.Rows(i).Cells("speedIn").Value = c3.Items(intNum)
                 End If
-                point1x = arrFronPz(YYtime).location.X
-                st = point1x.ToString & "," & arrFronPz(YYtime).location.Y.ToString
-                DataGridView1.Rows(YYtime).Cells("location").Value = st
-                souLeft = arrFronPz(YYtime).souRect.Left
-                souTop = arrFronPz(YYtime).souRect.Top
-                souWidth = arrFronPz(YYtime).souRect.Width
-                souHeight = arrFronPz(YYtime).souRect.Height
+                point1x = arrFronPz(i).location.X
+                st = point1x.ToString & "," & arrFronPz(i).location.Y.ToString
+                DataGridView1.Rows(i).Cells("location").Value = st
+                souLeft = arrFronPz(i).souRect.Left
+                souTop = arrFronPz(i).souRect.Top
+                souWidth = arrFronPz(i).souRect.Width
+                souHeight = arrFronPz(i).souRect.Height
                 ' The crop cell reads as "Left,Top,Width,Height", for example "10,20,100,80".
                 st = (souLeft.ToString & "," & souTop.ToString & "," & souWidth.ToString & "," & souHeight.ToString)
-                DataGridView1.Rows(YYtime).Cells("souArea").Value = st
-                point1x = arrFronPz(YYtime).size.Width
-                st = point1x.ToString & "," & arrFronPz(YYtime).size.Height.ToString
-                DataGridView1.Rows(YYtime).Cells("size").Value = st
-                YHiden = c2.Items.IndexOf(arrFronPz(YYtime).rotAngle)
-                If YHiden >= 0 Then
-                    DataGridView1.Rows(YYtime).Cells("angle").Value = c2.Items(YHiden)
+                DataGridView1.Rows(i).Cells("souArea").Value = st
+                point1x = arrFronPz(i).size.Width
+                st = point1x.ToString & "," & arrFronPz(i).size.Height.ToString
+                DataGridView1.Rows(i).Cells("size").Value = st
+                intNum = c2.Items.IndexOf(arrFronPz(i).rotAngle)
+                If intNum >= 0 Then
+                    DataGridView1.Rows(i).Cells("angle").Value = c2.Items(intNum)
                 End If
-                YHiden = c4.Items.IndexOf(arrFronPz(YYtime).transparency)
-                If YHiden >= 0 Then
-                    DataGridView1.Rows(YYtime).Cells("transparency").Value = c4.Items(YHiden)
+                intNum = c4.Items.IndexOf(arrFronPz(i).transparency)
+                If intNum >= 0 Then
+                    DataGridView1.Rows(i).Cells("transparency").Value = c4.Items(intNum)
                 End If
                 ' All nine columns, 0 to 8, of a foreground row are shaded as editable.
                 For px = 0 To 8
-                    DataGridView1.Rows(YYtime).Cells(px).Style.BackColor = colorReadCan
+                    DataGridView1.Rows(i).Cells(px).Style.BackColor = colorReadCan
                 Next
             Catch Ex As Exception
                 MessageBox.Show(Ex.Message, "友情提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -324,7 +324,7 @@ Partial Public Class ForQcmd
     End Sub
 
     Private Sub 行序MenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 行序Menu.Click
-        Dim lll As Integer
+        Dim nMax As Integer
         Label1.Text = strDoType
         strDoType = "编辑-歌词-行序"
         bolShowPictureStop = True
@@ -338,20 +338,20 @@ Partial Public Class ForQcmd
         DataGridView1.Columns.Add("text", "歌词")
         DataGridView1.Columns(1).Width = 400
         DataGridView1.Columns(1).ReadOnly = True
-        ' If arrSoundPz holds no array, UBound throws and lll is set to -1: no rows.
+        ' If arrSoundPz holds no array, UBound throws and nMax is set to -1: no rows.
         Try
-            lll = UBound(arrSoundPz)
+            nMax = UBound(arrSoundPz)
         Catch ex As Exception
-            lll = -1
+            nMax = -1
         End Try
-        For XXtime As Integer = 0 To lll
+        For i As Integer = 0 To nMax
             DataGridView1.Rows.Add()
-            DataGridView1.Rows(XXtime).Height = 18
-            DataGridView1.Rows(XXtime).HeaderCell.Value = XXtime.ToString
+            DataGridView1.Rows(i).Height = 18
+            DataGridView1.Rows(i).HeaderCell.Value = i.ToString
             ' The three leading spaces are part of the displayed time text.
-            DataGridView1.Rows(XXtime).Cells(0).Value = Space(3) & arrSoundPz(XXtime).startTime
-            DataGridView1.Rows(XXtime).Cells(0).Style.BackColor = colorReadCan
-            DataGridView1.Rows(XXtime).Cells(1).Value = arrSoundPz(XXtime).name
+            DataGridView1.Rows(i).Cells(0).Value = Space(3) & arrSoundPz(i).startTime
+            DataGridView1.Rows(i).Cells(0).Style.BackColor = colorReadCan
+            DataGridView1.Rows(i).Cells(1).Value = arrSoundPz(i).name
         Next
         ' Setting cell (0,0) scrolls the grid to its top, and clearing it afterwards leaves no
         ' cell selected.
@@ -363,8 +363,8 @@ Partial Public Class ForQcmd
     End Sub
 
     Private Sub 字序MenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 字序Menu.Click
-        Dim SsfanK As Integer, lll As Integer, word As String, number As String
-        Dim fullLenth As Boolean, justWord As Integer, jjj As Integer
+        Dim nMax As Integer, intCount As Integer, word As String, number As String
+        Dim fullLenth As Boolean, justWord As Integer, j As Integer
         Label1.Text = strDoType
         strDoType = "编辑-歌词-字序"
         文件Status.Text = strDoType
@@ -380,41 +380,41 @@ Partial Public Class ForQcmd
         ' Columns 1 to 40 alternate. Odd columns hold one character or word, and even columns hold
         ' its length digit. Item k sits in column 2k-1 and its digit in column 2k, so item 3 is in
         ' column 5 with its digit in column 6.
-        For XXfanK As Integer = 1 To 40
-            If XXfanK Mod 2 = 1 Then
+        For intCol As Integer = 1 To 40
+            If intCol Mod 2 = 1 Then
                 DataGridView1.Columns.Add("text", "")
-                DataGridView1.Columns(XXfanK).Width = 18
-                DataGridView1.Columns(XXfanK).ReadOnly = True
+                DataGridView1.Columns(intCol).Width = 18
+                DataGridView1.Columns(intCol).ReadOnly = True
             Else
                 DataGridView1.Columns.Add("num", "")
-                DataGridView1.Columns(XXfanK).Width = 13
+                DataGridView1.Columns(intCol).Width = 13
             End If
         Next
-        ' SsfanK is set to -1, no rows, when UBound throws on a missing arrSoundPz.
+        ' nMax is set to -1, no rows, when UBound throws on a missing arrSoundPz.
         Try
-            SsfanK = UBound(arrSoundPz)
+            nMax = UBound(arrSoundPz)
         Catch ex As Exception
-            SsfanK = -1
+            nMax = -1
         End Try
-        For XXtime As Integer = 0 To SsfanK
+        For i As Integer = 0 To nMax
             DataGridView1.Rows.Add()
-            DataGridView1.Rows(XXtime).Height = 18
-            DataGridView1.Rows(XXtime).HeaderCell.Value = XXtime.ToString
+            DataGridView1.Rows(i).Height = 18
+            DataGridView1.Rows(i).HeaderCell.Value = i.ToString
             ' One leading space is placed in front of the start time.
-            DataGridView1.Rows(XXtime).Cells(0).Value = Space(1) & arrSoundPz(XXtime).startTime
-            DataGridView1.Rows(XXtime).Cells(0).Style.BackColor = colorReadCan
-            word = arrSoundPz(XXtime).name
+            DataGridView1.Rows(i).Cells(0).Value = Space(1) & arrSoundPz(i).startTime
+            DataGridView1.Rows(i).Cells(0).Style.BackColor = colorReadCan
+            word = arrSoundPz(i).name
             ' A line that contains spaces is split into space-separated words, with one word per
             ' cell; three words with two spaces give 3 cells. A line without spaces gets one
             ' character per cell.
             If InStr(word, " ") > 0 Then
-                lll = funCountString(word, " ") + 1
+                intCount = funCountString(word, " ") + 1
                 fullLenth = True
             Else
-                lll = Len(word)
+                intCount = Len(word)
                 fullLenth = False
             End If
-            For justWord = 1 To lll
+            For justWord = 1 To intCount
                 ' A line of more than 20 items (40 columns) stops the whole load with a message
                 ' asking for it to be split into two lines.
                 If justWord > 20 Then
@@ -424,22 +424,22 @@ Partial Public Class ForQcmd
                 If fullLenth Then
                     ' Padding the line with a space at each end puts a space on both sides of
                     ' every word, including the first and last.
-                    DataGridView1.Rows(XXtime).Cells((justWord - 1) * 2 + 1).Value = funGetString(" " & word & " ", " ", justWord)
+                    DataGridView1.Rows(i).Cells((justWord - 1) * 2 + 1).Value = funGetString(" " & word & " ", " ", justWord)
                 Else
-                    DataGridView1.Rows(XXtime).Cells((justWord - 1) * 2 + 1).Value = Mid(word, justWord, 1)
+                    DataGridView1.Rows(i).Cells((justWord - 1) * 2 + 1).Value = Mid(word, justWord, 1)
                 End If
-                DataGridView1.Rows(XXtime).Cells((justWord - 1) * 2 + 1).Style.BackColor = colorReadCan
-                DataGridView1.Rows(XXtime).Cells((justWord - 1) * 2 + 2).Style.ForeColor = Color.Aqua
+                DataGridView1.Rows(i).Cells((justWord - 1) * 2 + 1).Style.BackColor = colorReadCan
+                DataGridView1.Rows(i).Cells((justWord - 1) * 2 + 2).Style.ForeColor = Color.Aqua
             Next justWord
             ' WordTime keeps one digit per item before its first comma. For example, "3212," gives
             ' digits 3, 2, 1 and 2 for items 1 to 4.
-            number = arrSoundPz(XXtime).WordTime
+            number = arrSoundPz(i).WordTime
             ' In VB, comparing a String to Nothing is also true for an empty string, so an empty
             ' WordTime leaves every digit cell blank.
             If Not number = Nothing Then
                 number = Mid(number, 1, InStr(number, ",") - 1)
-                For jjj = 1 To lll
-                    DataGridView1.Rows(XXtime).Cells(jjj * 2).Value = Mid(number, jjj, 1)
+                For j = 1 To intCount
+                    DataGridView1.Rows(i).Cells(j * 2).Value = Mid(number, j, 1)
                 Next
             End If
         Next
