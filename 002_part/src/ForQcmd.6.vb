@@ -83,7 +83,7 @@ Partial Public Class ForQcmd
         myQcmd.AWMP.Ctlcontrols.stop()
         subSetDoTypeStatus(strDoType)
         subEnabledMenu(False, strDoType)
-        Dim imageNumber As Byte, yy As Integer, st As String
+        Dim intCol As Byte, intNum As Integer, st As String
         Dim columnImage As DataGridViewImageColumn
         ReDim strChalei(0 To 2)
         strChalei(0) = "场景，山地，湖海，原野，建筑，太空，纹理，"
@@ -138,11 +138,11 @@ Partial Public Class ForQcmd
         DataGridView1.Rows(0).Height = 20
         ' Columns 0 to 4 are shaded editable. Columns 5 to 8 are made read-only above and shaded
         ' with colorReadOnly.
-        For imageNumber = 0 To 4
-            DataGridView1.Rows(0).Cells(imageNumber).Style.BackColor = colorReadCan
+        For intCol = 0 To 4
+            DataGridView1.Rows(0).Cells(intCol).Style.BackColor = colorReadCan
         Next
-        For imageNumber = 5 To 8
-            DataGridView1.Rows(0).Cells(imageNumber).Style.BackColor = colorReadOnly
+        For intCol = 5 To 8
+            DataGridView1.Rows(0).Cells(intCol).Style.BackColor = colorReadOnly
         Next
         ' A background named exactly "color" with no backslash in it passes the jbfs column to
         ' subGridColumnEditOk. This happens only for that row and is not the default.
@@ -156,22 +156,22 @@ Partial Public Class ForQcmd
         DataGridView1.Rows(0).Cells("image").Value = arrBackPz(0).image
         ' inWay packs two settings. Characters 1 to 4 name the way in or out, and characters 6 and
         ' 7 name the speed; the fifth character is skipped.
-        yy = cWaytm.Items.IndexOf(Mid(arrBackPz(0).inWay, 1, 4))
-        If yy >= 0 Then DataGridView1.Rows(0).Cells("inWay").Value = cWaytm.Items(yy)
+        intNum = cWaytm.Items.IndexOf(Mid(arrBackPz(0).inWay, 1, 4))
+        If intNum >= 0 Then DataGridView1.Rows(0).Cells("inWay").Value = cWaytm.Items(intNum)
         ' IndexOf returns -1 when the stored text matches no list entry, so an unknown value
         ' leaves the cell blank instead of failing.
-        yy = cSpeedjb.Items.IndexOf(Mid(arrBackPz(0).inWay, 6, 2))
-        If yy >= 0 Then DataGridView1.Rows(0).Cells("speedIn").Value = cSpeedjb.Items(yy)
-        yy = cEffect.Items.IndexOf(Mid(arrBackPz(0).Effect, 1, 4))
-        If yy >= 0 Then DataGridView1.Rows(0).Cells("effect").Value = cEffect.Items(yy)
-        yy = cSpeedcg.Items.IndexOf(Mid(arrBackPz(0).Effect, 6, 2))
-        If yy >= 0 Then DataGridView1.Rows(0).Cells("speedEff").Value = cSpeedcg.Items(yy)
+        intNum = cSpeedjb.Items.IndexOf(Mid(arrBackPz(0).inWay, 6, 2))
+        If intNum >= 0 Then DataGridView1.Rows(0).Cells("speedIn").Value = cSpeedjb.Items(intNum)
+        intNum = cEffect.Items.IndexOf(Mid(arrBackPz(0).Effect, 1, 4))
+        If intNum >= 0 Then DataGridView1.Rows(0).Cells("effect").Value = cEffect.Items(intNum)
+        intNum = cSpeedcg.Items.IndexOf(Mid(arrBackPz(0).Effect, 6, 2))
+        If intNum >= 0 Then DataGridView1.Rows(0).Cells("speedEff").Value = cSpeedcg.Items(intNum)
         DataGridView1.Rows(0).Cells("colorBack").Style.BackColor = arrBackPz(0).color1
         DataGridView1.Rows(0).Cells("colorFron").Style.BackColor = arrBackPz(0).color2
-        yy = cJbWay.Items.IndexOf(arrBackPz(0).jbWay)
-        If yy >= 0 Then DataGridView1.Rows(0).Cells("jbfs").Value = cJbWay.Items(yy)
-        yy = cTcWay.Items.IndexOf(arrBackPz(0).tcWay)
-        If yy >= 0 Then DataGridView1.Rows(0).Cells("wlfs").Value = cTcWay.Items(yy)
+        intNum = cJbWay.Items.IndexOf(arrBackPz(0).jbWay)
+        If intNum >= 0 Then DataGridView1.Rows(0).Cells("jbfs").Value = cJbWay.Items(intNum)
+        intNum = cTcWay.Items.IndexOf(arrBackPz(0).tcWay)
+        If intNum >= 0 Then DataGridView1.Rows(0).Cells("wlfs").Value = cTcWay.Items(intNum)
         DataGridView1.CurrentCell = Nothing
         myQcmd.ToolStripProgressBar1.Value = 80
         ForPic.Itself.Show()
