@@ -15,13 +15,13 @@ Partial Public Class ForQcmd
         subSetCxfsStatus("音乐背景")
         subEnabledMenu(False, strDoType)
         '2.初始化界面控件，加入栏目，设置：树视图、表格
-        Dim xmlvalue(4) As String
-        xmlvalue(0) = "场景，山地，湖海，原野，建筑，太空，纹理，"
-        xmlvalue(1) = "图案，符号，花纹，花叶，"
-        xmlvalue(2) = "用户图片，"
-        xmlvalue(3) = "背景颜色，"
-        xmlvalue(4) = "清除图片，"
-        subShowTreeview(xmlvalue)
+        Dim strChalei(4) As String
+        strChalei(0) = "场景，山地，湖海，原野，建筑，太空，纹理，"
+        strChalei(1) = "图案，符号，花纹，花叶，"
+        strChalei(2) = "用户图片，"
+        strChalei(3) = "背景颜色，"
+        strChalei(4) = "清除图片，"
+        subShowTreeview(strChalei)
         '
         subGridInitialization(9 * 5)
         '3.停止音乐，加入和改变列，名称和宽度、可读性。
@@ -34,26 +34,26 @@ Partial Public Class ForQcmd
         Dim speedInCbc As DataGridViewComboBoxColumn = New DataGridViewComboBoxColumn
         Dim jbfsCbc As DataGridViewComboBoxColumn = New DataGridViewComboBoxColumn
         Dim wlfsCbc As DataGridViewComboBoxColumn = New DataGridViewComboBoxColumn
-        Dim xmlString As String
+        Dim st As String
         'inWay 进出方式
         imgName = createImageColumn("image", "背景图")
-        xmlString = ",瞬间进出,平面扫描,由近到远,由远到近,中心扩展,图片淡入,图片渐隐,水帘洞开,孔雀开屏,"
-        inWayCbc = CreateComboBoxColumn("inWay", "进出方式", xmlString)
+        st = ",瞬间进出,平面扫描,由近到远,由远到近,中心扩展,图片淡入,图片渐隐,水帘洞开,孔雀开屏,"
+        inWayCbc = CreateComboBoxColumn("inWay", "进出方式", st)
         'effect 场景效果
-        xmlString = ",正常显示,左进循环,右进循环,上进循环,下进循环,倾盆大雨,漫天飞雪,气球飘泊,落英缤纷,火树银花,场景中止,"
-        effectCbc = CreateComboBoxColumn("effect", "场景效果", xmlString)
+        st = ",正常显示,左进循环,右进循环,上进循环,下进循环,倾盆大雨,漫天飞雪,气球飘泊,落英缤纷,火树银花,场景中止,"
+        effectCbc = CreateComboBoxColumn("effect", "场景效果", st)
         '渐变方式 jbfs
-        xmlString = ",左右对半,左少右多,上下对半,上少下多,左上到右下,右上到左下,"
-        jbfsCbc = CreateComboBoxColumn("jbfs", "渐变方式", xmlString)
+        st = ",左右对半,左少右多,上下对半,上少下多,左上到右下,右上到左下,"
+        jbfsCbc = CreateComboBoxColumn("jbfs", "渐变方式", st)
         '平铺方式 wlfs
-        xmlString = ",均匀平铺,斜角平铺,棱形平铺,随机平铺,规则粒子,随机粒子,"
-        wlfsCbc = CreateComboBoxColumn("wlfs", "平铺方式", xmlString)
+        st = ",均匀平铺,斜角平铺,棱形平铺,随机平铺,规则粒子,随机粒子,"
+        wlfsCbc = CreateComboBoxColumn("wlfs", "平铺方式", st)
         '进出速度 speedIn
-        xmlString = ",特快,快速,中速,慢速,特慢,"
+        st = ",特快,快速,中速,慢速,特慢,"
         ' The same speed list is reused unchanged for the speedEff column below.
-        speedInCbc = CreateComboBoxColumn("speedIn", "进出速度", xmlString)
+        speedInCbc = CreateComboBoxColumn("speedIn", "进出速度", st)
         '场景速度 speedEff
-        speedEffect = CreateComboBoxColumn("speedEff", "场景速度", xmlString)
+        speedEffect = CreateComboBoxColumn("speedEff", "场景速度", st)
         '
         DataGridView1.Columns.Add("text", "歌词")
         DataGridView1.Columns(0).Width = 100
@@ -185,10 +185,10 @@ Partial Public Class ForQcmd
         subSetCxfsStatus("音乐背景")
         subEnabledMenu(False, strDoType)
         '2.initialization treeview, dataGrid, label，移动音乐歌词到ＤＧＶ。
-        Dim xmlFile As String = strDicAppl & "\data\qjtpfl.txt"
-        Dim xmlvalue() As String = Nothing
-        xmlvalue = funReadFileToArray(xmlFile, xmlvalue)
-        subShowTreeview(xmlvalue)
+        Dim strFile As String = strDicAppl & "\data\qjtpfl.txt"
+        Dim strChalei() As String = Nothing
+        strChalei = funReadFileToArray(strFile, strChalei)
+        subShowTreeview(strChalei)
 
         '
         subGridInitialization(9 * 5)
@@ -201,19 +201,19 @@ Partial Public Class ForQcmd
         Dim cbcP As DataGridViewComboBoxColumn = New DataGridViewComboBoxColumn()
         Dim cbcI As DataGridViewComboBoxColumn = New DataGridViewComboBoxColumn()
         Dim cbcT As DataGridViewComboBoxColumn = New DataGridViewComboBoxColumn()
-        Dim xmlString As String
+        Dim st As String
         'inWay 进出方式
-        xmlString = ",瞬间进出,自左飞入,向左飞出,自右飞入,向右飞出,自顶飞入,向上飞出,自底飞入,向下飞出,由小放大,渐大飞入,图片淡入,图片淡出,左进循环,右进循环,顶进循环,底进循环,"
-        cbcW = CreateComboBoxColumn("inWay", "进出方式", xmlString)
+        st = ",瞬间进出,自左飞入,向左飞出,自右飞入,向右飞出,自顶飞入,向上飞出,自底飞入,向下飞出,由小放大,渐大飞入,图片淡入,图片淡出,左进循环,右进循环,顶进循环,底进循环,"
+        cbcW = CreateComboBoxColumn("inWay", "进出方式", st)
         '旋转 angle
-        xmlString = ",没有旋转,左右翻转,右倾45度,左倾45度,30,45,60,90,120,135,150,180,210,225,240,270,300,315,330,"
-        cbcP = CreateComboBoxColumn("angle", "旋转", xmlString)
+        st = ",没有旋转,左右翻转,右倾45度,左倾45度,30,45,60,90,120,135,150,180,210,225,240,270,300,315,330,"
+        cbcP = CreateComboBoxColumn("angle", "旋转", st)
         '透明度 transparency
-        xmlString = ",不透明,30%透明,50%透明,70%透明,80%透明,"
-        cbcT = CreateComboBoxColumn("transparency", "透明度", xmlString)
+        st = ",不透明,30%透明,50%透明,70%透明,80%透明,"
+        cbcT = CreateComboBoxColumn("transparency", "透明度", st)
         '进出速度 speedIn
-        xmlString = ",特快,快速,中速,慢速,特慢,"
-        cbcI = CreateComboBoxColumn("speedIn", "进出速度", xmlString)
+        st = ",特快,快速,中速,慢速,特慢,"
+        cbcI = CreateComboBoxColumn("speedIn", "进出速度", st)
 
         '
         DataGridView1.Columns.Add("text", "歌词")
@@ -273,12 +273,12 @@ Partial Public Class ForQcmd
                 '
                 '字符，如：afP .location = int,int  afP .souArea = single,single,single,single  afP .size = int,int
 
-                xmlString = arrFronPz(i).location.X.ToString & "," & arrFronPz(i).location.Y.ToString
-                DataGridView1.Rows(i).Cells("location").Value = xmlString
-                xmlString = arrFronPz(i).souRect.Left.ToString & "," & arrFronPz(i).souRect.Top.ToString & "," & arrFronPz(i).souRect.Width.ToString & "," & arrFronPz(i).souRect.Height.ToString
-                DataGridView1.Rows(i).Cells("souArea").Value = xmlString
-                xmlString = arrFronPz(i).size.Width.ToString & "," & arrFronPz(i).size.Height.ToString
-                DataGridView1.Rows(i).Cells("size").Value = xmlString
+                st = arrFronPz(i).location.X.ToString & "," & arrFronPz(i).location.Y.ToString
+                DataGridView1.Rows(i).Cells("location").Value = st
+                st = arrFronPz(i).souRect.Left.ToString & "," & arrFronPz(i).souRect.Top.ToString & "," & arrFronPz(i).souRect.Width.ToString & "," & arrFronPz(i).souRect.Height.ToString
+                DataGridView1.Rows(i).Cells("souArea").Value = st
+                st = arrFronPz(i).size.Width.ToString & "," & arrFronPz(i).size.Height.ToString
+                DataGridView1.Rows(i).Cells("size").Value = st
                 '
                 curAdjust = cbcP.Items.IndexOf(arrFronPz(i).rotAngle)
                 If curAdjust >= 0 Then DataGridView1.Rows(i).Cells("angle").Value = cbcP.Items(curAdjust)
@@ -455,16 +455,16 @@ Partial Public Class ForQcmd
 
         End Try
         '3.重新设置树视图的照片目录。
-        Dim xmlvalue(7) As String
-        xmlvalue(0) = "视频，"
-        xmlvalue(1) = "长辈，"
-        xmlvalue(2) = "亲属，"
-        xmlvalue(3) = "朋友，"
-        xmlvalue(4) = "丈夫，"
-        xmlvalue(5) = "妻子，"
-        xmlvalue(6) = "子女，"
-        xmlvalue(7) = "合影，"
-        subShowTreeview(xmlvalue)
+        Dim strChalei(7) As String
+        strChalei(0) = "视频，"
+        strChalei(1) = "长辈，"
+        strChalei(2) = "亲属，"
+        strChalei(3) = "朋友，"
+        strChalei(4) = "丈夫，"
+        strChalei(5) = "妻子，"
+        strChalei(6) = "子女，"
+        strChalei(7) = "合影，"
+        subShowTreeview(strChalei)
         '
         ListBoxLb.DataSource = Nothing
         ListBoxLb.Items.Clear()
