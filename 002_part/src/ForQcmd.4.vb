@@ -322,12 +322,12 @@ Partial Public Class ForQcmd
         If ListBoxLb.SelectedIndex < 0 Then Exit Sub
         Dim strSimp As String : strSimp = ListBoxLb.Items(ListBoxLb.SelectedIndex)
         If 汉语词句Menu.Image Is Nothing = False Then
-            Dim nR As Integer, nSRc As Integer, xqKey As String = funStringJm(1, strSimp)
+            Dim nSRc As Integer, xqKey As String = funStringJm(1, strSimp)
             ' Doubling each single quote keeps the key inside the SQL string literal; the queries
             ' below do the same for hyccZi.
             strSql = "select * from hyck0  where (CM= '" & Replace(xqKey, "'", "''") & "')" : Dim bolExist = funDataJoin("hyck0.mdb", "hyck0", "<database-password>", 0, "QT") : Dim hyccZi As String = ""
             If bolExist Then
-                nR = myTableQt.Rows.Count : myRowCm = myTableQt.Rows(0) : hyccZi = myRowQt(6)
+                myRowCm = myTableQt.Rows(0) : hyccZi = myRowQt(6)
                 ' If column 7 is missing or not a number, nSRc stays 0 and no Case below matches.
                 ' setListBoxData then runs with the lookup by CM still in strSql.
                 Try : nSRc = CInt(myRowQt(7)) : Catch ex As Exception : End Try

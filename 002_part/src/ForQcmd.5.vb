@@ -18,10 +18,9 @@ Partial Public Class ForQcmd
         strCQ = "QT"
         boolGetGrid = funDataJoin("hyck0.mdb", "hyck0", "PASSWORD_PLACEHOLDERhyck0", 0, strCQ)
         Dim strText1 As String = ""
-        Dim intRowJl, intNum As Integer
+        Dim intNum As Integer
         Dim myError1 As Exception
         If boolGetGrid = True Then
-            intRowJl = myTableQt.Rows.Count
             myRowCm = myTableQt.Rows(0)
             ' The quotes are doubled here once, before this text goes into every query below.
             strText1 = Replace(myRowQt(6), "'", "''")
