@@ -188,8 +188,7 @@ Partial Public Class ForQcmd
         Dim st As String, px As Integer, i As Short, intNum As Short
         Dim c0 As DataGridViewComboBoxColumn, c1 As DataGridViewComboBoxColumn
         Dim c2 As DataGridViewComboBoxColumn, c3 As DataGridViewComboBoxColumn
-        Dim c4 As DataGridViewComboBoxColumn, point1x As Integer
-        Dim souTop As Single, souWidth As Single, souLeft As Single, souHeight As Single
+        Dim c4 As DataGridViewComboBoxColumn
         Dim columnImage As DataGridViewImageColumn
         Dim strChalei As String()
         Label1.Text = strDoType
@@ -285,18 +284,12 @@ Partial Public Class ForQcmd
                 If intNum >= 0 Then
                     DataGridView1.Rows(i).Cells("speedIn").Value = c3.Items(intNum)
                 End If
-                point1x = arrFronPz(i).location.X
-                st = point1x.ToString & "," & arrFronPz(i).location.Y.ToString
+                st = arrFronPz(i).location.X.ToString & "," & arrFronPz(i).location.Y.ToString
                 DataGridView1.Rows(i).Cells("location").Value = st
-                souLeft = arrFronPz(i).souRect.Left
-                souTop = arrFronPz(i).souRect.Top
-                souWidth = arrFronPz(i).souRect.Width
-                souHeight = arrFronPz(i).souRect.Height
                 ' The crop cell reads as "Left,Top,Width,Height", for example "10,20,100,80".
-                st = (souLeft.ToString & "," & souTop.ToString & "," & souWidth.ToString & "," & souHeight.ToString)
+                st = (arrFronPz(i).souRect.Left.ToString & "," & arrFronPz(i).souRect.Top.ToString & "," & arrFronPz(i).souRect.Width.ToString & "," & arrFronPz(i).souRect.Height.ToString)
                 DataGridView1.Rows(i).Cells("souArea").Value = st
-                point1x = arrFronPz(i).size.Width
-                st = point1x.ToString & "," & arrFronPz(i).size.Height.ToString
+                st = arrFronPz(i).size.Width.ToString & "," & arrFronPz(i).size.Height.ToString
                 DataGridView1.Rows(i).Cells("size").Value = st
                 intNum = c2.Items.IndexOf(arrFronPz(i).rotAngle)
                 If intNum >= 0 Then
