@@ -74,7 +74,6 @@ Partial Public Class ForQcmd
         End If
     End Sub
     Private Sub 导出图片Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导出图片Menu.Click
-        Dim strSaveas As String
         SaveFileDialog1.DefaultExt = "jpg"                    '设置默认文件类型显示
         SaveFileDialog1.FileName = "*.jpg"                   '保存对话框中默认文件名
         SaveFileDialog1.Filter = "jpg文件|*.jpg|bmp文件|*.bmp|gif文件|*.gif"  '文件过滤器
@@ -82,9 +81,8 @@ Partial Public Class ForQcmd
         SaveFileDialog1.Title = "当前场景另存为.jpg文件"           '对话框的标题名称
         SaveFileDialog1.InitialDirectory = "D:\"              '设置初始路径
         SaveFileDialog1.RestoreDirectory = True               '对话框关闭前回复目录
-        strSaveas = SaveFileDialog1.FileName
         If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
-            If Trim(SaveFileDialog1.FileName <> "") Then
+            If SaveFileDialog1.FileName <> "" Then
                 drawBack.myBitmap.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
             End If
         End If
@@ -324,12 +322,12 @@ Partial Public Class ForQcmd
         If ListBoxLb.SelectedIndex < 0 Then Exit Sub
         Dim strSimp As String : strSimp = ListBoxLb.Items(ListBoxLb.SelectedIndex)
         If 汉语词句Menu.Image Is Nothing = False Then
-            Dim nR As Integer, nSRc As Integer, xqKey As String = funStringJm(1, strSimp)
+            Dim nSRc As Integer, xqKey As String = funStringJm(1, strSimp)
             ' Doubling each single quote keeps the key inside the SQL string literal; the queries
             ' below do the same for hyccZi.
             strSql = "select * from hyck0  where (CM= '" & Replace(xqKey, "'", "''") & "')" : Dim bolExist = funDataJoin("hyck0.mdb", "hyck0", "<database-password>", 0, "QT") : Dim hyccZi As String = ""
             If bolExist Then
-                nR = myTableQt.Rows.Count : myRowCm = myTableQt.Rows(0) : hyccZi = myRowQt(6)
+                myRowCm = myTableQt.Rows(0) : hyccZi = myRowQt(6)
                 ' If column 7 is missing or not a number, nSRc stays 0 and no Case below matches.
                 ' setListBoxData then runs with the lookup by CM still in strSql.
                 Try : nSRc = CInt(myRowQt(7)) : Catch ex As Exception : End Try

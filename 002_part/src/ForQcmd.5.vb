@@ -18,10 +18,9 @@ Partial Public Class ForQcmd
         strCQ = "QT"
         boolGetGrid = funDataJoin("hyck0.mdb", "hyck0", "PASSWORD_PLACEHOLDERhyck0", 0, strCQ)
         Dim strText1 As String = ""
-        Dim intRowJl, intNum As Integer
+        Dim intNum As Integer
         Dim myError1 As Exception
         If boolGetGrid = True Then
-            intRowJl = myTableQt.Rows.Count
             myRowCm = myTableQt.Rows(0)
             ' The quotes are doubled here once, before this text goes into every query below.
             strText1 = Replace(myRowQt(6), "'", "''")
@@ -257,10 +256,8 @@ DownFile:
         bitmapCg.DrawImage(drawBack.myBitmap, 0, 0)
         PictureBoxBj1.BackgroundImage = New Bitmap(strDicAppl & "/image/Icon/常用图片/CD蓝色云团.jpg")
         arrBackPz(0).image = New Bitmap(strDicAppl & "/image/Icon/常用图片/CD蓝色云团.jpg")
-        Dim FronPic As PictureBox
         pictureBm = New Bitmap(strDicAppl & "/image/Icon/常用图片/XD游戏高手.gif")
-        FronPic = picCtrl
-        With FronPic
+        With picCtrl
             .Location = New Point(200, 250)
             .Size = New Size(pictureBm.Width, pictureBm.Height)
             .Image = New Bitmap(strDicAppl & "/image/Icon/常用图片/XD游戏高手.gif")
@@ -268,9 +265,7 @@ DownFile:
             .Visible = True
         End With
 
-        Dim textBoxCg As TextBox
-        textBoxCg = TextBox1
-        With textBoxCg
+        With TextBox1
             .Size = New Size(WIDTH0 - 10, 50)
             .Location = New Point(5, 200)
             .TextAlign = HorizontalAlignment.Center
@@ -304,7 +299,7 @@ DownFile:
         intItemsCount = ListBoxLb.Items.Count
         ' With eight items or fewer, nothing is saved or stopped before the exit.
         If intItemsCount <= 8 Then
-            MsgBox("词目列表数目太少，联播无多大意义！", 64, "友情提示")
+            MsgBox("词目列表数目太少，联播无多大意义！", MsgBoxStyle.Information, "友情提示")
             Exit Sub
         End If
 
@@ -319,10 +314,10 @@ DownFile:
         arrBackPz(0).image = Nothing
         ReDim arrWordPz(2)
         '打开窗体
-        Dim intFg As ForBc
-        intFg = New ForBc
+        Dim myForBc As ForBc
+        myForBc = New ForBc
         ' ShowDialog blocks, so the cleanup and restart below run only after ForBc closes.
-        intFg.ShowDialog()
+        myForBc.ShowDialog()
         '强行清理内存
         GC.Collect()
         ' A fresh WIDTH0 by HEIGHT0 bitmap replaces the old one. bitmapGraphics is rebuilt from it
@@ -351,9 +346,9 @@ DownFile:
         bolShowPictureStop = True   '停止开关
         ReDim arrSoundPz(0)
         '打开窗体
-        Dim intFg As ForBc
-        intFg = New ForBc
-        intFg.ShowDialog()
+        Dim myForBc As ForBc
+        myForBc = New ForBc
+        myForBc.ShowDialog()
         '强行清理内存
         GC.Collect()
         drawBack.myBitmap = New Bitmap(WIDTH0, HEIGHT0)
@@ -378,9 +373,9 @@ DownFile:
         bolShowPictureStop = True   '停止开关
         ReDim arrSoundPz(0)
         '打开窗体
-        Dim intFg As ForBc
-        intFg = New ForBc
-        intFg.ShowDialog()
+        Dim myForBc As ForBc
+        myForBc = New ForBc
+        myForBc.ShowDialog()
         '强行清理内存
         GC.Collect()
         drawBack.myBitmap = New Bitmap(WIDTH0, HEIGHT0)

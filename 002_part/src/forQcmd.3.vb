@@ -56,7 +56,7 @@ Partial Public Class ForQcmd
 
         '读取配置文件
         Dim reader1 As StreamReader = New StreamReader(strDicAppl & "\data\config.ini")
-        Dim s1, s2, s3, s4, s5, s6, s7, s8, s9, s10, s11, s12, s13, s14, s15, s16 As String
+        Dim s1, s2, s3, s4, s5, s6 As String
         Dim I As Int16
         Dim J As Int16
         ' The first line is the text placed in the window title.
@@ -149,9 +149,9 @@ Partial Public Class ForQcmd
         Call subThreCancel()
         Dim vbDayDate As DateTime
         vbDayDate = DateTime.Now
-        Dim str1, s3 As String
+        Dim str1 As String
         Dim r1 As System.IO.StreamReader
-        Dim I, J, intLine As Int32
+        Dim I, intLine As Int32
         Dim arrString() As String
         If 使用壁纸识记Menu.Checked Then
             提示Status.Text = "正在生成新的壁纸效果……"
@@ -175,11 +175,9 @@ Partial Public Class ForQcmd
                 壁纸识记预览Menu_Click(sender, e)
             End If
         End If
-        I = vbDayDate.Day
-        s3 = I.ToString
         ' Temporary files are removed only on days 5, 10, 15, 20, 25 and 30 of the month, and only
         ' when the form closes on such a day. A failure is ignored so that closing is not blocked.
-        If Val(s3) Mod 5 = 0 Then
+        If vbDayDate.Day Mod 5 = 0 Then
             Try
                 Call funDeleteFile(strDicTemp)
             Catch ex As Exception
@@ -659,7 +657,7 @@ checkCopySer7:
         Call subSetBookMark(myQcmd.七年级上Menu)
         Call subSetEngBook("初中一年级上英语")
     End Sub
-    Private Sub 七年级M下enu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 七年级下Menu.Click
+    Private Sub 七年级下Menu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 七年级下Menu.Click
         strDictBook = "czyy2"
         Call subSetBookMark(myQcmd.七年级下Menu)
         Call subSetEngBook("初中一年级下英语")
