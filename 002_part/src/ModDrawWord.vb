@@ -207,7 +207,7 @@ Module ModDrawWord
 
 
     End Sub
-    Private Sub subWordChangeColor(ByVal intLaherNo As Int32)
+    Private Sub subWordChangeColor(ByVal intLayerNo As Int32)
         Dim myfont As New Font("隶书", Convert.ToInt16(40), FontStyle.Regular)
         Dim mysize As SizeF = graWordPiture.MeasureString(arrWordPz(0).word, myfont)
         Dim myX As Single = (WIDTH0 - Convert.ToInt16(mysize.Width)) / 2
@@ -220,9 +220,9 @@ Module ModDrawWord
         Do While True
             Randomize()
             Dim mybrush As New SolidBrush(Color.FromArgb(255, mycolor.R, mycolor.G, mycolor.B))
-            graWordPiture.DrawString(arrWordPz(0).word, myfont, mybrush, myX, arrWordPz(intLaherNo).location.Y)
+            graWordPiture.DrawString(arrWordPz(0).word, myfont, mybrush, myX, arrWordPz(intLayerNo).location.Y)
             System.Threading.Thread.Sleep(200)
-            If intLaherNo > 1 Then Exit Do
+            If intLayerNo > 1 Then Exit Do
         Loop
 
     End Sub
