@@ -338,14 +338,14 @@ Module ModDrawWord
 
         Dim myDevice As Graphics = myQcmd.CreateGraphics
         Dim forFontSize As SizeF
-        Dim forFontXszie As Int32
+        Dim forFontXsize As Int32
         forFontSize = myDevice.MeasureString(strWord, forFont)
         ' Slots of arrWordSize: 0 left offset, 1 width, 2 height, 3 font size; the font size is
         ' stored as a whole number.
-        forFontXszie = forFont.Size                      '初次计算文字大小，将之存入数组3号单元格中
+        forFontXsize = forFont.Size                      '初次计算文字大小，将之存入数组3号单元格中
 
 
-        arrWordSize(3) = forFontXszie
+        arrWordSize(3) = forFontXsize
 
         Dim hangshu As Int32
         Dim chName As String
@@ -367,7 +367,7 @@ Module ModDrawWord
 
             Else
                 chFontName = forFont.Name
-                chFontSize = forFontXszie
+                chFontSize = forFontXsize
                 ' Other text shrinks one point at a time down to 7 pt; if none fits, slots 0 to 2
                 ' keep whatever the caller passed in and slot 3 keeps the first size.
                 For i As Int32 = chFontSize To 7 Step -1
