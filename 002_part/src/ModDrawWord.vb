@@ -1,7 +1,7 @@
 Module ModDrawWord
 
     Private intCtrlWidth, intCtrlHeight As Int32
-    Private graWordPiture As Graphics = myQcmd.PictureBoxBj1.CreateGraphics
+    Private graWordPicture As Graphics = myQcmd.PictureBoxBj1.CreateGraphics
     Private graWordCtrl As Graphics = myQcmd.PictureBoxBj1.CreateGraphics
     Friend Sub subDrawWord(ByVal intLayerNo As Int32)
 
@@ -209,18 +209,18 @@ Module ModDrawWord
     End Sub
     Private Sub subWordChangeColor(ByVal intLayerNo As Int32)
         Dim myfont As New Font("隶书", Convert.ToInt16(40), FontStyle.Regular)
-        Dim mysize As SizeF = graWordPiture.MeasureString(arrWordPz(0).word, myfont)
+        Dim mysize As SizeF = graWordPicture.MeasureString(arrWordPz(0).word, myfont)
         Dim myX As Single = (WIDTH0 - Convert.ToInt16(mysize.Width)) / 2
 
         Dim mybrush1 As New SolidBrush(Color.FromArgb(255, 255, 255, 255))
         ' A white copy one pixel to the right at y = 4 sits under the coloured text.
-        graWordPiture.DrawString(arrWordPz(0).word, myfont, mybrush1, myX + 1, 4)
+        graWordPicture.DrawString(arrWordPz(0).word, myfont, mybrush1, myX + 1, 4)
         Dim mycolor As Color
 
         Do While True
             Randomize()
             Dim mybrush As New SolidBrush(Color.FromArgb(255, mycolor.R, mycolor.G, mycolor.B))
-            graWordPiture.DrawString(arrWordPz(0).word, myfont, mybrush, myX, arrWordPz(intLayerNo).location.Y)
+            graWordPicture.DrawString(arrWordPz(0).word, myfont, mybrush, myX, arrWordPz(intLayerNo).location.Y)
             System.Threading.Thread.Sleep(200)
             If intLayerNo > 1 Then Exit Do
         Loop
