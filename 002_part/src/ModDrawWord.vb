@@ -208,7 +208,7 @@ Module ModDrawWord
 
     End Sub
     Private Sub subWordChangeColor(ByVal intLayerNo As Int32)
-        Dim myfont As New Font("隶书", Convert.ToInt16(40), FontStyle.Regular)
+        Dim myfont As New Font("隶书", 40, FontStyle.Regular)
         Dim mysize As SizeF = graWordPicture.MeasureString(arrWordPz(0).word, myfont)
         Dim myX As Single = (WIDTH0 - Convert.ToInt16(mysize.Width)) / 2
 
