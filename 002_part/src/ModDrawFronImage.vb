@@ -233,7 +233,7 @@ Module ModDrawFronImage
         Dim intSLTlengthy As Short
         Dim intPageNumber As Short
         Dim bytPageNumber As Byte
-        Dim sngPictrueRow As Single
+        Dim sngPictureRow As Single
         Dim intPicStart As Short
         Dim intPicEnd As Short
         Dim intLayer As Short
@@ -262,11 +262,11 @@ Module ModDrawFronImage
         ReDim arrSLT(bytPageSize - 1, 2)
         intPageNumber = collPicture.Count
         ' Rounds the page count up, so 31 pictures at 15 per page need 3 pages.
-        sngPictrueRow = intPageNumber / bytPageSize
-        If Int(sngPictrueRow) = sngPictrueRow Then
-            bytPageNumber = sngPictrueRow
+        sngPictureRow = intPageNumber / bytPageSize
+        If Int(sngPictureRow) = sngPictureRow Then
+            bytPageNumber = sngPictureRow
         Else
-            bytPageNumber = Int(sngPictrueRow) + 1
+            bytPageNumber = Int(sngPictureRow) + 1
         End If
         ' Page numbers start at 1, so page 2 at 15 per page covers indices 15 to 29.
         intPicStart = (intPage - 1) * bytPageSize
