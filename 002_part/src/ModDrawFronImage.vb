@@ -231,7 +231,7 @@ Module ModDrawFronImage
         Dim bitmapWork As ModSm.bitmapWork
         Dim intSLTlengthX As Short
         Dim intSLTlengthy As Short
-        Dim intPageNumber As Short
+        Dim intPicCount As Short
         Dim bytPageNumber As Byte
         Dim sngPictureRow As Single
         Dim intPicStart As Short
@@ -260,9 +260,9 @@ Module ModDrawFronImage
         bytTextWidth = Int(intSLTlengthy / SLTDX)
         bytPageSize = bytTextLength * bytTextWidth
         ReDim arrSLT(bytPageSize - 1, 2)
-        intPageNumber = collPicture.Count
+        intPicCount = collPicture.Count
         ' Rounds the page count up, so 31 pictures at 15 per page need 3 pages.
-        sngPictureRow = intPageNumber / bytPageSize
+        sngPictureRow = intPicCount / bytPageSize
         If Int(sngPictureRow) = sngPictureRow Then
             bytPageNumber = sngPictureRow
         Else
@@ -273,7 +273,7 @@ Module ModDrawFronImage
         intPicEnd = intPicStart + bytPageSize - 1
         For intLayer = intPicStart To intPicEnd
             ' The last page may be only partly filled.
-            If intLayer + 1 > intPageNumber Then
+            If intLayer + 1 > intPicCount Then
                 Exit For
             End If
             If strDoType = "学习-单词配对" Then
