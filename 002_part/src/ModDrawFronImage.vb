@@ -8,7 +8,7 @@ Module ModDrawFronImage
         Dim rectPage As RectangleF
         Dim rectFrame As RectangleF
         Dim rectArea As Rectangle
-        Dim lngIndexColor As Byte
+        Dim bytSlashPos As Byte
         Dim bmpOriginal As Bitmap
         Dim sltSize As Size
         Dim gifClass As ClassGif
@@ -30,8 +30,8 @@ Module ModDrawFronImage
         bmpOriginal = Nothing
         ' With no backslash or slash the name is a bare file name in the lesson folder, under a subfolder
         ' named by its first character, e.g. "apple.png" is read from image\a_image\apple.png.
-        lngIndexColor = InStrRev(Replace(arrFronPz(ModSm.intQjLayer).name, "/", "\"), "\")
-        If lngIndexColor = 0 Then
+        bytSlashPos = InStrRev(Replace(arrFronPz(ModSm.intQjLayer).name, "/", "\"), "\")
+        If bytSlashPos = 0 Then
             strMyBheadLetter = Mid(arrFronPz(ModSm.intQjLayer).name, 1, 1)
             If Not System.IO.File.Exists(strDicTemp & "\image\" & strMyBheadLetter & "_image\" & arrFronPz(ModSm.intQjLayer).name) Then
                 bitmapWork.bitmapGraphics.Dispose()
