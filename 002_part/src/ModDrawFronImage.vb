@@ -243,7 +243,7 @@ Module ModDrawFronImage
         Dim imgPic As Image = Nothing
         Dim sltPoint As New Point
         Dim sltText As String
-        Dim sltRectangle As Point
+        Dim sltOffset As Point
         Dim sltSize2 As Size
         Dim intPicWidth As Short
         Dim intPicheight As Short
@@ -290,9 +290,9 @@ Module ModDrawFronImage
             sltPoint = funRectArea(intLayer, intSLTlengthX, intSLTlengthy)
             bitmapWork.bitmapGraphics.FillRectangle(Brushes.White, sltPoint.X, sltPoint.Y, SLTDX, SLTDX)
             ' Centres the thumbnail inside its white cell.
-            sltRectangle.X = (SLTDX - sltSize2.Width) / 2
-            sltRectangle.Y = (SLTDX - sltSize2.Height) / 2
-            bitmapWork.bitmapGraphics.DrawImage(imgPic, sltPoint.X + sltRectangle.X, sltPoint.Y + sltRectangle.Y, sltSize2.Width, sltSize2.Height)
+            sltOffset.X = (SLTDX - sltSize2.Width) / 2
+            sltOffset.Y = (SLTDX - sltSize2.Height) / 2
+            bitmapWork.bitmapGraphics.DrawImage(imgPic, sltPoint.X + sltOffset.X, sltPoint.Y + sltOffset.Y, sltSize2.Width, sltSize2.Height)
             ' Released at once, so that the picture's file is not held open.
             imgPic.Dispose()
             ' Each row holds the cell position and its picture entry, indexed from the page start.
