@@ -556,7 +556,7 @@ ESTL1:
         Dim str14 As String, str15 As String
         Dim strZr As String
         Dim bolSuccess As Boolean
-        Dim col账号时间 As Microsoft.VisualBasic.Collection
+        Dim colWords As Microsoft.VisualBasic.Collection
         intNum = Int(Rnd() * 3 + 3)
         strBlank = " "
         strSql = "select CM,CY from yyck0 where (len(CM)= " & CStr(intNum) & " and instr(CM,'" & strBlank & "' ) = 0 )"
@@ -580,12 +580,12 @@ ESTL1:
         Else
             Return Nothing
         End If
-        col账号时间 = New Microsoft.VisualBasic.Collection
+        colWords = New Microsoft.VisualBasic.Collection
         Do
             Randomize()
             intA = CShort(Int(Rnd() * intNums))
             strWd20 = strArr1197(intA)
-            col账号时间.Add(strWd20 & Space(2) & funStringJm(2, strArr1198(intA)), Nothing, Nothing, Nothing)
+            colWords.Add(strWd20 & Space(2) & funStringJm(2, strArr1198(intA)), Nothing, Nothing, Nothing)
 
             ' A candidate takes the picked word's letter at this position; a match means it
             ' differs only there. E.g. "cat" at position 1 matches "bat" and "hat".
@@ -604,24 +604,24 @@ ESTL1:
                     ' Text comparison ignores case, while the Binary check above skips only the
                     ' exact word, so a case variant also counts.
                     If StrComp(strC, strWd20, CompareMethod.Text) = 0 Then
-                        col账号时间.Add(strZr & Space(2) & funStringJm(2, strArr1198(shi)), Nothing, Nothing, Nothing)
+                        colWords.Add(strZr & Space(2) & funStringJm(2, strArr1198(shi)), Nothing, Nothing, Nothing)
                     End If
                 End If
-                If col账号时间.Count() >= 6 Then Exit For
+                If colWords.Count() >= 6 Then Exit For
             Next shi
-            If col账号时间.Count() >= 6 Then Exit Do
+            If colWords.Count() >= 6 Then Exit Do
             ' Fewer than six: discard and retry with a new word and position; there is no retry
             ' limit.
-            col账号时间.Clear()
+            colWords.Clear()
         Loop
         strArr1197 = Nothing
         strArr1198 = Nothing
 
         strJFS = ""
-        For shi = 1 To col账号时间.Count()
-            strJFS = strJFS & col账号时间(shi) & vbCrLf
+        For shi = 1 To colWords.Count()
+            strJFS = strJFS & colWords(shi) & vbCrLf
         Next shi
-        col账号时间.Clear()
+        colWords.Clear()
         funGetXsDc = strJFS
     End Function
 End Module
