@@ -42,7 +42,7 @@ Friend Module ModWallImage
         Dim sngX1 As Single, sngY1 As Single, sngX2 As Single, sngY2 As Single, sngX3 As Single, sngY3 As Single, sngR As Single
         Dim strFX As String
         Dim intMaxLen As Integer    '最大长度
-        Dim FileName As String, DirInfo As IO.FileInfo
+        Dim FileName As String, myFileInfo As IO.FileInfo
         Dim intTemp2 As Integer
         Dim strMonthDay As String
         Dim intUpper As Integer
@@ -459,8 +459,8 @@ ESTL1:
                     intCdlTime = 0
                 End If
             Else
-                DirInfo = New FileInfo(strFilePath)
-                If DirInfo.Length < 10 Then     '10字节
+                myFileInfo = New FileInfo(strFilePath)
+                If myFileInfo.Length < 10 Then     '10字节
                     GoTo ESTL1
                 End If
             End If
