@@ -77,7 +77,7 @@ Module ModStateCtrl
                 myQcmd.显示方式Menu.Checked = False
                 subCancelButton("All")
                 ' In Windows Media Player, playState 3 means playing. Stop is called only then.
-                If myQcmd.AWMP.playState = 3 Then
+                If myQcmd.AWMP.playState = WMPLib.WMPPlayState.wmppsPlaying Then
                     myQcmd.AWMP.Ctlcontrols.stop()
                 End If
             End If
@@ -153,7 +153,7 @@ Module ModStateCtrl
                     myQcmd.ListBoxLb.Enabled = False
                     myQcmd.搜索Text.Enabled = False
                     myQcmd.Height = 541
-                    If myQcmd.AWMP.playState = 3 Then
+                    If myQcmd.AWMP.playState = WMPLib.WMPPlayState.wmppsPlaying Then
                         myQcmd.AWMP.Ctlcontrols.stop()
                     End If
                 Case "编辑-前景"
@@ -162,13 +162,13 @@ Module ModStateCtrl
                     myQcmd.ListBoxLb.Enabled = False
                     myQcmd.搜索Text.Enabled = False
                     myQcmd.Height = 541
-                    If myQcmd.AWMP.playState = 3 Then
+                    If myQcmd.AWMP.playState = WMPLib.WMPPlayState.wmppsPlaying Then
                         myQcmd.AWMP.Ctlcontrols.stop()
                     End If
                 Case "学习-打字识记"
                     myQcmd.显示方式Menu.Checked = False
                     subCancelButton("All")
-                    If myQcmd.AWMP.playState = 3 Then
+                    If myQcmd.AWMP.playState = WMPLib.WMPPlayState.wmppsPlaying Then
                         myQcmd.AWMP.Ctlcontrols.stop()
                     End If
             End Select
@@ -179,7 +179,7 @@ Module ModStateCtrl
     Friend Sub subClearBj()
         Dim strMsg As String
         subThreCancel()
-        If myQcmd.AWMP.playState = 3 Then
+        If myQcmd.AWMP.playState = WMPLib.WMPPlayState.wmppsPlaying Then
             myQcmd.AWMP.Ctlcontrols.stop()
         End If
         If myQcmd.搜索Text.Enabled = True Then
