@@ -269,44 +269,44 @@ Module ModStateCtrl
         myQcmd.日程表MenuItem.Image = Nothing
     End Sub
 
-    Friend Sub subSetBookMark(ByVal strMenuName)
-        Dim arrMenuName(24) '综合菜单数组
+    Friend Sub subSetBookMark(ByVal objMenu)
+        Dim arrMenu(24) '综合菜单数组
         Dim i As Short
         ' The two language menus are in the same list as the grade books. Marking any grade book
         ' clears their images, and subEnabledMenu reads those images to decide whether a book is
         ' chosen.
-        arrMenuName(0) = myQcmd.汉语词句Menu
-        arrMenuName(1) = myQcmd.英语词句Menu
-        arrMenuName(2) = myQcmd.综合词汇Menu
-        arrMenuName(3) = myQcmd.一年级Menu
-        arrMenuName(4) = myQcmd.二年级Menu
-        arrMenuName(5) = myQcmd.三年级Menu
-        arrMenuName(6) = myQcmd.四年级Menu
-        arrMenuName(7) = myQcmd.五年级Menu
-        arrMenuName(8) = myQcmd.六年级Menu
-        arrMenuName(9) = myQcmd.七年级上Menu
-        arrMenuName(10) = myQcmd.七年级下Menu
-        arrMenuName(11) = myQcmd.八年级上Menu
-        arrMenuName(12) = myQcmd.八年级下Menu
-        arrMenuName(13) = myQcmd.九年级上Menu
-        arrMenuName(14) = myQcmd.九年级下Menu
-        arrMenuName(15) = myQcmd.高一上Menu
-        arrMenuName(16) = myQcmd.高一下Menu
-        arrMenuName(17) = myQcmd.高二上Menu
-        arrMenuName(18) = myQcmd.高二下Menu
-        arrMenuName(19) = myQcmd.高三上Menu
-        arrMenuName(20) = myQcmd.高三下Menu
-        arrMenuName(21) = myQcmd.高考词汇Menu
-        arrMenuName(22) = myQcmd.考研词汇Menu
-        arrMenuName(23) = myQcmd.考研词组Menu
-        arrMenuName(24) = myQcmd.GRE词汇Menu
-        For i = 0 To UBound(arrMenuName, 1)
+        arrMenu(0) = myQcmd.汉语词句Menu
+        arrMenu(1) = myQcmd.英语词句Menu
+        arrMenu(2) = myQcmd.综合词汇Menu
+        arrMenu(3) = myQcmd.一年级Menu
+        arrMenu(4) = myQcmd.二年级Menu
+        arrMenu(5) = myQcmd.三年级Menu
+        arrMenu(6) = myQcmd.四年级Menu
+        arrMenu(7) = myQcmd.五年级Menu
+        arrMenu(8) = myQcmd.六年级Menu
+        arrMenu(9) = myQcmd.七年级上Menu
+        arrMenu(10) = myQcmd.七年级下Menu
+        arrMenu(11) = myQcmd.八年级上Menu
+        arrMenu(12) = myQcmd.八年级下Menu
+        arrMenu(13) = myQcmd.九年级上Menu
+        arrMenu(14) = myQcmd.九年级下Menu
+        arrMenu(15) = myQcmd.高一上Menu
+        arrMenu(16) = myQcmd.高一下Menu
+        arrMenu(17) = myQcmd.高二上Menu
+        arrMenu(18) = myQcmd.高二下Menu
+        arrMenu(19) = myQcmd.高三上Menu
+        arrMenu(20) = myQcmd.高三下Menu
+        arrMenu(21) = myQcmd.高考词汇Menu
+        arrMenu(22) = myQcmd.考研词汇Menu
+        arrMenu(23) = myQcmd.考研词组Menu
+        arrMenu(24) = myQcmd.GRE词汇Menu
+        For i = 0 To UBound(arrMenu, 1)
             ' The match is by reference with Is, so the caller must pass the menu item itself and
             ' not its text. Anything else clears every mark.
-            If arrMenuName(i) Is strMenuName Then
-                arrMenuName(i).image = New Bitmap(strDicAppl & "/image/Icon/book.gif")
+            If arrMenu(i) Is objMenu Then
+                arrMenu(i).image = New Bitmap(strDicAppl & "/image/Icon/book.gif")
             Else
-                arrMenuName(i).image = Nothing
+                arrMenu(i).image = Nothing
             End If
         Next
     End Sub
