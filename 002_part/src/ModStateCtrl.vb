@@ -407,36 +407,36 @@ Module ModStateCtrl
     End Sub
 
     '*******设置学习单词查询方式状态*****************
-    Friend Sub subSetCxfsStatus(ByVal strMenuName)
-        Dim arrCxfsName(13)
+    Friend Sub subSetCxfsStatus(ByVal objMenu)
+        Dim arrCxfsMenu(13)
         Dim i As Short
-        arrCxfsName(0) = myQcmd.音码Menu
-        arrCxfsName(1) = myQcmd.词目Menu
-        arrCxfsName(2) = myQcmd.前缀Menu
-        arrCxfsName(3) = myQcmd.词根Menu
-        arrCxfsName(4) = myQcmd.后缀Menu
-        arrCxfsName(5) = myQcmd.词义Menu
-        arrCxfsName(6) = myQcmd.字数Menu
-        arrCxfsName(7) = myQcmd.句子Menu
-        arrCxfsName(8) = myQcmd.叠字Menu
-        arrCxfsName(9) = myQcmd.词性Menu
-        arrCxfsName(10) = myQcmd.分类Menu
-        arrCxfsName(11) = myQcmd.词类Menu
-        arrCxfsName(12) = myQcmd.近义Menu
-        arrCxfsName(13) = myQcmd.反义Menu
-        For i = 0 To UBound(arrCxfsName)
+        arrCxfsMenu(0) = myQcmd.音码Menu
+        arrCxfsMenu(1) = myQcmd.词目Menu
+        arrCxfsMenu(2) = myQcmd.前缀Menu
+        arrCxfsMenu(3) = myQcmd.词根Menu
+        arrCxfsMenu(4) = myQcmd.后缀Menu
+        arrCxfsMenu(5) = myQcmd.词义Menu
+        arrCxfsMenu(6) = myQcmd.字数Menu
+        arrCxfsMenu(7) = myQcmd.句子Menu
+        arrCxfsMenu(8) = myQcmd.叠字Menu
+        arrCxfsMenu(9) = myQcmd.词性Menu
+        arrCxfsMenu(10) = myQcmd.分类Menu
+        arrCxfsMenu(11) = myQcmd.词类Menu
+        arrCxfsMenu(12) = myQcmd.近义Menu
+        arrCxfsMenu(13) = myQcmd.反义Menu
+        For i = 0 To UBound(arrCxfsMenu)
             ' The match is by reference, as in subSetBookMark. Only one query method keeps its
             ' flag.
-            If arrCxfsName(i) Is strMenuName Then
+            If arrCxfsMenu(i) Is objMenu Then
                 Try
                     ' If the flag image fails to load, a message is shown and the menu stays
                     ' without an image. funGetCxfsName then does not count it.
-                    arrCxfsName(i).image = New Bitmap(strDicAppl & "/image/Icon/flag.gif")
+                    arrCxfsMenu(i).image = New Bitmap(strDicAppl & "/image/Icon/flag.gif")
                 Catch ex As Exception
                     MessageBox.Show(ex.Message, "友情提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
             Else
-                arrCxfsName(i).image = Nothing
+                arrCxfsMenu(i).image = Nothing
             End If
         Next
     End Sub
