@@ -664,16 +664,16 @@ Module ModStateCtrl
     End Sub
 
     '按钮特效
-    Friend Sub subAnDtxg(ByVal strAnName)
+    Friend Sub subAnDtxg(ByVal objBut)
         ' The parameter is untyped and late bound, so it must be an object with Left and Top. It
         ' is moved 2 pixels and then back.
-        strAnName.left = strAnName.left + 2
-        strAnName.Top = strAnName.Top + 2
+        objBut.left = objBut.left + 2
+        objBut.Top = objBut.Top + 2
         subSoundPlay("SZ敲金属声.wav")
         ' This runs on the calling thread, so the pause blocks it for its length.
         Thread.Sleep(1)
-        strAnName.Left = strAnName.Left - 2
-        strAnName.Top = strAnName.Top - 2
+        objBut.Left = objBut.Left - 2
+        objBut.Top = objBut.Top - 2
     End Sub
 
     '存取所有默认设置
