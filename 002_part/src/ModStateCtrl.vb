@@ -764,14 +764,8 @@ Module ModStateCtrl
         Dim myDownload As Stream
         Dim strPath As String
         Dim myStreamReader As StreamReader
-        Dim b As Boolean
         '重连检查网络连接
         If My.Computer.Network.IsAvailable = True Then
-            b = True
-        Else
-            b = False
-        End If
-        If b = True Then
             Try
                 myUpload = New WebClient
                 strUrl = strDicWeb & "/data/test.txt"
