@@ -762,14 +762,12 @@ Module ModStateCtrl
         Dim strRevTxt As String
         Dim strUrl As String
         Dim myDownload As Stream
-        Dim strPath As String
         Dim myStreamReader As StreamReader
         '重连检查网络连接
         If My.Computer.Network.IsAvailable = True Then
             Try
                 myUpload = New WebClient
                 strUrl = strDicWeb & "/data/test.txt"
-                strPath = strDicAppl & "\test.txt"
                 myDownload = myUpload.OpenRead(strUrl)
                 myStreamReader = New StreamReader(myDownload)
                 strRevTxt = myStreamReader.ReadLine
