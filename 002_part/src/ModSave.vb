@@ -9,17 +9,16 @@ Module ModSave
     ''' </summary>
     Friend Sub subSaveEdit()
         Dim i As Short
-        Dim intID, sum As Short
-        Dim j, k, z, zh, m As Short
+        Dim intID As Short
+        Dim j, k, z, m As Short
         Dim adapter As OleDbDataAdapter
         Dim command As OleDbCommand
         Dim strCn, strSqla As String
         Dim objCnWz As OleDbConnection
         Dim strMs As DataSet
-        Dim prt As String
         Dim objWz As DataView
         Dim strTabl As String
-        Dim strTimeKl, strKcb, strDoWz As String
+        Dim strTimeKl As String
         Dim strMc As String
         Dim strT As String
         Dim strC As String
@@ -129,7 +128,7 @@ Module ModSave
             ' UBound(arrSoundPz) + 1 entries. File lines past that count are not rewritten.
             dim intsj=Ubound(arrSoundPz,1)
             For i = 0 To intsj
-                Dim strL, strBfJs, strJs, str9 As String
+                Dim strL, strBfJs, strJs As String
                 strL = ""
                 strBfJs = ""
                 strJs = ""
@@ -203,7 +202,7 @@ Module ModSave
                 End If
             Next
             For i = 0 To intsj
-                Dim strL, strBfJs, strJs, str9 As String
+                Dim strL, strBfJs, strJs As String
                 strL = ""
                 strBfJs = ""
                 strJs = ""
@@ -237,7 +236,7 @@ Module ModSave
             intCdlTime = 0
             '保存音乐歌词背景
         ElseIf strDoType = "编辑-歌词-音乐背景" Then
-            Dim strbjpz, strwjm, strwj, strwj1, strbfw, strStr As String
+            Dim strwjm, strwj, strwj1, strbfw, strStr As String
             strwjm = myQcmd.AWMP.URL
             If InStr(strwjm, "http://") > 0 Then
                 j = InStrRev(strwjm, "/")
@@ -259,7 +258,7 @@ Module ModSave
             writerYy = New StreamWriter(strwjm, False, System.Text.Encoding.UTF8)
             Dim intsj As Integer = Ubound(arrSoundPz, 1)
             For i = 0 To intsj
-                Dim strL, strBfJs, strJs, str9, str8 As String
+                Dim strL, strBfJs, strJs, str8 As String
                 str8 = echobgpz(i)
                 strJs = ""
                 strBfJs = ""
@@ -302,7 +301,7 @@ Module ModSave
             intCdlTime = 0
             '保存音乐歌词前景
         ElseIf strDoType = "编辑-歌词-音乐前景" Then
-            Dim strbjpz, strwjm, strwj, strwj1, strbfw, strStr As String
+            Dim strwjm, strwj, strwj1, strbfw, strStr As String
             strwjm = myQcmd.AWMP.URL
             If InStr(strwjm, "http://") > 0 Then
                 j = InStrRev(strwjm, "/")
@@ -324,7 +323,7 @@ Module ModSave
             writerYy = New StreamWriter(strwjm, False, System.Text.Encoding.UTF8)
             Dim intsj As Integer = Ubound(arrSoundPz, 1)
             For i = 0 To intsj
-                Dim strL, strBfJs, strJs, str9, str8 As String
+                Dim strL, strBfJs, strJs, str8 As String
                 str8 = echoqjpz(i)
                 strJs = ""
                 strBfJs = ""
