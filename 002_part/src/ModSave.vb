@@ -491,12 +491,10 @@ Module ModSave
                     End If
                     '保存背景配置
                 Case "编辑-背景"
-                    Dim b As Boolean
                     ' Names under strDicTemp are stored as bare file names, and other paths are
                     ' kept whole. arrBackPz(0).name itself is shortened, not a copy.
                     j = InStr(arrBackPz(0).name, strDicTemp)
-                    b = IIf(j > 0, True, False)
-                    If b Then
+                    If j > 0 Then
                         j = InStrRev(Replace(arrBackPz(0).name, "/", "\"), "\")
                         arrBackPz(0).name = Mid(arrBackPz(0).name, j + 1)
                     End If
@@ -554,9 +552,7 @@ Module ModSave
                         ' Each foreground entry keeps only its file name when it lies under
                         ' strDicTemp, as with the background.
                         j = InStr(arrFronPz(i).name, strDicTemp)
-                        Dim b As Boolean
-                        b = IIf(j > 0, True, False)
-                        If b Then
+                        If j > 0 Then
                             j = InStrRev(Replace(arrFronPz(i).name, "/", "\"), "\")
                             arrFronPz(i).name = Mid(arrFronPz(i).name, j + 1)
                         End If
