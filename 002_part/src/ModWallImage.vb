@@ -38,7 +38,7 @@ Friend Module ModWallImage
         Dim sngK1 As Single, sngK2 As Single, intTemp As Integer, intNum121 As Integer
         Dim intNp2 As Integer, bytREWD As IO.StreamReader
         Dim myStringFormat As StringFormat
-        Dim strYear As String, strWord As String, strConfigLine As String, strLine2 As String, strL As String
+        Dim strSchedule As String, strWord As String, strConfigLine As String, strLine2 As String, strL As String
         Dim sngX1 As Single, sngY1 As Single, sngX2 As Single, sngY2 As Single, sngX3 As Single, sngY3 As Single, sngR As Single
         Dim strFX As String
         Dim intMaxLen As Integer    '最大长度
@@ -386,7 +386,7 @@ Friend Module ModWallImage
             str2 = vbNullString
             Call subReadDataTable(bolQs, str2)
             If bolQs Then
-                strYear = "+"
+                strSchedule = "+"
                 i = funCountString(str2, "#") - 1
                 For j = 1 To i
                     str = funGetString(str2, "#", j)
@@ -398,7 +398,7 @@ Friend Module ModWallImage
                     If Len(str3) > intMaxLen Then
                         intMaxLen = Len(str3)
                     End If
-                    strYear = strYear & strMonthDay & "+" & str3 & "+"
+                    strSchedule = strSchedule & strMonthDay & "+" & str3 & "+"
                 Next j
                 myBrush = New SolidBrush(Color.Cyan)
                 ' The column is as wide as intMaxLen full-width characters, so the longest entry
@@ -413,7 +413,7 @@ Friend Module ModWallImage
                 ' Each entry takes two rows, date then text, 20 px apart from y = 180.
                 For intTemp2 = 0 To i * 2 - 1
                     myPoint = New Point(CInt(intWindowsWidth - sz.Width), 180 + intTemp2 * 20)
-                    myBitmapWork.bitmapGraphics.DrawString(funGetString(strYear, "+", intTemp2 + 1), myFont, myBrush, myPoint)
+                    myBitmapWork.bitmapGraphics.DrawString(funGetString(strSchedule, "+", intTemp2 + 1), myFont, myBrush, myPoint)
                 Next
             End If
             myQcmd.ToolStripProgressBar1.Value = 55
