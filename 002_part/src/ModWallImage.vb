@@ -32,7 +32,7 @@ Friend Module ModWallImage
         Dim myPoint As Point, myPoint1 As Point
         Dim myRectangleEllipse As Rectangle, strEllipseTitle As String, strThesaurus As String
         Dim strLine As String, str As String, str2 As String, str3 As String
-        Dim bolAbnormal As Boolean
+        Dim bolSuccess As Boolean
         Dim arrString() As String, myCollection As Microsoft.VisualBasic.Collection, aryFloat(,) As Single
         Dim intNp As Integer, intEllipseNum As Integer, intEllipseIndex As Integer
         Dim sngK1 As Single, sngK2 As Single, intTemp As Integer, intNum121 As Integer
@@ -59,8 +59,8 @@ Friend Module ModWallImage
         End Try
         ' Fewer than 100 idioms triggers a reload; a False result ends the run with error 056.
         If intUpper < 100 Then
-            bolAbnormal = funGetFourCm(4, 3)
-            If bolAbnormal Then
+            bolSuccess = funGetFourCm(4, 3)
+            If bolSuccess Then
                 intUpper = UBound(arrFourCm)
             Else
                 myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
