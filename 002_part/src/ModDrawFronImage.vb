@@ -8,7 +8,7 @@ Module ModDrawFronImage
         Dim rectPage As RectangleF
         Dim rectFrame As RectangleF
         Dim rectArea As Rectangle
-        Dim lngIndexColor As Byte
+        Dim bytSlashPos As Byte
         Dim bmpOriginal As Bitmap
         Dim sltSize As Size
         Dim gifClass As ClassGif
@@ -30,8 +30,8 @@ Module ModDrawFronImage
         bmpOriginal = Nothing
         ' With no backslash or slash the name is a bare file name in the lesson folder, under a subfolder
         ' named by its first character, e.g. "apple.png" is read from image\a_image\apple.png.
-        lngIndexColor = InStrRev(Replace(arrFronPz(ModSm.intQjLayer).name, "/", "\"), "\")
-        If lngIndexColor = 0 Then
+        bytSlashPos = InStrRev(Replace(arrFronPz(ModSm.intQjLayer).name, "/", "\"), "\")
+        If bytSlashPos = 0 Then
             strMyBheadLetter = Mid(arrFronPz(ModSm.intQjLayer).name, 1, 1)
             If Not System.IO.File.Exists(strDicTemp & "\image\" & strMyBheadLetter & "_image\" & arrFronPz(ModSm.intQjLayer).name) Then
                 bitmapWork.bitmapGraphics.Dispose()
@@ -231,9 +231,9 @@ Module ModDrawFronImage
         Dim bitmapWork As ModSm.bitmapWork
         Dim intSLTlengthX As Short
         Dim intSLTlengthy As Short
-        Dim intPageNumber As Short
+        Dim intPicCount As Short
         Dim bytPageNumber As Byte
-        Dim sngPictrueRow As Single
+        Dim sngPictureRow As Single
         Dim intPicStart As Short
         Dim intPicEnd As Short
         Dim intLayer As Short
@@ -243,7 +243,7 @@ Module ModDrawFronImage
         Dim imgPic As Image = Nothing
         Dim sltPoint As New Point
         Dim sltText As String
-        Dim sltRectangle As Point
+        Dim sltOffset As Point
         Dim sltSize2 As Size
         Dim intPicWidth As Short
         Dim intPicheight As Short
@@ -260,20 +260,20 @@ Module ModDrawFronImage
         bytTextWidth = Int(intSLTlengthy / SLTDX)
         bytPageSize = bytTextLength * bytTextWidth
         ReDim arrSLT(bytPageSize - 1, 2)
-        intPageNumber = collPicture.Count
+        intPicCount = collPicture.Count
         ' Rounds the page count up, so 31 pictures at 15 per page need 3 pages.
-        sngPictrueRow = intPageNumber / bytPageSize
-        If Int(sngPictrueRow) = sngPictrueRow Then
-            bytPageNumber = sngPictrueRow
+        sngPictureRow = intPicCount / bytPageSize
+        If Int(sngPictureRow) = sngPictureRow Then
+            bytPageNumber = sngPictureRow
         Else
-            bytPageNumber = Int(sngPictrueRow) + 1
+            bytPageNumber = Int(sngPictureRow) + 1
         End If
         ' Page numbers start at 1, so page 2 at 15 per page covers indices 15 to 29.
         intPicStart = (intPage - 1) * bytPageSize
         intPicEnd = intPicStart + bytPageSize - 1
         For intLayer = intPicStart To intPicEnd
             ' The last page may be only partly filled.
-            If intLayer + 1 > intPageNumber Then
+            If intLayer + 1 > intPicCount Then
                 Exit For
             End If
             If strDoType = "学习-单词配对" Then
@@ -290,9 +290,9 @@ Module ModDrawFronImage
             sltPoint = funRectArea(intLayer, intSLTlengthX, intSLTlengthy)
             bitmapWork.bitmapGraphics.FillRectangle(Brushes.White, sltPoint.X, sltPoint.Y, SLTDX, SLTDX)
             ' Centres the thumbnail inside its white cell.
-            sltRectangle.X = (SLTDX - sltSize2.Width) / 2
-            sltRectangle.Y = (SLTDX - sltSize2.Height) / 2
-            bitmapWork.bitmapGraphics.DrawImage(imgPic, sltPoint.X + sltRectangle.X, sltPoint.Y + sltRectangle.Y, sltSize2.Width, sltSize2.Height)
+            sltOffset.X = (SLTDX - sltSize2.Width) / 2
+            sltOffset.Y = (SLTDX - sltSize2.Height) / 2
+            bitmapWork.bitmapGraphics.DrawImage(imgPic, sltPoint.X + sltOffset.X, sltPoint.Y + sltOffset.Y, sltSize2.Width, sltSize2.Height)
             ' Released at once, so that the picture's file is not held open.
             imgPic.Dispose()
             ' Each row holds the cell position and its picture entry, indexed from the page start.

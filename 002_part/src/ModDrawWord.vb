@@ -1,7 +1,7 @@
 Module ModDrawWord
 
     Private intCtrlWidth, intCtrlHeight As Int32
-    Private graWordPiture As Graphics = myQcmd.PictureBoxBj1.CreateGraphics
+    Private graWordPicture As Graphics = myQcmd.PictureBoxBj1.CreateGraphics
     Private graWordCtrl As Graphics = myQcmd.PictureBoxBj1.CreateGraphics
     Friend Sub subDrawWord(ByVal intLayerNo As Int32)
 
@@ -207,22 +207,22 @@ Module ModDrawWord
 
 
     End Sub
-    Private Sub subWordChangeColor(ByVal intLaherNo As Int32)
-        Dim myfont As New Font("隶书", Convert.ToInt16(40), FontStyle.Regular)
-        Dim mysize As SizeF = graWordPiture.MeasureString(arrWordPz(0).word, myfont)
+    Private Sub subWordChangeColor(ByVal intLayerNo As Int32)
+        Dim myfont As New Font("隶书", 40, FontStyle.Regular)
+        Dim mysize As SizeF = graWordPicture.MeasureString(arrWordPz(0).word, myfont)
         Dim myX As Single = (WIDTH0 - Convert.ToInt16(mysize.Width)) / 2
 
         Dim mybrush1 As New SolidBrush(Color.FromArgb(255, 255, 255, 255))
         ' A white copy one pixel to the right at y = 4 sits under the coloured text.
-        graWordPiture.DrawString(arrWordPz(0).word, myfont, mybrush1, myX + 1, 4)
+        graWordPicture.DrawString(arrWordPz(0).word, myfont, mybrush1, myX + 1, 4)
         Dim mycolor As Color
 
         Do While True
             Randomize()
             Dim mybrush As New SolidBrush(Color.FromArgb(255, mycolor.R, mycolor.G, mycolor.B))
-            graWordPiture.DrawString(arrWordPz(0).word, myfont, mybrush, myX, arrWordPz(intLaherNo).location.Y)
+            graWordPicture.DrawString(arrWordPz(0).word, myfont, mybrush, myX, arrWordPz(intLayerNo).location.Y)
             System.Threading.Thread.Sleep(200)
-            If intLaherNo > 1 Then Exit Do
+            If intLayerNo > 1 Then Exit Do
         Loop
 
     End Sub
@@ -338,14 +338,14 @@ Module ModDrawWord
 
         Dim myDevice As Graphics = myQcmd.CreateGraphics
         Dim forFontSize As SizeF
-        Dim forFontXszie As Int32
+        Dim forFontXsize As Int32
         forFontSize = myDevice.MeasureString(strWord, forFont)
         ' Slots of arrWordSize: 0 left offset, 1 width, 2 height, 3 font size; the font size is
         ' stored as a whole number.
-        forFontXszie = forFont.Size                      '初次计算文字大小，将之存入数组3号单元格中
+        forFontXsize = forFont.Size                      '初次计算文字大小，将之存入数组3号单元格中
 
 
-        arrWordSize(3) = forFontXszie
+        arrWordSize(3) = forFontXsize
 
         Dim hangshu As Int32
         Dim chName As String
@@ -367,7 +367,7 @@ Module ModDrawWord
 
             Else
                 chFontName = forFont.Name
-                chFontSize = forFontXszie
+                chFontSize = forFontXsize
                 ' Other text shrinks one point at a time down to 7 pt; if none fits, slots 0 to 2
                 ' keep whatever the caller passed in and slot 3 keeps the first size.
                 For i As Int32 = chFontSize To 7 Step -1

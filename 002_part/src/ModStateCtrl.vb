@@ -77,7 +77,7 @@ Module ModStateCtrl
                 myQcmd.显示方式Menu.Checked = False
                 subCancelButton("All")
                 ' In Windows Media Player, playState 3 means playing. Stop is called only then.
-                If myQcmd.AWMP.playState = 3 Then
+                If myQcmd.AWMP.playState = WMPLib.WMPPlayState.wmppsPlaying Then
                     myQcmd.AWMP.Ctlcontrols.stop()
                 End If
             End If
@@ -153,7 +153,7 @@ Module ModStateCtrl
                     myQcmd.ListBoxLb.Enabled = False
                     myQcmd.搜索Text.Enabled = False
                     myQcmd.Height = 541
-                    If myQcmd.AWMP.playState = 3 Then
+                    If myQcmd.AWMP.playState = WMPLib.WMPPlayState.wmppsPlaying Then
                         myQcmd.AWMP.Ctlcontrols.stop()
                     End If
                 Case "编辑-前景"
@@ -162,13 +162,13 @@ Module ModStateCtrl
                     myQcmd.ListBoxLb.Enabled = False
                     myQcmd.搜索Text.Enabled = False
                     myQcmd.Height = 541
-                    If myQcmd.AWMP.playState = 3 Then
+                    If myQcmd.AWMP.playState = WMPLib.WMPPlayState.wmppsPlaying Then
                         myQcmd.AWMP.Ctlcontrols.stop()
                     End If
                 Case "学习-打字识记"
                     myQcmd.显示方式Menu.Checked = False
                     subCancelButton("All")
-                    If myQcmd.AWMP.playState = 3 Then
+                    If myQcmd.AWMP.playState = WMPLib.WMPPlayState.wmppsPlaying Then
                         myQcmd.AWMP.Ctlcontrols.stop()
                     End If
             End Select
@@ -179,7 +179,7 @@ Module ModStateCtrl
     Friend Sub subClearBj()
         Dim strMsg As String
         subThreCancel()
-        If myQcmd.AWMP.playState = 3 Then
+        If myQcmd.AWMP.playState = WMPLib.WMPPlayState.wmppsPlaying Then
             myQcmd.AWMP.Ctlcontrols.stop()
         End If
         If myQcmd.搜索Text.Enabled = True Then
@@ -269,44 +269,44 @@ Module ModStateCtrl
         myQcmd.日程表MenuItem.Image = Nothing
     End Sub
 
-    Friend Sub subSetBookMark(ByVal strMenuName)
-        Dim arrMenuName(24) '综合菜单数组
+    Friend Sub subSetBookMark(ByVal objMenu)
+        Dim arrMenu(24) '综合菜单数组
         Dim i As Short
         ' The two language menus are in the same list as the grade books. Marking any grade book
         ' clears their images, and subEnabledMenu reads those images to decide whether a book is
         ' chosen.
-        arrMenuName(0) = myQcmd.汉语词句Menu
-        arrMenuName(1) = myQcmd.英语词句Menu
-        arrMenuName(2) = myQcmd.综合词汇Menu
-        arrMenuName(3) = myQcmd.一年级Menu
-        arrMenuName(4) = myQcmd.二年级Menu
-        arrMenuName(5) = myQcmd.三年级Menu
-        arrMenuName(6) = myQcmd.四年级Menu
-        arrMenuName(7) = myQcmd.五年级Menu
-        arrMenuName(8) = myQcmd.六年级Menu
-        arrMenuName(9) = myQcmd.七年级上Menu
-        arrMenuName(10) = myQcmd.七年级下Menu
-        arrMenuName(11) = myQcmd.八年级上Menu
-        arrMenuName(12) = myQcmd.八年级下Menu
-        arrMenuName(13) = myQcmd.九年级上Menu
-        arrMenuName(14) = myQcmd.九年级下Menu
-        arrMenuName(15) = myQcmd.高一上Menu
-        arrMenuName(16) = myQcmd.高一下Menu
-        arrMenuName(17) = myQcmd.高二上Menu
-        arrMenuName(18) = myQcmd.高二下Menu
-        arrMenuName(19) = myQcmd.高三上Menu
-        arrMenuName(20) = myQcmd.高三下Menu
-        arrMenuName(21) = myQcmd.高考词汇Menu
-        arrMenuName(22) = myQcmd.考研词汇Menu
-        arrMenuName(23) = myQcmd.考研词组Menu
-        arrMenuName(24) = myQcmd.GRE词汇Menu
-        For i = 0 To UBound(arrMenuName, 1)
+        arrMenu(0) = myQcmd.汉语词句Menu
+        arrMenu(1) = myQcmd.英语词句Menu
+        arrMenu(2) = myQcmd.综合词汇Menu
+        arrMenu(3) = myQcmd.一年级Menu
+        arrMenu(4) = myQcmd.二年级Menu
+        arrMenu(5) = myQcmd.三年级Menu
+        arrMenu(6) = myQcmd.四年级Menu
+        arrMenu(7) = myQcmd.五年级Menu
+        arrMenu(8) = myQcmd.六年级Menu
+        arrMenu(9) = myQcmd.七年级上Menu
+        arrMenu(10) = myQcmd.七年级下Menu
+        arrMenu(11) = myQcmd.八年级上Menu
+        arrMenu(12) = myQcmd.八年级下Menu
+        arrMenu(13) = myQcmd.九年级上Menu
+        arrMenu(14) = myQcmd.九年级下Menu
+        arrMenu(15) = myQcmd.高一上Menu
+        arrMenu(16) = myQcmd.高一下Menu
+        arrMenu(17) = myQcmd.高二上Menu
+        arrMenu(18) = myQcmd.高二下Menu
+        arrMenu(19) = myQcmd.高三上Menu
+        arrMenu(20) = myQcmd.高三下Menu
+        arrMenu(21) = myQcmd.高考词汇Menu
+        arrMenu(22) = myQcmd.考研词汇Menu
+        arrMenu(23) = myQcmd.考研词组Menu
+        arrMenu(24) = myQcmd.GRE词汇Menu
+        For i = 0 To UBound(arrMenu, 1)
             ' The match is by reference with Is, so the caller must pass the menu item itself and
             ' not its text. Anything else clears every mark.
-            If arrMenuName(i) Is strMenuName Then
-                arrMenuName(i).image = New Bitmap(strDicAppl & "/image/Icon/book.gif")
+            If arrMenu(i) Is objMenu Then
+                arrMenu(i).image = New Bitmap(strDicAppl & "/image/Icon/book.gif")
             Else
-                arrMenuName(i).image = Nothing
+                arrMenu(i).image = Nothing
             End If
         Next
     End Sub
@@ -407,36 +407,36 @@ Module ModStateCtrl
     End Sub
 
     '*******设置学习单词查询方式状态*****************
-    Friend Sub subSetCxfsStatus(ByVal strMenuName)
-        Dim arrCxfsName(13)
+    Friend Sub subSetCxfsStatus(ByVal objMenu)
+        Dim arrCxfsMenu(13)
         Dim i As Short
-        arrCxfsName(0) = myQcmd.音码Menu
-        arrCxfsName(1) = myQcmd.词目Menu
-        arrCxfsName(2) = myQcmd.前缀Menu
-        arrCxfsName(3) = myQcmd.词根Menu
-        arrCxfsName(4) = myQcmd.后缀Menu
-        arrCxfsName(5) = myQcmd.词义Menu
-        arrCxfsName(6) = myQcmd.字数Menu
-        arrCxfsName(7) = myQcmd.句子Menu
-        arrCxfsName(8) = myQcmd.叠字Menu
-        arrCxfsName(9) = myQcmd.词性Menu
-        arrCxfsName(10) = myQcmd.分类Menu
-        arrCxfsName(11) = myQcmd.词类Menu
-        arrCxfsName(12) = myQcmd.近义Menu
-        arrCxfsName(13) = myQcmd.反义Menu
-        For i = 0 To UBound(arrCxfsName)
+        arrCxfsMenu(0) = myQcmd.音码Menu
+        arrCxfsMenu(1) = myQcmd.词目Menu
+        arrCxfsMenu(2) = myQcmd.前缀Menu
+        arrCxfsMenu(3) = myQcmd.词根Menu
+        arrCxfsMenu(4) = myQcmd.后缀Menu
+        arrCxfsMenu(5) = myQcmd.词义Menu
+        arrCxfsMenu(6) = myQcmd.字数Menu
+        arrCxfsMenu(7) = myQcmd.句子Menu
+        arrCxfsMenu(8) = myQcmd.叠字Menu
+        arrCxfsMenu(9) = myQcmd.词性Menu
+        arrCxfsMenu(10) = myQcmd.分类Menu
+        arrCxfsMenu(11) = myQcmd.词类Menu
+        arrCxfsMenu(12) = myQcmd.近义Menu
+        arrCxfsMenu(13) = myQcmd.反义Menu
+        For i = 0 To UBound(arrCxfsMenu)
             ' The match is by reference, as in subSetBookMark. Only one query method keeps its
             ' flag.
-            If arrCxfsName(i) Is strMenuName Then
+            If arrCxfsMenu(i) Is objMenu Then
                 Try
                     ' If the flag image fails to load, a message is shown and the menu stays
                     ' without an image. funGetCxfsName then does not count it.
-                    arrCxfsName(i).image = New Bitmap(strDicAppl & "/image/Icon/flag.gif")
+                    arrCxfsMenu(i).image = New Bitmap(strDicAppl & "/image/Icon/flag.gif")
                 Catch ex As Exception
                     MessageBox.Show(ex.Message, "友情提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
             Else
-                arrCxfsName(i).image = Nothing
+                arrCxfsMenu(i).image = Nothing
             End If
         Next
     End Sub
@@ -664,16 +664,16 @@ Module ModStateCtrl
     End Sub
 
     '按钮特效
-    Friend Sub subAnDtxg(ByVal strAnName)
+    Friend Sub subAnDtxg(ByVal objBut)
         ' The parameter is untyped and late bound, so it must be an object with Left and Top. It
         ' is moved 2 pixels and then back.
-        strAnName.left = strAnName.left + 2
-        strAnName.Top = strAnName.Top + 2
+        objBut.left = objBut.left + 2
+        objBut.Top = objBut.Top + 2
         subSoundPlay("SZ敲金属声.wav")
         ' This runs on the calling thread, so the pause blocks it for its length.
         Thread.Sleep(1)
-        strAnName.Left = strAnName.Left - 2
-        strAnName.Top = strAnName.Top - 2
+        objBut.Left = objBut.Left - 2
+        objBut.Top = objBut.Top - 2
     End Sub
 
     '存取所有默认设置
@@ -762,20 +762,12 @@ Module ModStateCtrl
         Dim strRevTxt As String
         Dim strUrl As String
         Dim myDownload As Stream
-        Dim strPath As String
         Dim myStreamReader As StreamReader
-        Dim b As Boolean
         '重连检查网络连接
         If My.Computer.Network.IsAvailable = True Then
-            b = True
-        Else
-            b = False
-        End If
-        If b = True Then
             Try
                 myUpload = New WebClient
                 strUrl = strDicWeb & "/data/test.txt"
-                strPath = strDicAppl & "\test.txt"
                 myDownload = myUpload.OpenRead(strUrl)
                 myStreamReader = New StreamReader(myDownload)
                 strRevTxt = myStreamReader.ReadLine

@@ -32,17 +32,17 @@ Friend Module ModWallImage
         Dim myPoint As Point, myPoint1 As Point
         Dim myRectangleEllipse As Rectangle, strEllipseTitle As String, strThesaurus As String
         Dim strLine As String, str As String, str2 As String, str3 As String
-        Dim bolAbnormal As Boolean
+        Dim bolSuccess As Boolean
         Dim arrString() As String, myCollection As Microsoft.VisualBasic.Collection, aryFloat(,) As Single
         Dim intNp As Integer, intEllipseNum As Integer, intEllipseIndex As Integer
         Dim sngK1 As Single, sngK2 As Single, intTemp As Integer, intNum121 As Integer
         Dim intNp2 As Integer, bytREWD As IO.StreamReader
         Dim myStringFormat As StringFormat
-        Dim strYear As String, strWord As String, strConfigLine As String, strLine2 As String, strL As String
+        Dim strSchedule As String, strWord As String, strConfigLine As String, strLine2 As String, strL As String
         Dim sngX1 As Single, sngY1 As Single, sngX2 As Single, sngY2 As Single, sngX3 As Single, sngY3 As Single, sngR As Single
         Dim strFX As String
         Dim intMaxLen As Integer    '最大长度
-        Dim FileName As String, DirInfo As IO.FileInfo
+        Dim FileName As String, myFileInfo As IO.FileInfo
         Dim intTemp2 As Integer
         Dim strMonthDay As String
         Dim intUpper As Integer
@@ -59,8 +59,8 @@ Friend Module ModWallImage
         End Try
         ' Fewer than 100 idioms triggers a reload; a False result ends the run with error 056.
         If intUpper < 100 Then
-            bolAbnormal = funGetFourCm(4, 3)
-            If bolAbnormal Then
+            bolSuccess = funGetFourCm(4, 3)
+            If bolSuccess Then
                 intUpper = UBound(arrFourCm)
             Else
                 myQcmd.LabTpts.Image = Image.FromFile(strDicAppl & "/image/Icon/常用图片/RQ动态手指.gif")
@@ -386,7 +386,7 @@ Friend Module ModWallImage
             str2 = vbNullString
             Call subReadDataTable(bolQs, str2)
             If bolQs Then
-                strYear = "+"
+                strSchedule = "+"
                 i = funCountString(str2, "#") - 1
                 For j = 1 To i
                     str = funGetString(str2, "#", j)
@@ -398,7 +398,7 @@ Friend Module ModWallImage
                     If Len(str3) > intMaxLen Then
                         intMaxLen = Len(str3)
                     End If
-                    strYear = strYear & strMonthDay & "+" & str3 & "+"
+                    strSchedule = strSchedule & strMonthDay & "+" & str3 & "+"
                 Next j
                 myBrush = New SolidBrush(Color.Cyan)
                 ' The column is as wide as intMaxLen full-width characters, so the longest entry
@@ -413,7 +413,7 @@ Friend Module ModWallImage
                 ' Each entry takes two rows, date then text, 20 px apart from y = 180.
                 For intTemp2 = 0 To i * 2 - 1
                     myPoint = New Point(CInt(intWindowsWidth - sz.Width), 180 + intTemp2 * 20)
-                    myBitmapWork.bitmapGraphics.DrawString(funGetString(strYear, "+", intTemp2 + 1), myFont, myBrush, myPoint)
+                    myBitmapWork.bitmapGraphics.DrawString(funGetString(strSchedule, "+", intTemp2 + 1), myFont, myBrush, myPoint)
                 Next
             End If
             myQcmd.ToolStripProgressBar1.Value = 55
@@ -459,8 +459,8 @@ ESTL1:
                     intCdlTime = 0
                 End If
             Else
-                DirInfo = New FileInfo(strFilePath)
-                If DirInfo.Length < 10 Then     '10字节
+                myFileInfo = New FileInfo(strFilePath)
+                If myFileInfo.Length < 10 Then     '10字节
                     GoTo ESTL1
                 End If
             End If
@@ -556,7 +556,7 @@ ESTL1:
         Dim str14 As String, str15 As String
         Dim strZr As String
         Dim bolSuccess As Boolean
-        Dim col账号时间 As Microsoft.VisualBasic.Collection
+        Dim colWords As Microsoft.VisualBasic.Collection
         intNum = Int(Rnd() * 3 + 3)
         strBlank = " "
         strSql = "select CM,CY from yyck0 where (len(CM)= " & CStr(intNum) & " and instr(CM,'" & strBlank & "' ) = 0 )"
@@ -580,12 +580,12 @@ ESTL1:
         Else
             Return Nothing
         End If
-        col账号时间 = New Microsoft.VisualBasic.Collection
+        colWords = New Microsoft.VisualBasic.Collection
         Do
             Randomize()
             intA = CShort(Int(Rnd() * intNums))
             strWd20 = strArr1197(intA)
-            col账号时间.Add(strWd20 & Space(2) & funStringJm(2, strArr1198(intA)), Nothing, Nothing, Nothing)
+            colWords.Add(strWd20 & Space(2) & funStringJm(2, strArr1198(intA)), Nothing, Nothing, Nothing)
 
             ' A candidate takes the picked word's letter at this position; a match means it
             ' differs only there. E.g. "cat" at position 1 matches "bat" and "hat".
@@ -604,24 +604,24 @@ ESTL1:
                     ' Text comparison ignores case, while the Binary check above skips only the
                     ' exact word, so a case variant also counts.
                     If StrComp(strC, strWd20, CompareMethod.Text) = 0 Then
-                        col账号时间.Add(strZr & Space(2) & funStringJm(2, strArr1198(shi)), Nothing, Nothing, Nothing)
+                        colWords.Add(strZr & Space(2) & funStringJm(2, strArr1198(shi)), Nothing, Nothing, Nothing)
                     End If
                 End If
-                If col账号时间.Count() >= 6 Then Exit For
+                If colWords.Count() >= 6 Then Exit For
             Next shi
-            If col账号时间.Count() >= 6 Then Exit Do
+            If colWords.Count() >= 6 Then Exit Do
             ' Fewer than six: discard and retry with a new word and position; there is no retry
             ' limit.
-            col账号时间.Clear()
+            colWords.Clear()
         Loop
         strArr1197 = Nothing
         strArr1198 = Nothing
 
         strJFS = ""
-        For shi = 1 To col账号时间.Count()
-            strJFS = strJFS & col账号时间(shi) & vbCrLf
+        For shi = 1 To colWords.Count()
+            strJFS = strJFS & colWords(shi) & vbCrLf
         Next shi
-        col账号时间.Clear()
+        colWords.Clear()
         funGetXsDc = strJFS
     End Function
 End Module
