@@ -35,7 +35,7 @@ Friend Module ModWallImage
         Dim bolSuccess As Boolean
         Dim arrString() As String, myCollection As Microsoft.VisualBasic.Collection, aryFloat(,) As Single
         Dim intNp As Integer, intEllipseNum As Integer, intEllipseIndex As Integer
-        Dim sngK1 As Single, sngK2 As Single, intTemp As Integer, intNum121 As Integer
+        Dim sngK1 As Single, sngK2 As Single, intTemp As Integer, intBubbleCount As Integer
         Dim intNp2 As Integer, bytREWD As IO.StreamReader
         Dim myStringFormat As StringFormat
         Dim strSchedule As String, strWord As String, strConfigLine As String, strLine2 As String, strL As String
@@ -196,7 +196,7 @@ Friend Module ModWallImage
             myStringFormat = New StringFormat
             myStringFormat.LineAlignment = StringAlignment.Center
             strFX = vbNullString
-            intNum121 = 10
+            intBubbleCount = 10
             ReDim aryFloat(i - 1, 1)
             myQcmd.ToolStripProgressBar1.Value = 25
             Randomize()
@@ -211,15 +211,15 @@ Friend Module ModWallImage
                 '........绘制文字
                 myBitmapWork.bitmapGraphics.DrawString(str, myFont, myBrush, _
                     myRectangleEllipse, myStringFormat)
-                ' intNum121 starts at 10, so the first bubble picks a direction, then a new one
+                ' intBubbleCount starts at 10, so the first bubble picks a direction, then a new one
                 ' every five bubbles. Int(Rnd * 10) above 5 (6 to 9) gives "Y", right, four times
                 ' in ten; otherwise "Z", left.
-                If intNum121 >= 5 Then
-                    intNum121 = 0
+                If intBubbleCount >= 5 Then
+                    intBubbleCount = 0
                     intTemp = CInt(Int(Rnd() * 10))
                     strFX = IIf(intTemp > 5, "Y", "Z")
                 End If
-                intNum121 = intNum121 + 1
+                intBubbleCount = intBubbleCount + 1
                 If strFX = "Y" Then
                     sngX3 = sngX1 + Rnd() * 1.732 * sngR
                 Else
@@ -547,13 +547,12 @@ ESTL1:
     Public Function funGetXsDc() As String
         ' Picks a random word of 3 to 5 letters without spaces, then gathers words that differ
         ' from it at one chosen position, until six "word  meaning" lines are collected.
-        Dim strArr1197() As String, strArr1198() As String
+        Dim strWords() As String, strMeanings() As String
         Randomize()
         Dim intNum As Short, shi As Short, intNums As Short, intA As Short, intB As Short
-        Dim strWd20 As String
+        Dim strPicked As String
         Dim strBlank As String
         Dim strC As String, strJFS As String
-        Dim str14 As String, str15 As String
         Dim strZr As String
         Dim bolSuccess As Boolean
         Dim colWords As Microsoft.VisualBasic.Collection
@@ -565,18 +564,16 @@ ESTL1:
         If bolSuccess Then
             intNums = CShort(myTableQt.Rows.Count())
             ' Zero rows leave empty arrays, and the pick below then raises.
-            ReDim strArr1197(intNums - 1), strArr1198(intNums - 1)
+            ReDim strWords(intNums - 1), strMeanings(intNums - 1)
             For shi = 0 To intNums - 1
                 myRowQt = myTableQt.Rows(shi)
-                str14 = myRowQt(0)
-                str15 = myRowQt(1)
-                strArr1197(shi) = str14
-                strArr1198(shi) = str15
+                strWords(shi) = myRowQt(0)
+                strMeanings(shi) = myRowQt(1)
             Next shi
             myTableQt.Dispose()
             myRowQt.Delete()
             ' Sorts words and meanings together by word, keeping each pair aligned.
-            Array.Sort(strArr1197, strArr1198)
+            Array.Sort(strWords, strMeanings)
         Else
             Return Nothing
         End If
@@ -584,27 +581,27 @@ ESTL1:
         Do
             Randomize()
             intA = CShort(Int(Rnd() * intNums))
-            strWd20 = strArr1197(intA)
-            colWords.Add(strWd20 & Space(2) & funStringJm(2, strArr1198(intA)), Nothing, Nothing, Nothing)
+            strPicked = strWords(intA)
+            colWords.Add(strPicked & Space(2) & funStringJm(2, strMeanings(intA)), Nothing, Nothing, Nothing)
 
             ' A candidate takes the picked word's letter at this position; a match means it
             ' differs only there. E.g. "cat" at position 1 matches "bat" and "hat".
             intA = CShort(Int(Rnd() * intNum) + 1)
             For shi = 0 To intNums - 1
-                strZr = strArr1197(shi)     '做比较
+                strZr = strWords(shi)     '做比较
                 strC = ""
-                If StrComp(strZr, strWd20, CompareMethod.Binary) <> 0 Then
+                If StrComp(strZr, strPicked, CompareMethod.Binary) <> 0 Then
                     For intB = 1 To intNum
                         If intB <> intA Then
                             strC = strC & Mid(strZr, intB, 1)
                         Else
-                            strC = strC & Mid(strWd20, intA, 1)
+                            strC = strC & Mid(strPicked, intA, 1)
                         End If
                     Next intB
                     ' Text comparison ignores case, while the Binary check above skips only the
                     ' exact word, so a case variant also counts.
-                    If StrComp(strC, strWd20, CompareMethod.Text) = 0 Then
-                        colWords.Add(strZr & Space(2) & funStringJm(2, strArr1198(shi)), Nothing, Nothing, Nothing)
+                    If StrComp(strC, strPicked, CompareMethod.Text) = 0 Then
+                        colWords.Add(strZr & Space(2) & funStringJm(2, strMeanings(shi)), Nothing, Nothing, Nothing)
                     End If
                 End If
                 If colWords.Count() >= 6 Then Exit For
@@ -614,8 +611,8 @@ ESTL1:
             ' limit.
             colWords.Clear()
         Loop
-        strArr1197 = Nothing
-        strArr1198 = Nothing
+        strWords = Nothing
+        strMeanings = Nothing
 
         strJFS = ""
         For shi = 1 To colWords.Count()
