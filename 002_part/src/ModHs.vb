@@ -1011,7 +1011,7 @@ Module ModHs
     End Function
 
     Private Function funRotate0_90(ByVal img As Image, ByVal degree As Integer) As Image
-        Dim angle As Double = degree / 180.0 * 3.14159265
+        Dim angle As Double = degree / 180.0 * PI
         Dim width1, height1 As Integer
         width1 = img.Width * Math.Cos(angle) + img.Height * Math.Sin(angle)
         height1 = img.Width * Math.Sin(angle) + img.Height * Math.Cos(angle)
@@ -1025,7 +1025,7 @@ Module ModHs
     End Function
 
     Private Function funRotate90_180(ByVal img As Image, ByVal degree As Integer) As Image
-        Dim angle As Double = (degree - 90) / 180.0 * 3.14159265
+        Dim angle As Double = (degree - 90) / 180.0 * PI
         Dim width1, height1 As Integer
         width1 = img.Width * Math.Cos(angle) + img.Height * Math.Sin(angle)
         height1 = img.Width * Math.Sin(angle) + img.Height * Math.Cos(angle)
@@ -1039,7 +1039,7 @@ Module ModHs
     End Function
 
     Private Function funRotate180_270(ByVal img As Image, ByVal degree As Integer) As Image
-        Dim angle As Double = (degree - 180) / 180.0 * 3.14159265
+        Dim angle As Double = (degree - 180) / 180.0 * PI
         Dim width1, height1 As Integer
         width1 = img.Width * Math.Cos(angle) + img.Height * Math.Sin(angle)
         height1 = img.Width * Math.Sin(angle) + img.Height * Math.Cos(angle)
@@ -1053,7 +1053,7 @@ Module ModHs
     End Function
 
     Private Function funRotate270_360(ByVal img As Image, ByVal degree As Integer) As Image
-        Dim angle As Double = (degree - 270) / 180.0 * 3.14159265
+        Dim angle As Double = (degree - 270) / 180.0 * PI
         Dim width1, height1 As Integer
         width1 = img.Width * Math.Cos(angle) + img.Height * Math.Sin(angle)
         height1 = img.Width * Math.Sin(angle) + img.Height * Math.Cos(angle)
