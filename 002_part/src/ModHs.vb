@@ -17,13 +17,11 @@ Module ModHs
         Dim cp As Process
         Dim cProcess As Process() = Process.GetProcesses()
         For Each cp In cProcess
-            Dim cId As String = cp.Id.ToString
             If cp.ProcessName = cProcessName Then
 
                 Select Case cFanshi
                     Case "Kill"
-                        Dim nid As Integer = Integer.Parse(cId)
-                        Dim myclose As Process = Process.GetProcessById(nid)
+                        Dim myclose As Process = Process.GetProcessById(cp.Id)
                         Try
                             myclose.Kill()
                             myclose.Close()
