@@ -6,8 +6,6 @@ Module main
     ''' </summary>
     <STAThread()> _
     Public Sub Main()
-        Dim _ProcessCount As Integer
-        _ProcessCount = System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName).Length
         ' The lookup is by process name and includes this process, so a count above one means
         ' another copy is running. Any other program whose executable has the same name also
         ' counts.
