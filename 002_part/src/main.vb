@@ -24,7 +24,7 @@ Module main
         ' gets a separate copy.
         strDicTemp = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache)
         strDicTemp += "/Mshnxp"
-        Dim strImage As String = strDicTemp + "\ysimage"
+        Dim strYsImage As String = strDicTemp + "\ysimage"
         ' Each of these nine names is added under both \ysimage and \image, for example
         ' Mshnxp\ysimage\C_image and Mshnxp\image\C_image.
         Dim strCImg As String = "\C_image"
@@ -36,9 +36,7 @@ Module main
         Dim strWImg As String = "\W_image"
         Dim strXImg As String = "\X_image"
         Dim strZImg As String = "\Z_image"
-        ' strmusic holds the \image path and strAudio holds the \music path. The code below uses
-        ' these values as written.
-        Dim strmusic As String = strDicTemp + "\image"
+        Dim strImage As String = strDicTemp + "\image"
         Dim strAudio As String = strDicTemp + "\music"
         Dim strData As String = strDicTemp + "\data"
         ' On first run the whole tree is built: 1 root, 2 image parents with 9 subfolders each,
@@ -46,7 +44,7 @@ Module main
         If Not System.IO.Directory.Exists(strDicTemp) Then '如文件及指定文件夹不存在
             Try
                 System.IO.Directory.CreateDirectory(strDicTemp)
-                System.IO.Directory.CreateDirectory(strImage)
+                System.IO.Directory.CreateDirectory(strYsImage)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\ysimage" + strCImg)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\ysimage" + strDImg)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\ysimage" + strRImg)
@@ -56,7 +54,7 @@ Module main
                 System.IO.Directory.CreateDirectory(strDicTemp + "\ysimage" + strWImg)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\ysimage" + strXImg)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\ysimage" + strZImg)
-                System.IO.Directory.CreateDirectory(strmusic)
+                System.IO.Directory.CreateDirectory(strImage)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\image" + strCImg)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\image" + strDImg)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\image" + strRImg)
@@ -81,8 +79,8 @@ Module main
             ' The root already exists, so only the missing parts are rebuilt. A missing parent
             ' gets all nine of its subfolders, and an existing parent gets only the subfolders it
             ' lacks.
-            If Not System.IO.Directory.Exists(strImage) Then
-                System.IO.Directory.CreateDirectory(strImage)
+            If Not System.IO.Directory.Exists(strYsImage) Then
+                System.IO.Directory.CreateDirectory(strYsImage)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\ysimage" + strCImg)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\ysimage" + strDImg)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\ysimage" + strRImg)
@@ -103,8 +101,8 @@ Module main
                 If Not System.IO.Directory.Exists(strDicTemp + "\ysimage" + strXImg) Then System.IO.Directory.CreateDirectory(strDicTemp + "\ysimage" + strXImg)
                 If Not System.IO.Directory.Exists(strDicTemp + "\ysimage" + strZImg) Then System.IO.Directory.CreateDirectory(strDicTemp + "\ysimage" + strZImg)
             End If
-            If Not System.IO.Directory.Exists(strmusic) Then
-                System.IO.Directory.CreateDirectory(strmusic)
+            If Not System.IO.Directory.Exists(strImage) Then
+                System.IO.Directory.CreateDirectory(strImage)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\image" + strCImg)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\image" + strDImg)
                 System.IO.Directory.CreateDirectory(strDicTemp + "\image" + strRImg)
