@@ -422,19 +422,13 @@ Module ModDataGrid
                     myQcmd.提示Status.Text = "提示：此处为只读！"
                     intCdlTime = 0
                 Else
-                    Dim R As String
-                    Dim G As String
-                    Dim B As String
                     Dim image1 As Image
                     Dim result1 As DialogResult
                     result1 = myQcmd.ColorDialog1.ShowDialog()
                     If (result1 = DialogResult.OK) Then
                         ' The colour is rebuilt with alpha forced to 255, e.g. a pick of R=255,
                         ' G=128, B=0 gives FromArgb(255, 255, 128, 0).
-                        R = myQcmd.ColorDialog1.Color.R.ToString
-                        G = myQcmd.ColorDialog1.Color.G.ToString
-                        B = myQcmd.ColorDialog1.Color.B.ToString
-                        arrBackPz(intLayerNo).color1 = Color.FromArgb(Byte.MaxValue, CInt(R), CInt(G), CInt(B))
+                        arrBackPz(intLayerNo).color1 = Color.FromArgb(Byte.MaxValue, myQcmd.ColorDialog1.Color.R, myQcmd.ColorDialog1.Color.G, myQcmd.ColorDialog1.Color.B)
 
                         myQcmd.DataGridView1.Rows(intLayerNo).Cells("colorBack").Style.BackColor = myQcmd.ColorDialog1.Color
                         ' Setting the name to "color" makes the layer pass the name test in
@@ -457,19 +451,13 @@ Module ModDataGrid
                     myQcmd.提示Status.Text = "提示：此处为只读！"
                     intCdlTime = 0
                 Else
-                    Dim R As String
-                    Dim G As String
-                    Dim B As String
                     Dim image1 As Image
                     Dim result1 As DialogResult
                     result1 = myQcmd.ColorDialog1.ShowDialog()
                     If (result1 = DialogResult.OK) Then
-                        R = myQcmd.ColorDialog1.Color.R.ToString
-                        G = myQcmd.ColorDialog1.Color.G.ToString
-                        B = myQcmd.ColorDialog1.Color.B.ToString
                         ' The foreground colour here is color2 of the background layer; it does
                         ' not touch arrFronPz.
-                        arrBackPz(intLayerNo).color2 = Color.FromArgb(Byte.MaxValue, CInt(R), CInt(G), CInt(B))
+                        arrBackPz(intLayerNo).color2 = Color.FromArgb(Byte.MaxValue, myQcmd.ColorDialog1.Color.R, myQcmd.ColorDialog1.Color.G, myQcmd.ColorDialog1.Color.B)
 
                         myQcmd.DataGridView1.Rows(intLayerNo).Cells("colorFron").Style.BackColor = myQcmd.ColorDialog1.Color
                         arrBackPz(intLayerNo).name = "color"
