@@ -264,7 +264,6 @@ Module ModDataGrid
     Friend Sub subShowNearImage(ByVal strFB As String, ByVal intLayerNo As Integer)
         Dim bolPzNo As Boolean
         Dim strPzName As String
-        Dim image0 As Image
         Dim intPoint As Integer
 
         strPzName = Nothing
@@ -285,8 +284,7 @@ Module ModDataGrid
         '无配置图片时显示默认底图
         If bolPzNo = False Then
             intBjLayer = 0
-            image0 = New Bitmap(strDicAppl & "/image/Icon/常用图片/CJ灯光舞台.jpg")
-            arrBackPz(intBjLayer).image = image0
+            arrBackPz(intBjLayer).image = New Bitmap(strDicAppl & "/image/Icon/常用图片/CJ灯光舞台.jpg")
         End If
 
         ' "B" means only the background is resolved. Any other value also walks the foreground
