@@ -483,7 +483,7 @@ Module ModHs
                         Dim nMaxNum As Integer
                         nMaxNum = filein.Read(data, 0, 100)
                         ss.Write(data, 0, nMaxNum)
-                        total += CLng(nMaxNum)
+                        total += nMaxNum
                     End While
                     ss.Close()
                     filein.Close()
@@ -504,7 +504,7 @@ Module ModHs
                         Dim nMaxNum As Integer
                         nMaxNum = filein.Read(data, 0, 100)
                         ds.Write(data, 0, nMaxNum)
-                        total += CLng(nMaxNum)
+                        total += nMaxNum
                     End While
                     ds.Close()
                     fileout.Close()
