@@ -365,8 +365,7 @@ Module ModHs
         x = funIndexString(c1, c2, n1)
         y = funIndexString(c1, c2, n1 + 1)
         If x > 0 And y > 0 Then
-            Dim strWord As String = Mid(c1, x + 1, y - x - 1)
-            Return strWord
+            Return Mid(c1, x + 1, y - x - 1)
         Else
             Return Nothing
         End If
