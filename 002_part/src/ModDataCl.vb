@@ -57,16 +57,16 @@ Module ModDataCl
     '获取已有数据
     Public Sub setListBoxData()
         Dim arrList() As String
-        Dim j As Boolean
+        Dim bolOk As Boolean
         Dim ie As Integer
         ModSm.strCQ = "CM"
         If ModSm.myQcmd.原始词库Menu.Checked Then
             '开始连接
-            j = funDataJoin(ModSm.strDictBook & ".mdb", ModSm.strDictBook, "YOUR_DB_PASSWORD" & ModSm.strDictBook, 0, ModSm.strCQ)
+            bolOk = funDataJoin(ModSm.strDictBook & ".mdb", ModSm.strDictBook, "YOUR_DB_PASSWORD" & ModSm.strDictBook, 0, ModSm.strCQ)
         Else
-            j = funDataJoin("hyck0.mdb", "hyck1", "YOUR_DB_PASSWORDhyck0", 0, ModSm.strCQ)
+            bolOk = funDataJoin("hyck0.mdb", "hyck1", "YOUR_DB_PASSWORDhyck0", 0, ModSm.strCQ)
         End If
-        If j = False Then
+        If bolOk = False Then
             ModSm.myQcmd.提示Status.Text = "查到的总记录数为：0"
             ModSm.myQcmd.结果词库Menu.Enabled = False
             ModSm.myQcmd.ListBoxLb.DataSource = Nothing
@@ -75,9 +75,9 @@ Module ModDataCl
             Exit Sub
         End If
         ModSm.myQcmd.ToolStripProgressBar1.Value = 60
-        j = funGetListArray(arrList)
+        bolOk = funGetListArray(arrList)
         ModSm.myQcmd.ToolStripProgressBar1.Value = 80
-        If j Then
+        If bolOk Then
             ' DataSource must be cleared before Items.Clear, since Windows Forms will not change
             ' Items while a data source is bound.
             ModSm.myQcmd.ListBoxLb.DataSource = Nothing
