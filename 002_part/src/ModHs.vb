@@ -145,7 +145,7 @@ Module ModHs
         End Try
 
     End Function
-    Function subGetSycm() As Integer
+    Function funGetSycm() As Integer
         Dim FileName As String = strDicAppl & "\data\sycm0.db"
         If File.Exists(FileName) Then
             Dim fs As New StreamReader(FileName)
