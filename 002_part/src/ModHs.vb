@@ -17,13 +17,11 @@ Module ModHs
         Dim cp As Process
         Dim cProcess As Process() = Process.GetProcesses()
         For Each cp In cProcess
-            Dim cId As String = cp.Id.ToString
             If cp.ProcessName = cProcessName Then
 
                 Select Case cFanshi
                     Case "Kill"
-                        Dim nid As Integer = Integer.Parse(cId)
-                        Dim myclose As Process = Process.GetProcessById(nid)
+                        Dim myclose As Process = Process.GetProcessById(cp.Id)
                         Try
                             myclose.Kill()
                             myclose.Close()
@@ -147,7 +145,7 @@ Module ModHs
         End Try
 
     End Function
-    Function subGetSycm() As Integer
+    Function funGetSycm() As Integer
         Dim FileName As String = strDicAppl & "\data\sycm0.db"
         If File.Exists(FileName) Then
             Dim fs As New StreamReader(FileName)
@@ -367,8 +365,7 @@ Module ModHs
         x = funIndexString(c1, c2, n1)
         y = funIndexString(c1, c2, n1 + 1)
         If x > 0 And y > 0 Then
-            Dim strWord As String = Mid(c1, x + 1, y - x - 1)
-            Return strWord
+            Return Mid(c1, x + 1, y - x - 1)
         Else
             Return Nothing
         End If
@@ -485,7 +482,7 @@ Module ModHs
                         Dim nMaxNum As Integer
                         nMaxNum = filein.Read(data, 0, 100)
                         ss.Write(data, 0, nMaxNum)
-                        total += CLng(nMaxNum)
+                        total += nMaxNum
                     End While
                     ss.Close()
                     filein.Close()
@@ -506,7 +503,7 @@ Module ModHs
                         Dim nMaxNum As Integer
                         nMaxNum = filein.Read(data, 0, 100)
                         ds.Write(data, 0, nMaxNum)
-                        total += CLng(nMaxNum)
+                        total += nMaxNum
                     End While
                     ds.Close()
                     fileout.Close()
@@ -1011,7 +1008,7 @@ Module ModHs
     End Function
 
     Private Function funRotate0_90(ByVal img As Image, ByVal degree As Integer) As Image
-        Dim angle As Double = degree / 180.0 * 3.14159265
+        Dim angle As Double = degree / 180.0 * PI
         Dim width1, height1 As Integer
         width1 = img.Width * Math.Cos(angle) + img.Height * Math.Sin(angle)
         height1 = img.Width * Math.Sin(angle) + img.Height * Math.Cos(angle)
@@ -1025,7 +1022,7 @@ Module ModHs
     End Function
 
     Private Function funRotate90_180(ByVal img As Image, ByVal degree As Integer) As Image
-        Dim angle As Double = (degree - 90) / 180.0 * 3.14159265
+        Dim angle As Double = (degree - 90) / 180.0 * PI
         Dim width1, height1 As Integer
         width1 = img.Width * Math.Cos(angle) + img.Height * Math.Sin(angle)
         height1 = img.Width * Math.Sin(angle) + img.Height * Math.Cos(angle)
@@ -1039,7 +1036,7 @@ Module ModHs
     End Function
 
     Private Function funRotate180_270(ByVal img As Image, ByVal degree As Integer) As Image
-        Dim angle As Double = (degree - 180) / 180.0 * 3.14159265
+        Dim angle As Double = (degree - 180) / 180.0 * PI
         Dim width1, height1 As Integer
         width1 = img.Width * Math.Cos(angle) + img.Height * Math.Sin(angle)
         height1 = img.Width * Math.Sin(angle) + img.Height * Math.Cos(angle)
@@ -1053,7 +1050,7 @@ Module ModHs
     End Function
 
     Private Function funRotate270_360(ByVal img As Image, ByVal degree As Integer) As Image
-        Dim angle As Double = (degree - 270) / 180.0 * 3.14159265
+        Dim angle As Double = (degree - 270) / 180.0 * PI
         Dim width1, height1 As Integer
         width1 = img.Width * Math.Cos(angle) + img.Height * Math.Sin(angle)
         height1 = img.Width * Math.Sin(angle) + img.Height * Math.Cos(angle)
