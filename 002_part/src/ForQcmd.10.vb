@@ -197,7 +197,7 @@ subHlZt: '回落状态停止
                 bolShowPictureStop = False
                 myQcmd.BackgroundWorkerShow.RunWorkerAsync()
             End If
-            subDefaulBack()
+            subDefaultBack()
             myQcmd.Label2.Visible = False
             查询方式Menu.Enabled = True
             学习Menu.Enabled = True
@@ -524,7 +524,7 @@ subHlZt: '回落状态停止
                 课程表MenuItem_Click(sender, e)
             Case "工具-日程表"
                 DataGridView1.CancelEdit()
-                日程表ToolStripMenuItem_Click(sender, e)
+                日程表MenuItem_Click(sender, e)
             Case Else
                 ' 放弃裁切
                 Try

@@ -476,7 +476,7 @@ Partial Public Class ForQcmd
         intCdlTime = 0.0#
     End Sub
     '
-    Private Sub 日程表ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 日程表MenuItem.Click
+    Private Sub 日程表MenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 日程表MenuItem.Click
         '1.更改状态条内容、禁用有关菜单
         strDoType = "工具-日程表"
         TreeView1.Enabled = False

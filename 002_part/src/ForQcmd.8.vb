@@ -198,7 +198,7 @@ Partial Public Class ForQcmd
             前景Menu.Enabled = True
             subModifConfig("multimedia-True", 3)
         Else
-            subDefaulBack()
+            subDefaultBack()
             显示方式Menu.Checked = True
             文字Menu.Enabled = False
             声音Menu.Enabled = False

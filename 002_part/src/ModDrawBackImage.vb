@@ -1147,7 +1147,7 @@ Module ModDrawBackImage
             Dim vsv As String, ckw As Boolean
             Dim cc As Short, jbPzZw As String, webPath As String, newName As String
             vsv = myRowQt(3).ToString
-            ' An empty record, or any exception while parsing, falls back to subDefaulBack, which
+            ' An empty record, or any exception while parsing, falls back to subDefaultBack, which
             ' overwrites every field set so far.
             If Len(vsv) > 0 Then
                 '文件地址
@@ -1198,15 +1198,15 @@ Module ModDrawBackImage
                 '图片特殊效果
                 arrBackPz(0).tcWay = funGetString(vsv, "|", 7)
             Else
-                subDefaulBack()
+                subDefaultBack()
             End If
         Catch exErr As Exception
-            subDefaulBack()
+            subDefaultBack()
         End Try
 
     End Sub
     '----------------------------------------------------------------------------------------------------------------------
-    '子程序名称：subDefaulBack
+    '子程序名称：subDefaultBack
     '子程序目的：预设背景
     '建立日期：2011-02-05
     '更改日期：2011-02-05
@@ -1214,7 +1214,7 @@ Module ModDrawBackImage
     '数据说明：
     '变量名     ：用途
     '-------------------------------------------------------------
-    Friend Sub subDefaulBack()
+    Friend Sub subDefaultBack()
         arrBackPz(0).name = "CW光影之三.jpg"  '预设背景名称
         ' When this is called from the handler in subGetBackPz, an exception thrown here is not
         ' caught there.

@@ -100,7 +100,7 @@ Module ModShowList
         myQcmd.AWMP.URL = ""
         '5.背景配置 BJ（第3列），由 subGetBackPz 从 myRowQt(3) 读出
         If rowPz Is Nothing Then
-            subDefaulBack()
+            subDefaultBack()
         Else
             myRowQt = rowPz
             subGetBackPz()
