@@ -115,9 +115,9 @@ Public Class GameTests
     <Fact>
     Public Sub ACompletedChainCountsItsIdiomsOnce()
         PlayChain(Sub(frm)
+            Dim intScore As Integer = Ui(Function() CInt(Value(frm, "intBcjf")))
             Ui(Sub() PutOnHead(frm, "arrWord", 0))
             WaitUntil(Function() UBound(Value(frm, "arrSnake")) >= 1)
-            Dim intScore As Integer = Ui(Function() CInt(Value(frm, "intBcjf")))
             GetNextTiles(frm, "接龙完毕")
             WaitUntil(Function() Val(Value(frm, "intOutWay")) = 3)
             Threading.Thread.Sleep(500)   'ten passes of the game loop
