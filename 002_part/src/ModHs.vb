@@ -423,7 +423,7 @@ Module ModHs
     Function funDcsfJmzfc(ByVal MyData As String, ByVal MyPassword As String, ByVal intWay As Byte) As String
         Dim i64 As String = ""
         Dim myTestVector() As Byte = {18, &H34, &H56, &H78, &H90, &HAB, &HCD, &HEF}
-        Dim tripleDES As DESCryptoServiceProvider = New DESCryptoServiceProvider
+        Dim desProvider As DESCryptoServiceProvider = New DESCryptoServiceProvider
 
         Select Case intWay
             Case 1
@@ -431,7 +431,7 @@ Module ModHs
                 Dim src() As Byte = System.Text.Encoding.UTF8.GetBytes(MyData)
 
                 Dim ms As New MemoryStream
-                Dim cs As CryptoStream = New CryptoStream(ms, tripleDES.CreateEncryptor(key1, myTestVector), CryptoStreamMode.Write)
+                Dim cs As CryptoStream = New CryptoStream(ms, desProvider.CreateEncryptor(key1, myTestVector), CryptoStreamMode.Write)
                 cs.Write(src, 0, src.Length)
                 cs.FlushFinalBlock()
                 i64 = Convert.ToBase64String(ms.ToArray)
@@ -440,7 +440,7 @@ Module ModHs
                 Dim key() As Byte = System.Text.Encoding.Default.GetBytes(MyPassword)
                 Dim myEncryptBytes As Byte() = Convert.FromBase64String(MyData)
                 Dim ms As New MemoryStream
-                Dim cs As CryptoStream = New CryptoStream(ms, tripleDES.CreateDecryptor(key, myTestVector), CryptoStreamMode.Write)
+                Dim cs As CryptoStream = New CryptoStream(ms, desProvider.CreateDecryptor(key, myTestVector), CryptoStreamMode.Write)
 
                 cs.Write(myEncryptBytes, 0, myEncryptBytes.Length)
 
@@ -458,7 +458,7 @@ Module ModHs
         Dim total As Long
         Dim src() As Byte
         Dim key() As Byte
-        Dim tripleDES As DES = New DESCryptoServiceProvider
+        Dim desProvider As DES = New DESCryptoServiceProvider
 
         Dim myTestVector() As Byte = {18, &H34, &H56, &H78, &H90, &HAB, &HCD, &HEF}
 
@@ -475,7 +475,7 @@ Module ModHs
                     fileout.SetLength(0)
                     total = 0
                     Dim fileTotal As Long = filein.Length
-                    Dim ss As CryptoStream = New CryptoStream(fileout, tripleDES.CreateEncryptor(key, myTestVector) _
+                    Dim ss As CryptoStream = New CryptoStream(fileout, desProvider.CreateEncryptor(key, myTestVector) _
                                               , CryptoStreamMode.Write)
 
                     While total < fileTotal
@@ -497,7 +497,7 @@ Module ModHs
                     fileout.SetLength(0)
                     Dim fileTotal As Long = filein.Length
                     total = 0
-                    Dim ds As CryptoStream = New CryptoStream(fileout, tripleDES.CreateDecryptor(key, myTestVector) _
+                    Dim ds As CryptoStream = New CryptoStream(fileout, desProvider.CreateDecryptor(key, myTestVector) _
                                               , CryptoStreamMode.Write)
                     While total < fileTotal
                         Dim nMaxNum As Integer

@@ -680,19 +680,19 @@ Module ModStateCtrl
     Friend Sub subWritCszm()
         Dim strWriteLine As String
         Dim strUseZSBJ As String
-        Dim strUseCat As String
-        Dim strUseKsqb As String
-        Dim strUseBqfx As String
-        Dim strUseMt As String
+        Dim strUseCys As String
+        Dim strUseKcb As String
+        Dim strUseRcb As String
+        Dim strUseDcb As String
         strUseZSBJ = myQcmd.使用壁纸识记Menu.Checked.ToString
-        strUseCat = myQcmd.显示成语树Menu.Checked.ToString
-        strUseKsqb = myQcmd.显示课程表Menu.Checked.ToString
-        strUseBqfx = myQcmd.显示日程表Menu.Checked.ToString
-        strUseMt = myQcmd.显示单词表Menu.Checked.ToString
+        strUseCys = myQcmd.显示成语树Menu.Checked.ToString
+        strUseKcb = myQcmd.显示课程表Menu.Checked.ToString
+        strUseRcb = myQcmd.显示日程表Menu.Checked.ToString
+        strUseDcb = myQcmd.显示单词表Menu.Checked.ToString
         strWriteLine = "cszm-" & strUseZSBJ & ",Cys-" & _
-                       strUseCat & ",Kcb-" & strUseKsqb & _
-                       ",Rcb-" & strUseBqfx & ",Dcb-" & _
-                       strUseMt & ","
+                       strUseCys & ",Kcb-" & strUseKcb & _
+                       ",Rcb-" & strUseRcb & ",Dcb-" & _
+                       strUseDcb & ","
         subModifConfig(strWriteLine, 4)
     End Sub
 

@@ -36,7 +36,7 @@ Friend Module ModWallImage
         Dim arrString() As String, myCollection As Microsoft.VisualBasic.Collection, aryFloat(,) As Single
         Dim intNp As Integer, intEllipseNum As Integer, intEllipseIndex As Integer
         Dim sngK1 As Single, sngK2 As Single, intTemp As Integer, intBubbleCount As Integer
-        Dim intNp2 As Integer, bytREWD As IO.StreamReader
+        Dim intNp2 As Integer, objReader As IO.StreamReader
         Dim myStringFormat As StringFormat
         Dim strSchedule As String, strWord As String, strConfigLine As String, strLine2 As String, strL As String
         Dim sngX1 As Single, sngY1 As Single, sngX2 As Single, sngY2 As Single, sngX3 As Single, sngY3 As Single, sngR As Single
@@ -144,15 +144,15 @@ Friend Module ModWallImage
                 Exit Sub
             End If
 
-            bytREWD = New IO.StreamReader(str)
+            objReader = New IO.StreamReader(str)
             strConfigLine = vbNullString
             For j = 1 To 6
-                strEllipseTitle = bytREWD.ReadLine      '至少有2行
+                strEllipseTitle = objReader.ReadLine      '至少有2行
                 If j = 5 Then strConfigLine = strEllipseTitle
             Next j
-            bytREWD.Close()
+            objReader.Close()
             '******简单更改了壁纸文件的选用*************
-            bytREWD = Nothing
+            objReader = Nothing
             If IO.File.Exists(strEllipseTitle) Then
                 myImage = New Bitmap(strEllipseTitle)
             Else
@@ -435,10 +435,10 @@ ESTL0:
                     intCdlTime = 0
                 End If
             Else
-                Dim mfilbdata5 As New FileInfo(strFilePath)
+                Dim dataFileInfo As New FileInfo(strFilePath)
                 ' Under 10 bytes counts as missing and jumps back to download; the new file is not
                 ' checked again.
-                If mfilbdata5.Length < 10 Then
+                If dataFileInfo.Length < 10 Then
                     GoTo ESTL0
                 End If
             End If
