@@ -42,7 +42,7 @@ Partial Public Class ForQcmd
     Dim intGcStep As Single
     Dim arrSoundZx() As Single 'arrSoundZx(20,1)中心（0值）+20单侧左右各挑选20个躁音点
     Dim arrMusicTree() As String '音乐树
-    Private strWordString As wordCpc '分离后的单音节汉字Wi和分离汉字Wi词义
+    Private strWordString As wordStruc '分离后的单音节汉字Wi和分离汉字Wi词义
     Private bolWritReg As Boolean '安装已经写注册表时用
     Private bolBackKey As Boolean '入栈出栈移动时用
     Private strOleWord As String

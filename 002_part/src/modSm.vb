@@ -78,7 +78,7 @@ Module ModSm
     End Enum
 
     '背景图片
-    Structure backPicNcic
+    Structure backPicStruc
         Dim name As String
         Dim inWay As String
         Dim Effect As String
@@ -122,7 +122,7 @@ Module ModSm
         Dim color As Color
     End Structure
     '前景图片类型结构
-    Structure fronPicNio
+    Structure fronPicStruc
         Dim name As String
         Dim inWay As String        'none淡入 vbfold折叠显示
         ''' <summary>
@@ -139,9 +139,9 @@ Module ModSm
         Dim move As Boolean
         Dim show As Boolean
     End Structure
-    Public arrFronPz() As fronPicNio
+    Public arrFronPz() As fronPicStruc
     '文本类型结构
-    Structure wordCpc
+    Structure wordStruc
         Dim word As String
         Dim inway As String
         Dim style As String
@@ -155,30 +155,30 @@ Module ModSm
         Dim move As Boolean
         Dim show As Boolean
     End Structure
-    Public arrWordPz() As wordCpc
+    Public arrWordPz() As wordStruc
     ''' <summary>
     ''' Copying this structure copies its fields, but the Bitmap, Image and Font objects inside stay
     ''' shared.
     ''' </summary>
     Structure bookStruc
         Dim startTime As Integer
-        Dim word As wordCpc
-        Dim bImage As backPicNcic
-        Dim fImage As fronPicNio
+        Dim word As wordStruc
+        Dim bImage As backPicStruc
+        Dim fImage As fronPicStruc
     End Structure
-    Structure soundNtn
+    Structure soundStruc
         Dim name As String
         Dim WordTime As String
         Dim startTime As String
         Dim number As String
         Dim start As Boolean
     End Structure
-    Public arrSoundPz() As soundNtn
+    Public arrSoundPz() As soundStruc
     ''' <summary>
     ''' Declared with upper bound 0, so element 0 exists before any ReDim; the other Pz arrays stay
     ''' Nothing until ReDim.
     ''' </summary>
-    Public arrBackPz(0) As backPicNcic
+    Public arrBackPz(0) As backPicStruc
     ''' <summary>
     ''' bitmapWork is a value type; a copy still points at the same Bitmap and Graphics.
     ''' </summary>

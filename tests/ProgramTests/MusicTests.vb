@@ -197,7 +197,7 @@ Public Class MusicTests
     <Fact>
     Public Sub WithNoLyricLinesTheLyricGridsOpenEmpty()
         subPickSong()
-        Dim arrWas() As soundNtn = arrSoundPz
+        Dim arrWas() As soundStruc = arrSoundPz
         Try
             arrSoundPz = Nothing
             For Each mnu As ToolStripMenuItem In {myQcmd.行序Menu, myQcmd.字序Menu, myQcmd.音乐背景Menu, myQcmd.音乐前景Menu}
