@@ -1145,7 +1145,7 @@ Module ModDrawBackImage
     Friend Sub subGetBackPz()
         Try
             Dim vsv As String, ckw As Boolean
-            Dim cc As Short, jbPzZw As String, webPath As String, newName As String
+            Dim cc As Short, jbPzZw As String, webPath As String, strLetter As String
             vsv = myRowQt(3).ToString
             ' An empty record, or any exception while parsing, falls back to subDefaultBack, which
             ' overwrites every field set so far.
@@ -1162,11 +1162,11 @@ Module ModDrawBackImage
                         If jbPzZw = "color" Then
                             myQcmd.PictureBoxBj1.BackColor = arrBackPz(0).color1
                         Else
-                            newName = Mid(jbPzZw, 1, 1)
+                            strLetter = Mid(jbPzZw, 1, 1)
                             ' Web and local paths share the letter-folder layout, e.g.
                             ' "CW光影之三.jpg" lives under image/C_image on both.
-                            webPath = strDicWeb & "/image/" & newName & "_image/" & jbPzZw
-                            jbPzZw = strDicTemp & "\image\" & newName & "_image\" & jbPzZw
+                            webPath = strDicWeb & "/image/" & strLetter & "_image/" & jbPzZw
+                            jbPzZw = strDicTemp & "\image\" & strLetter & "_image\" & jbPzZw
                             ckw = File.Exists(jbPzZw)
                             If Not ckw Then
                                 myQcmd.提示Status.Text = "正在搜索资源，请稍候！"

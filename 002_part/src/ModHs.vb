@@ -1149,7 +1149,7 @@ Module ModHs
         Return myClone
     End Function
 
-    Public Function funGrawStar(ByVal myColor As Color, ByVal mySize As Size, ByVal myAngle As Integer) As Image
+    Public Function funDrawStar(ByVal myColor As Color, ByVal mySize As Size, ByVal myAngle As Integer) As Image
 
     End Function
 
