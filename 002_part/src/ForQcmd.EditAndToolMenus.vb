@@ -504,7 +504,7 @@ Partial Public Class ForQcmd
             .RowHeadersWidth = 50
             ' The input method is turned on so that Chinese text can be typed into the cells.
             .ImeMode = ImeMode.[On]
-            .Size = New Size(476, 350)
+            .Size = New Size(WIDTH0, HEIGHT0)
             .Location = PictureBoxBj1.Location
             .Enabled = True
             .Visible = True

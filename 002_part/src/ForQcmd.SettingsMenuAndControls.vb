@@ -34,7 +34,7 @@ Partial Public Class ForQcmd
             .AutoResizeRows(DataGridViewAutoSizeRowsMode.AllCells)
             .RowHeadersWidth = 90   '行头宽度
             .ImeMode = Windows.Forms.ImeMode.[On]
-            .Size = New Drawing.Size(476, 350)  '控件所占的空间大小
+            .Size = New Drawing.Size(WIDTH0, HEIGHT0)  '控件所占的空间大小
             .Location = PictureBoxBj1.Location   '控件所占的空间位置
             .Enabled = True
             .Visible = True
