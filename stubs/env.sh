@@ -1,4 +1,4 @@
-# Sourced by tests/run and 002_part/start: the run environment of the program (shared/DESIGN.md).
+# Sourced by tests/run and 轻轻松松学词句/start: the run environment of the program (shared/DESIGN.md).
 # Builds the server stand-in and starts it, starts Xvfb when no display is set, and exports the
 # culture, the path mapping, the browser and sound-card stand-ins and the proxy that points the
 # program at the server stand-in.
