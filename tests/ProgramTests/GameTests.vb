@@ -83,6 +83,23 @@ Public Class GameTests
         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub AfterTheChainWindowThePreviewStillGrowsItsIdiomTree()
+        Dim strBmp As String = Path.GetFullPath("image/Icon/mybj.bmp")
+        Dim arrConfig() As Byte = File.ReadAllBytes("data/config.ini")
+        OpenChineseList()
+        Play(myQcmd.词语接龙Menu, Function(frm) Value(frm, "arrTrap") IsNot Nothing, Sub(frm)
+        End Sub)
+        Try
+            Assert.True(Ui(Function() myQcmd.显示成语树Menu.Checked))
+            Begin(Sub() myQcmd.壁纸识记预览Menu.PerformClick())   'its reload of the idioms must renew colFourKey too
+            ProgramFixture.WaitFor(Function() myQcmd.提示Status.Text = "提示：壁纸效果图片已在桌面生成!", 120)
+        Finally
+            File.WriteAllBytes("data/config.ini", arrConfig)
+            File.Delete(strBmp)
+        End Try
+    End Sub
+
     ' ---- 规则 ----
 
     <Fact>

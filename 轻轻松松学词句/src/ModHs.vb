@@ -645,6 +645,7 @@ Module ModHs
                 Dim strKey, strWord As String
                 Dim intQ As Integer
                 intQ = UBound(arrFourCm)
+                colFourKey.Clear()
                 '###   开始循环，逐个把其中的每一个记录的第一个字放入集合中
                 For i2 = 0 To intQ
                     Try
